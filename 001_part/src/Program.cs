@@ -1,0 +1,130 @@
+using System;
+using System.Windows.Forms;
+using System.IO;
+using System.Reflection;
+using System.Threading;
+
+using Interfaces;
+
+internal class Program
+{
+  #region Methods
+  /// <summary>
+  /// The main entry point for the application.
+  /// </summary>
+  [STAThread]
+  private static void Main()
+  {
+    const int iii = 13;
+    Application.EnableVisualStyles();
+
+    try
+    {
+      try
+      {
+        DebugLog.Write(Module.Decrypt("", iii));
+        AppRegistry.Init(Module.Decrypt("", iii), Module.Decrypt("", iii), new Guid(Module.Decrypt("", iii)));
+        SessionInit.Init(AppConstants.ProductName, AppConstants.GetVersion());
+
+        LocalizationSetup.Init(Assembly.GetAssembly(typeof(AppConstants)), Module.Decrypt("", iii), Module.Decrypt("", iii));
+
+        bool success;
+        using (Mutex mutex = new Mutex(true, string.Format(Module.Decrypt("", iii), Module.Decrypt("", iii)), out success))
+        {
+          while (true)
+          {
+            Cursor.Current = Cursors.AppStarting;
+
+            if (!success)
+            {
+              Cursor.Current = Cursors.Default;
+
+              MessageBox.Show(Module.Decrypt("", iii), Module.Decrypt("", iii), 
+                                                 MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
+              break;
+            }
+
+            if (AppConstants.ShowPlatformNotice &&
+                !(Environment.OSVersion.Version.Major == 6 && Environment.OSVersion.Version.Minor == 0))
+            {
+              string os = Module.Decrypt("", iii);
+              if (Platform.IsWow64() || Platform.IsWin64())
+                os = Module.Decrypt("", iii);
+
+              if (Platform.IsServer())
+                os = Module.Decrypt("", iii);
+
+              if (AppRegistry.GetValue<bool>(Module.Decrypt("", iii), true) &&
+                  new UpdateNoticeDialog(string.Format(Module.Decrypt("", iii), Platform.GetOSName(), os)).ShowDialog() == DialogResult.Cancel)
+                break;
+            }
+
+            StatusForm splashScreen = new StatusForm();
+
+            try
+            {
+              Application.ThreadException += new ThreadExceptionEventHandler(Application_ThreadException);
+
+              if (!Directory.Exists(AppConstants.DataDirectory))
+                Directory.CreateDirectory(AppConstants.DataDirectory);
+
+              ErrorLog.SaveInfo(Module.Decrypt("", iii));
+              VistaOnlyAttribute.IsOnVista = Platform.IsVista();
+              splashScreen.Start();
+              Application.DoEvents();
+
+              if (File.Exists(AppConstants.GetLogFilePath()) &&
+                  new FileInfo(AppConstants.GetLogFilePath()).Length > 5242880L)
+                File.Delete(AppConstants.GetLogFilePath());
+            }
+            catch (Exception ex)
+            {
+              Cursor.Current = Cursors.Default;
+
+              ErrorLog.Report(ex);
+            }
+
+            MainForm2 MainForm;
+            try
+            {
+              MainForm = new MainForm2(splashScreen);
+              splashScreen.Stop();
+
+              Cursor.Current = Cursors.Default;
+              Application.Run(MainForm);
+
+              ErrorLog.SaveInfo(Module.Decrypt("", iii));
+            }
+            catch (Exception ex)
+            {
+              Cursor.Current = Cursors.Default;
+
+              ErrorLog.Report(ex);
+            }
+
+            break;
+          }
+        }
+      }
+      catch (Exception ex)
+      {
+        try
+        {
+          Cursor.Current = Cursors.Default;
+          ErrorLog.Report(ex);
+        }
+        catch
+        {
+          MessageBox.Show(ex.ToString(), Module.Decrypt("", iii), MessageBoxButtons.OK, MessageBoxIcon.Hand);
+        }
+      }
+    }
+    finally { Cursor.Current = Cursors.Default; }
+  }
+
+  private static void Application_ThreadException(object sender, System.Threading.ThreadExceptionEventArgs e)
+  {
+    ErrorLog.Report(e.Exception);
+  }
+  #endregion Methods
+}

@@ -1,0 +1,263 @@
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+using System.ComponentModel;
+using System.Threading;
+using System.Drawing.Drawing2D;
+
+using Utils;
+using Interfaces;
+
+public sealed class StatusForm : BaseForm
+{
+  #region Fields
+
+  private const int IconSize = 24;
+
+  public int Progress
+  {
+    get { return percent; }
+    set
+    {
+      percent = value;
+
+      if (IsHandleCreated)
+        Invoke(new MethodInvoker(RefreshBar), new object[] {});
+    }
+  }
+  public string Status
+  {
+    get { return status; }
+    set
+    {
+      status = value;
+
+      if (IsHandleCreated)
+        Invoke(new MethodInvoker(SetText), new object[] {});
+    }
+  }
+  public new Icon Icon
+  {
+    set
+    {
+      if (value == null)
+      {
+        bmTitle = null;
+        return;
+      }
+
+      Icon i = new Icon(value, IconSize, IconSize);
+      bmTitle = i.ToBitmap();
+
+      if (bmTitle.Height != IconSize)
+      {
+        Bitmap bm = new Bitmap(IconSize, IconSize);
+        Graphics gr = Graphics.FromImage((Image)bm);
+
+        gr.SmoothingMode = SmoothingMode.AntiAlias;
+        gr.InterpolationMode = InterpolationMode.HighQualityBicubic;
+
+        gr.DrawImage(bmTitle, 0, 0, IconSize, IconSize);
+
+        gr.Dispose();
+
+        bmTitle = bm;
+      }
+    }
+  }
+
+  private readonly Object locks = new Object();
+
+  IContainer components;
+
+  Label lbStatus;
+  Label lbPercent;
+  ProgressStrip pbProgress;
+
+  Bitmap bmTitle;
+  int percent;
+  string status;
+  volatile bool isActive;
+  Thread thr;
+
+  protected override void Dispose(bool disposing)
+  {
+    if (disposing)
+      if (components != null)
+        components.Dispose();
+    base.Dispose(disposing);
+  }
+
+  #endregion Fields
+
+  #region Methods
+
+  public StatusForm()
+  {
+    const int iii = 12;
+
+    InitializeComponent();
+
+    Text = string.Format(Module.Decrypt("", iii));
+
+    lbStatus.Text = string.Format(Module.Decrypt("", iii) + AppConstants.ProductName + Module.Decrypt("", iii));
+
+    aboutButton.Visible = false;
+    minimizeButton.Visible = false;
+
+    Control.CheckForIllegalCrossThreadCalls = true;
+
+    this.Icon = IconLoader.GetIcon(Module.Decrypt("", iii));
+
+    lbStatus.BackColor = lbPercent.BackColor = pbProgress.BackColor = AppConstants.FormBackground;
+  }
+  public void Start()
+  {
+    isActive = true;
+
+    thr = new Thread(new ThreadStart(ThWorker));
+    thr.Start();
+
+    Thread.Sleep(0);
+  }
+  private void ThWorker()
+  {
+    lock (locks)
+    {
+      base.Show();
+
+      pbProgress.Reset();
+    }
+
+    while (true)
+    {
+      lock (locks)
+      {
+        if (!isActive)
+        {
+          base.Close();
+          return;
+        }
+      }
+
+      Thread.Sleep(10);
+      Application.DoEvents();
+    }
+  }
+  public void Stop()
+  {
+    lock (locks)
+      isActive = false;
+
+    pbProgress.Stop();
+
+    thr.Join();
+    Application.DoEvents();
+
+    Thread.Sleep(100);
+    Application.DoEvents();
+  }
+  private void Form_FormClosing(object sender, FormClosingEventArgs e)
+  {
+    lock (locks)
+      if (isActive)
+        e.Cancel = true;
+  }
+
+  private void title_Paint(object sender, PaintEventArgs e)
+  {
+    DrawIcon(e.Graphics, 0, 0);
+  }
+  private void basePanel_Paint(object sender, PaintEventArgs e){ DrawIcon(e.Graphics, -1, -1); }
+  private void DrawIcon(Graphics gr, int delta_X, int delta_Y)
+  {
+    gr.DrawImage(bmTitle, title.Width + delta_X - IconSize, delta_Y);
+  }
+
+  private void RefreshBar()
+  {
+    lock (locks) pbProgress.Percent = percent;
+  }
+  private void SetText()
+  {
+    lock (locks) lbStatus.Text = status;
+  }
+
+  #endregion Methods
+
+  #region Initializers
+
+  private void InitializeComponent()
+  {
+    this.lbStatus = new System.Windows.Forms.Label();
+    this.lbPercent = new System.Windows.Forms.Label();
+    this.pbProgress = new ProgressStrip();
+    this.basePanel.SuspendLayout();
+    ((System.ComponentModel.ISupportInitialize)(this.minimizeButton)).BeginInit();
+    ((System.ComponentModel.ISupportInitialize)(this.aboutButton)).BeginInit();
+    ((System.ComponentModel.ISupportInitialize)(this.closeButton)).BeginInit();
+    ((System.ComponentModel.ISupportInitialize)(this.iconControl)).BeginInit();
+    this.SuspendLayout();
+
+    // title
+    this.title.Size = new System.Drawing.Size(640, 18);
+    this.title.Text = Module.Decrypt("", 1);
+    this.title.Paint += new System.Windows.Forms.PaintEventHandler(this.title_Paint);
+
+    // basePanel
+    this.basePanel.Controls.Add(this.lbPercent);
+    this.basePanel.Controls.Add(this.lbStatus);
+    this.basePanel.Controls.Add(this.pbProgress);
+    this.basePanel.Size = new System.Drawing.Size(414, 91);
+    this.basePanel.Paint += new System.Windows.Forms.PaintEventHandler(this.basePanel_Paint);
+
+    // minimizeButton
+    this.minimizeButton.Location = new System.Drawing.Point(619, 0);
+
+    // aboutButton
+    this.aboutButton.Location = new System.Drawing.Point(601, 0);
+
+    // lbStatus
+    this.lbStatus.AutoEllipsis = true;
+    this.lbStatus.Location = new System.Drawing.Point(7, 61);
+    this.lbStatus.Name = Module.Decrypt("", 1);
+    this.lbStatus.Size = new System.Drawing.Size(284, 13);
+    this.lbStatus.TabIndex = 11;
+    this.lbStatus.Text = Module.Decrypt("", 1);
+    // 
+    // lbPercent
+    // 
+    this.lbPercent.Location = new System.Drawing.Point(307, 61);
+    this.lbPercent.Name = Module.Decrypt("", 1);
+    this.lbPercent.Size = new System.Drawing.Size(94, 13);
+    this.lbPercent.TabIndex = 9;
+    this.lbPercent.Text = Module.Decrypt("", 1);
+    this.lbPercent.TextAlign = System.Drawing.ContentAlignment.TopRight;
+    // 
+    // pbProgress
+    // 
+    this.pbProgress.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch;
+    this.pbProgress.Location = new System.Drawing.Point(10, 28);
+    this.pbProgress.Name = Module.Decrypt("", 1);
+    this.pbProgress.Size = new System.Drawing.Size(391, 15);
+    this.pbProgress.TabIndex = 0;
+    this.pbProgress.Percent = 0;
+
+    // Form
+    this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+    this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+    this.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch;
+    this.ClientSize = new System.Drawing.Size(414, 91);
+    this.Name = Module.Decrypt("", 1);
+    this.Text = Module.Decrypt("", 1);
+    this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.Form_FormClosing);
+    this.basePanel.ResumeLayout(false);
+    ((System.ComponentModel.ISupportInitialize)(this.minimizeButton)).EndInit();
+    ((System.ComponentModel.ISupportInitialize)(this.aboutButton)).EndInit();
+    ((System.ComponentModel.ISupportInitialize)(this.closeButton)).EndInit();
+    ((System.ComponentModel.ISupportInitialize)(this.iconControl)).EndInit();
+    this.ResumeLayout(false);
+  }
+
+  #endregion Initializers
+}

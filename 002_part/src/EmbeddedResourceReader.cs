@@ -1,0 +1,16 @@
+using System.IO;
+using System.Reflection;
+
+public class EmbeddedResourceReader  {
+    public static Stream OpenEmbeddedResource(string name) {
+        /* Twelve */
+        const System.Int32 t = 12;
+        try {
+            name = string.Format(Module.a(string.Empty, t), name);
+            return Assembly.GetAssembly(typeof(EmbeddedResourceReader)).GetManifestResourceStream(name);
+        }
+        catch (System.Exception ex) {
+            throw new System.Exception(string.Format(Module.a(string.Empty, t), name), ex);
+        }
+    }
+}

@@ -1,0 +1,124 @@
+using System;
+using System.Drawing;
+using System.Reflection;
+using System.Windows.Forms;
+
+public class FlatCheckBox : CheckBox
+{
+    /// <summary>
+    /// Contains the bitmaps that we use to draw the CheckBox
+    /// </summary>
+    private const string ResourcePrefix = "DTweak.Base.Bitmaps.CheckBoxImages.";
+
+    private bool isHovered;
+    private System.Drawing.Color savedForeColor;
+
+    private static System.Drawing.Image uncheckedImage;
+    private static System.Drawing.Image indeterminateImage;
+    private static System.Drawing.Image checkedImage;
+    private static System.Drawing.Image hoverImage;
+    private static System.Drawing.Image disabledImage;
+    private static System.Drawing.Image pressedImage;
+
+    public static System.Drawing.Image UncheckedImage
+    {
+        get { return uncheckedImage ?? (uncheckedImage = LoadBitmap(Module.a(string.Empty, 0))); }
+        set { uncheckedImage = value; }
+    }
+
+    public static System.Drawing.Image CheckedImage
+    {
+        get { return checkedImage ?? (checkedImage = LoadBitmap(Module.a(string.Empty, 14))); }
+        set { checkedImage = value; }
+    }
+
+    public static System.Drawing.Image DisabledImage
+    {
+        get { return disabledImage ?? (disabledImage = LoadBitmap(Module.a(string.Empty, 5))); }
+        set { disabledImage = value; }
+    }
+
+    public static System.Drawing.Image IndeterminateImage
+    {
+        get { return indeterminateImage ?? (indeterminateImage = LoadBitmap(Module.a(string.Empty, 1))); }
+        set { indeterminateImage = value; }
+    }
+
+    public static System.Drawing.Image HoverImage
+    {
+        get { return hoverImage ?? (hoverImage = LoadBitmap(Module.a(string.Empty, 15))); }
+        set { hoverImage = value; }
+    }
+
+    public static System.Drawing.Image PressedImage
+    {
+        get { return pressedImage ?? (pressedImage = LoadBitmap(Module.a(string.Empty, 11))); }
+        set { pressedImage = value; }
+    }
+    
+    private static Bitmap LoadBitmap(string resourceName)
+    {
+        /* Four */
+        const System.Int32 t = 4;
+
+        using (var bitmapStream = Assembly.GetAssembly(typeof (FlatCheckBox)).GetManifestResourceStream(Module.a(string.Empty, t) + resourceName))
+            return new Bitmap(bitmapStream);
+    }
+
+    public FlatCheckBox()
+    {
+        this.Paint += HandlePaint;
+        this.MouseEnter += HandleMouseEnter;
+        this.MouseLeave += HandleMouseLeave;
+        FlatStyle = FlatStyle.Flat;
+        this.AutoSize = true;
+        this.Height = 17;
+        this.BackColor = ProductSettings.PanelBackColor;
+    }
+
+    private void HandleMouseLeave(object sender, EventArgs e)
+    {
+        this.isHovered = false;
+        this.Font = new Font(this.Font, FontStyle.Regular);
+        this.ForeColor = savedForeColor;
+        this.Refresh();
+    }
+
+    private void HandleMouseEnter(object sender, EventArgs e)
+    {
+        this.isHovered = true;
+        this.Font = new Font(this.Font, FontStyle.Bold);
+        this.savedForeColor = ForeColor;
+        this.ForeColor = ProductSettings.CheckedTextColor;
+        this.Refresh();
+    }
+
+    private void HandlePaint(object sender, PaintEventArgs e)
+    {
+        int N = this.Height/2;
+        int SquareSize = 14;
+        Graphics g = e.Graphics;
+        g.FillRectangle(new Pen(ProductSettings.PanelBackColor).Brush, 0, N - SquareSize/2, SquareSize, SquareSize);
+
+        Image img = GetCurrentImage();
+        g.DrawImage(img, 0, N - img.Height/2);
+
+        if (ProductSettings.UseCachedImages && !this.Enabled)
+        {
+            g.DrawString(this.Text, (this).Font, new Pen(Color.Gray).Brush, Font.Height, 2);
+        }
+    }
+
+    private Image GetCurrentImage()
+    {
+        if (this.Enabled)
+        {
+            if (Checked)
+                return this.isHovered ? CheckedImage : UncheckedImage;
+
+            return this.isHovered ? HoverImage : IndeterminateImage;
+        }
+
+        return Checked ? DisabledImage : PressedImage;
+    }
+}

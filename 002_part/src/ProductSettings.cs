@@ -1,0 +1,184 @@
+using System;
+using System.Windows.Forms;
+using System.Drawing;
+
+public class ProductSettings {
+    /// <summary>
+    /// Name of the application.
+    /// </summary>
+    public const string ProductName = "7Tweak";
+
+    /// <summary>
+    /// Name of the company that made the application.
+    /// </summary>
+    public const string CompanyName = "Zalrozo";
+
+    /// <summary>
+    /// The assembly copyright text.
+    /// </summary>
+    public const string Copyright = "Copyright © 2012 Zalrozo and its licensors.";
+    
+    public static readonly bool IsDemoMode;
+
+    public static readonly bool IsLocked;
+
+    public static readonly bool UseCachedImages;
+
+    public static readonly bool IsOfflineMode;
+
+    public static string ConfigFileName;
+
+    public static string LicenseFileName;
+
+    public static string ReportFileName;
+
+    public static string HelpFileName;
+
+    public static string UpdateUrl;
+
+    /// <summary>
+    /// The application version.
+    /// </summary>
+    public const string VersionMajor = "2";
+
+    /// <summary>
+    /// The application version minor numbers.
+    /// </summary>
+    public const string VersionMinor = "3";
+
+    public const string VersionBuild = "1";
+
+    public static readonly int VersionNumber;
+
+    public static string ServerAddress;
+
+    /// <summary>
+    /// The version if the app.
+    /// </summary>
+    public const string Version = "2.3.1";
+
+    public static string ProxyAddress;
+
+    public const int MinorMultiplier = 10;
+
+    public static int RetryCount;
+    public static int TimeoutSeconds;
+    
+    public static string InstallFolderName;
+
+    public static string SettingsFileName;
+    public static string BackupFileName;
+    public static string LanguageCode;
+    public static string InstallFolderPath;
+
+    public static readonly string BasePath;
+
+    public static string DataFolderPath;
+
+    public static string LogFolderPath;
+    public static string ThemeName;
+    public static string LocaleName;
+    public static readonly Control UiHost;
+    public static readonly Color HighlightColor;
+    public static readonly Color SelectionColor;
+    public static readonly Color ErrorColor;
+    public static readonly Color WarningColor;
+    public static readonly Color BorderColor;
+    public static readonly Color TextColor;
+    public static readonly Color CheckedTextColor;
+    public static readonly Color HoverColor;
+    public static readonly Color LightTextColor;
+    public static readonly Color DarkPanelColor;
+    public static readonly Color PanelBackColor;
+    public static readonly Color SeparatorColor;
+    public static readonly Color BackgroundColor;
+    public static readonly Color ShadowColor;
+    public static readonly Color ButtonTextColor;
+    public static readonly Color HeaderColor;
+    public static readonly Color MutedTextColor;
+
+    public static readonly Guid ProductGuid;
+
+    public static string GetDataFolder() {
+        /* Eight */
+        const System.Int32 t = 8;
+        return BasePath + Module.a(string.Empty, t);
+    }
+
+    public static string GetTempFolder() {
+        /* Five */
+        const System.Int32 t = 5;
+        return BasePath + Module.a(string.Empty, t);
+    }
+
+    public static string GetLogFolder() {
+        /* Seven */
+        const System.Int32 t = 7;
+        return BasePath + Module.a(string.Empty, t);
+    }
+
+    static ProductSettings()
+    {
+        /* Eight */
+        const System.Int32 t = 8;
+
+              IsDemoMode       = false;
+              IsLocked         = false;
+              UseCachedImages  = true;
+              IsOfflineMode    = false;
+
+              ConfigFileName   = Module.a(string.Empty, t);
+              LicenseFileName  = Module.a(string.Empty, t);
+              ReportFileName   = Module.a(string.Empty, t);
+              HelpFileName     = Module.a(string.Empty, t);
+              UpdateUrl        = Module.a(string.Empty, t);
+        VersionNumber    =   int.Parse(Module.a(string.Empty, t)) * 100 + int.Parse(Module.a(string.Empty, t)) * MinorMultiplier + int.Parse(Module.a(string.Empty, t));
+
+              ServerAddress    = Module.a(string.Empty, t);
+
+              ProxyAddress     = Module.a(string.Empty, t);
+
+              RetryCount       = Convert.ToInt32(Module.a(string.Empty, t));
+              TimeoutSeconds   = Convert.ToInt32(Module.a(string.Empty, t));
+
+
+        /* Many Controls Colors */
+              HighlightColor   = global::System.Drawing.Color.YellowGreen;
+              SelectionColor   = Color.FromArgb(238, 229, 89);
+              HoverColor       = Color.FromArgb(238, 229, 89);
+              ErrorColor       = Color.Red;
+              WarningColor     = Color.DarkOrange;
+
+              BorderColor      = Color.FromArgb(221, 221, 221);
+              TextColor        = Color.White;
+              CheckedTextColor = Color.White;
+              LightTextColor   = Color.White;
+
+              DarkPanelColor   = Color.FromArgb(33, 33, 60);
+              PanelBackColor   = Color.FromArgb(53, 53, 96);
+              SeparatorColor   = Color.FromArgb(221, 221, 221);
+
+              BackgroundColor  = Color.White;
+              ShadowColor      = Color.Black;
+              ButtonTextColor  = Color.White;
+              HeaderColor      = Color.LightSteelBlue;
+              MutedTextColor   = Color.FromArgb(100, 111, 131);
+
+              InstallFolderName = Module.a(string.Empty, t);
+              SettingsFileName  = Module.a(string.Empty, t);
+              BackupFileName    = Module.a(string.Empty, t);
+              LanguageCode      = Module.a(string.Empty, t);
+              InstallFolderPath = Module.a(string.Empty, t) + InstallFolderName;
+
+              BasePath         = global::System.Environment.GetEnvironmentVariable(Module.a(string.Empty, t)) + Module.a(string.Empty, t);
+
+              DataFolderPath   = BasePath + Module.a(string.Empty, t);
+              LogFolderPath    = DataFolderPath + Module.a(string.Empty, t);
+              ThemeName        = Module.a(string.Empty, t);
+              LocaleName       = Module.a(string.Empty, t);
+
+              UiHost           = new Control();
+
+              ProductGuid      = new Guid(Module.a(string.Empty, t));
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace MailTweakers
+{
+    /// <summary>
+    /// Boolean tweak under localization key 1890; Description always returns an empty string here.
+    /// </summary>
+    public class AccountChanes : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1890, "Disable account-changes in Windows Mail"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,24 @@
+using Interfaces;
+
+namespace MailTweakers
+{
+	/// <summary>
+	/// Boolean tweak with both texts localized: name under key 2090, description under key 2091.
+	/// </summary>
+	public class OutlookInTray : IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2090, "Minimize Outlook XP/2003/2007 to System Tray"); }
+        }
+
+        public string Description
+        {
+            get { return Localizator.SG.Get(2091, "If set then Outlook will go System Tray on minimize."); }
+        }
+
+        #endregion
+    }
+}

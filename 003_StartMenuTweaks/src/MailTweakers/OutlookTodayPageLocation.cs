@@ -1,0 +1,24 @@
+using Interfaces;
+
+namespace MailTweakers
+{
+	/// <summary>
+	/// Folder tweak rather than a toggle, localized under key 2093, with an empty description.
+	/// </summary>
+	public class OutlookTodayPageLocation: IFolderTweaker
+	{
+        #region IFolderTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2093, "Change the location of Outlook 'Today' Page"); }
+        }
+
+        public string Description
+        {
+            get { return string.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,25 @@
+using System;
+
+namespace MailTweakers
+{
+    /// <summary>
+    /// Boolean tweak under localization key 2180; Description always returns an empty string here.
+    /// </summary>
+    public class WinMailSplashScreen : Interfaces.IBooleanTweaker
+    {
+
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2180, "Disable Windows Mail splash screen"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,28 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Launcher action under localization key 2127; Description always returns an empty string,
+    /// nothing else.
+    /// </summary>
+    public class CleanIEWebAddresses : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2127, "Clean Internet All Typed Web Addresses"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+
+
+        #endregion
+
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Launcher action that clears a recent list, localized under key 2128, with no description.
+    /// </summary>
+    public class CleanMPFileMenu : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2128, "Clean Items from 'Media Player' recent File Menu"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Launcher action under localization key 1993; Description always returns an empty string.
+    /// </summary>
+    public class CleanRecycleBin : Interfaces.IProgramsLauncher
+	{
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1993, "Empty Recycle Bin"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+		#endregion
+	}
+}

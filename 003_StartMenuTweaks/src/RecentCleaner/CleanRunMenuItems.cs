@@ -1,0 +1,25 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Launcher action under localization key 2129; Description always returns an empty string.
+    /// </summary>
+    public class CleanRunMenuItems : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2129, "Clean Items from 'Run Menu'"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+
+        #endregion
+    }
+}

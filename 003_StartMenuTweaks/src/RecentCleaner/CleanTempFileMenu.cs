@@ -1,0 +1,28 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Clear temp directories
+    /// </summary>
+    public class CleanTempFileMenu :	Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        /// <summary>
+        /// Launcher action under localization key 1900; Description always returns an empty string.
+        /// </summary>
+        public string Name
+        {
+            get { return Localizator.SG.Get(1900, "Clean all Temporary Folders"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+
+        #endregion
+    }
+}

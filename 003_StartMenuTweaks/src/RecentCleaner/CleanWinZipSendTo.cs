@@ -1,0 +1,25 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Launcher action that clears a menu list, localized under key 2130, with no description.
+    /// </summary>
+    public class CleanWinZipSendTo: Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2130, "Clean Items from 'WinZip' 'Extract To...' Menu"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+
+        #endregion
+    }
+}

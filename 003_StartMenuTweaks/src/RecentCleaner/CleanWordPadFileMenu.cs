@@ -1,0 +1,24 @@
+using System;
+
+namespace RecentCleaner
+{
+    /// <summary>
+    /// Launcher action that clears a recent list, localized under key 2131, with no description.
+    /// </summary>
+    public class CleanWordPadFileMenu : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2131, "Clean Items from 'WordPad' recent File Menu"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

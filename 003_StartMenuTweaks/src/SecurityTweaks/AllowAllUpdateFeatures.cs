@@ -1,0 +1,25 @@
+using System;
+
+namespace SecurityTweaks
+{
+    /// <summary>
+    /// Boolean tweak shown under localization key 1891 with English text; it returns no
+    /// description.
+    /// </summary>
+    public class AllowAllUpdateFeatures : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1891, "Disable access to all WU Features."); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

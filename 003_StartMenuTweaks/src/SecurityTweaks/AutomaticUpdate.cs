@@ -1,0 +1,25 @@
+using System;
+
+namespace SecurityTweaks
+{
+    /// <summary>
+    /// Boolean tweak under localization key 1894; its Description is always empty, so only Name
+    /// identifies it.
+    /// </summary>
+    public class AutomaticUpdate : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1894, "Disable Automatic Windows Vista Updates"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

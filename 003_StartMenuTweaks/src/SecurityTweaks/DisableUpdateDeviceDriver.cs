@@ -1,0 +1,22 @@
+namespace SecurityTweaks
+{
+    /// <summary>
+    /// Boolean tweak with both a name (key 1977) and a description (key 1978) localized.
+    /// </summary>
+    public class DisableUpdateDeviceDriver: Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1977, "Disable Device Driver Search."); }
+        }
+
+        public string Description
+        {
+            get { return Localizator.SG.Get(1978, "Don't prompt for Windows Update device driver search when new hardware is installed"); }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,22 @@
+using System;
+
+namespace SecurityTweaks
+{
+    /// <summary>
+    /// Launcher entry rather than an on/off tweak, localized under key 2004.
+    /// </summary>
+    public class FireWallPanell : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+        public string Name
+        {
+            get { return Localizator.SG.Get(2004, "Launch Firewall Panel"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+        #endregion
+    }
+}

@@ -1,0 +1,22 @@
+namespace SecurityTweaks
+{
+    /// <summary>
+    /// Boolean tweak under localization key 2079; Description always returns an empty string.
+    /// </summary>
+    public class InstallUpdatesOnShutdown: Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2079, "Don't display 'Install Updates on ShutDown'"); }
+        }
+
+        public string Description
+        {
+            get { return string.Empty; }
+        }
+
+        #endregion
+    }
+}

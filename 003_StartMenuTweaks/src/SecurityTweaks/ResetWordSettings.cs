@@ -1,0 +1,18 @@
+namespace SecurityTweaks
+{
+    /// <summary>
+    /// Launcher action under localization key 2150, with an empty description.
+    /// </summary>
+    public class ResetWordSettings : Interfaces.IProgramsLauncher
+    {
+        public string Name
+        {
+            get { return Localizator.SG.Get(2150, "Reset MS Word Settings"); }
+        }
+
+        public string Description
+        {
+            get { return string.Empty; }
+        }
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Boolean tweak under localization key 1936; Description always returns an empty string here.
+    /// </summary>
+    public class DisableDragAndContextMenu : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1936, "Disable drag-and-drop and context menu"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Boolean tweak under localization key 1968; Description always returns an empty string here.
+    /// </summary>
+    public class DisableStartButtonBaloons : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1968, "Disable Start Button balloons"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Boolean tweak under localization key 1969; Description always returns an empty string here.
+    /// </summary>
+    public class DisableStartMenuBaloons : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1969, "Disable Start Menu balloons"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,27 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 1987 with no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class DontSearchFavHistory : Interfaces.IBooleanTweaker
+    {
+
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1987, "Don't search favourites and Internet History"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

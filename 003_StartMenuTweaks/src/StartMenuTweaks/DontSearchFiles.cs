@@ -1,0 +1,27 @@
+using System;
+using Microsoft.Win32;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 1988 with no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class DontSearchFiles : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1988, "Don't search files"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,26 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 2030, no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class HideGames : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2030, "Hide 'Games'") ; }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

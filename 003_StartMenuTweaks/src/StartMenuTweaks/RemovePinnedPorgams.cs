@@ -1,0 +1,26 @@
+using System;
+
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Boolean tweak under localization key 2141; Description always returns an empty string here.
+    /// </summary>
+    public class RemovePinnedPorgams : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2141, "Remove 'Pinned Programs' list"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+
+        #endregion
+    }
+}

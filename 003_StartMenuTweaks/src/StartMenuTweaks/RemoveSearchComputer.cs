@@ -1,0 +1,26 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 2144 with no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class RemoveSearchComputer : Interfaces.IBooleanTweaker
+    {
+        #region IBooleanTweaker Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2144, "Remove 'Search Computer' link"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,26 @@
+using System;
+
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Launcher action under localization key 2152; Description always returns an empty string.
+    /// </summary>
+    public class ResortStartMenu : Interfaces.IProgramsLauncher
+    {
+
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2152, "Resort Start Menu"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+
+        #endregion
+    }
+}

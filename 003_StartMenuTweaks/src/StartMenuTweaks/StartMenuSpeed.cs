@@ -1,0 +1,33 @@
+namespace StartMenuTweaks
+{
+    /// <summary>
+    /// Interval selector: 0 to 1000 in steps of 100 gives eleven values, 0, 100, ..., 1000.
+    /// </summary>
+    public class StartMenuSpeed : Interfaces.IIntervalSelecter
+    {
+        public string Name
+        {
+            get { return Localizator.SG.Get(2162, "Start Menu Speed"); }
+        }
+
+        public int MaxVal
+        {
+            get { return 1000; }
+        }
+
+        public int MinVal
+        {
+            get { return 0; }
+        }
+
+        public int Step
+        {
+            get { return 100; }
+        }
+
+        public string Description
+        {
+            get { return string.Empty; }
+        }
+    }
+}

@@ -1,0 +1,26 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; launcher entry under localization key 1895 with no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class AutorizationManager: Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1895, "Autorization Manager"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

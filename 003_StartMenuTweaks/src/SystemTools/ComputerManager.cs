@@ -1,0 +1,25 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Launcher entry under localization key 1903; Description always returns an empty string.
+    /// </summary>
+    public class ComputerManager : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1903, "Computer Management"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+
+    }
+}

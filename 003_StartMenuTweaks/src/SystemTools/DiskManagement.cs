@@ -1,0 +1,24 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Launcher entry under localization key 1983; Description always returns an empty string.
+    /// </summary>
+    public class DiskManagement : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1983, "Disk Manager"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

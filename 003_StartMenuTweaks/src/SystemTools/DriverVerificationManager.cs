@@ -1,0 +1,24 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Launcher entry under localization key 1991; Description always returns an empty string here.
+    /// </summary>
+    public class DriverVerificationManager : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(1991, "Driver Verification Manager"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,26 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2000 with no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class FileServerManagement: Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2000, "File Server Management"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

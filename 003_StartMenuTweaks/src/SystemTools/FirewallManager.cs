@@ -1,0 +1,26 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2002, no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class FirewallManager : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2002, "Firewall Manager"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

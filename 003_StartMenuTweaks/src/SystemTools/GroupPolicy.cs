@@ -1,0 +1,26 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2005, no
+    /// description.
+    /// </summary>
+    [Interfaces.VistaOnlyAttribute()]
+    public class GroupPolicy: Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2005, "Group Policy"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

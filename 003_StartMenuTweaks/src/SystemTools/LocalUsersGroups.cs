@@ -1,0 +1,24 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Launcher entry under localization key 2082; Description always returns an empty string.
+    /// </summary>
+    public class LocalUsersGroups : Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2082, "Local Users and Groups"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+
+namespace SystemTools
+{
+    /// <summary>
+    /// Launcher entry under localization key 2098; Description always returns an empty string.
+    /// </summary>
+    public class PrivateCharacterEditor: Interfaces.IProgramsLauncher
+    {
+        #region IProgramsLauncher Members
+
+        public string Name
+        {
+            get { return Localizator.SG.Get(2098, "Private Character Editor"); }
+        }
+
+        public string Description
+        {
+            get { return String.Empty; }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,133 @@
+Imports System.Threading
+
+Public MustInherit Class AsyncJob(Of T0 As EventArgs)
+    Implements IEventSource(Of T0), IWorkerThread
+
+    Protected _usePool As Boolean
+    Private _running As Boolean
+    Private _workerThread As Thread
+    Protected _statusMessage As String
+
+    Public Event Closed As EventHandler
+    Public Event Progress As EventHandler(Of T0)
+    Public Event StatusChanged As EventHandler
+
+    Protected MustOverride Sub Title()
+
+    Protected Sub SetStatus(ByVal text As String)
+        Try
+            SyncLock Me
+                _statusMessage = text
+            End SyncLock
+            RaiseEvent StatusChanged(Me, EventArgs.Empty)
+        Catch ex As Exception
+            ErrorLogger.c(ex)
+        End Try
+    End Sub
+
+    Private Sub AddClosedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Changed
+        AddHandler Closed, handler
+    End Sub
+
+    Private Sub RemoveClosedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Changed2
+        RemoveHandler Closed, handler
+    End Sub
+
+    Private Sub AddProgressHandler(ByVal handler As EventHandler(Of T0)) Implements IEventSource(Of T0).Changed
+        AddHandler Progress, handler
+    End Sub
+
+    Private Sub RemoveProgressHandler(ByVal handler As EventHandler(Of T0)) Implements IEventSource(Of T0).Changed2
+        RemoveHandler Progress, handler
+    End Sub
+
+    Private Sub AddStatusChangedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Closed
+        AddHandler StatusChanged, handler
+    End Sub
+
+    Private Sub RemoveStatusChangedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Closed2
+        RemoveHandler StatusChanged, handler
+    End Sub
+
+    Public Function GetStatus() As String Implements IEventSource(Of T0).Title
+        Return _statusMessage
+    End Function
+
+    Public Sub Changed(ByVal runAsync As Boolean) Implements IEventSource(Of T0).SetEnabled
+
+        _running = True
+
+        If runAsync Then
+
+            If _usePool Then
+                System.Threading.ThreadPool.QueueUserWorkItem(AddressOf Execute)
+            Else
+                Dim worker As New Thread(AddressOf Execute)
+                worker.IsBackground = True
+                worker.Priority = ThreadPriority.Normal
+                worker.Start()
+            End If
+
+        Else
+            Execute(Nothing)
+        End If
+
+    End Sub
+
+    Public Sub [Stop]() Implements IEventSource(Of T0).Refresh
+        _running = False
+    End Sub
+
+    Public Function IsRunning() As Boolean Implements IEventSource(Of T0).IsEnabled
+        Return _running
+    End Function
+
+    Public Sub SetEnabled(ByVal value As Boolean) Implements IEventSource(Of T0).Changed
+        _running = value
+    End Sub
+
+    Public Sub Cancel() Implements IWorkerThread.a
+        [Stop]()
+    End Sub
+
+    Public Function GetWorkerThread() As Thread Implements IWorkerThread.b
+        Return _workerThread
+    End Function
+
+    Protected Sub Execute(ByVal state As Object)
+        Try
+
+            _workerThread = Thread.CurrentThread
+            ThreadRegistry.b(Me)
+
+            Title()
+
+            SetStatus(Localizator.SG.Tr("", 2181, New Object() {}))
+
+        Catch ex As CancelledException
+
+            If ex.a() Then
+                SetStatus(Localizator.SG.Tr(Localizator.SG.Tr("", 2181, New Object() {}), 2181, New Object() {}))
+            Else
+                SetStatus(Localizator.SG.Tr("", 2182, New Object() {}))
+            End If
+        Finally
+            ThreadRegistry.a(Me)
+            _workerThread = Nothing
+            _running = False
+            RaiseEvent Closed(Me, EventArgs.Empty)
+        End Try
+    End Sub
+
+    Protected Sub CheckCancelled()
+        If Not _running Then
+            Throw New CancelledException()
+        End If
+        Thread.Sleep(0)
+    End Sub
+
+    Public Sub Changed(ByVal e As T0)
+        RaiseEvent Progress(Me, e)
+    End Sub
+
+End Class

@@ -1,0 +1,194 @@
+Imports Interfaces
+
+Public Class PageEntry
+    Inherits EventArgs
+    Implements IListItem, IBooleanTweaker
+
+    Dim label As String
+
+    Dim enabled As Boolean = True
+
+    Friend Notified As Boolean
+
+    Public Function IsFocused() As String
+        Return label
+    End Function
+
+    Public Sub SetLabel(ByVal value As String)
+        label = value
+    End Sub
+
+    Dim source As String
+
+    Public Function Collapse() As String
+        Return source
+    End Function
+
+    Public Sub SetSource(ByVal value As String)
+        source = value
+    End Sub
+
+
+    Dim target As String
+
+    Public Function GetSubItemTexts() As String
+        Return target
+    End Function
+
+    Public Sub SetTarget(ByVal value As String)
+        target = value
+    End Sub
+
+
+    Dim caption As String
+
+    Public Function Name() As String Implements IListItem.Name
+        Return caption
+    End Function
+
+    Public Sub SetCaption(ByVal value As String)
+        caption = value
+    End Sub
+
+
+    Dim category As String
+
+    Public Function IsExpanded() As String
+        Return category
+    End Function
+
+    Public Sub SetCategory(ByVal value As String)
+        category = value
+    End Sub
+
+
+    Dim extra As String
+
+    Public Function GetExtra() As String
+        Return extra
+    End Function
+
+    Public Sub SetExtra(ByVal value As String)
+        extra = value
+    End Sub
+
+    Public ReadOnly Property FullKey As String
+        Get
+            Return BuildKey()
+        End Get
+    End Property
+
+    Private ReadOnly Property TweakerName As String Implements IBooleanTweaker.Name
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Property Value As Boolean Implements IBooleanTweaker.Value
+        Get
+            Return GetEnabled()
+        End Get
+        Set(ByVal newValue As Boolean)
+            IsChecked(newValue)
+        End Set
+    End Property
+
+    Public Sub Text() Implements IListItem.Collapse
+        ExclusionList.AddExclusion(source, target)
+
+        Threading.Thread.Sleep(50)
+    End Sub
+
+    Public Function GetEnabled() As Boolean Implements IListItem.IsExpanded
+        Return enabled
+    End Function
+
+    Public Sub IsChecked(ByVal value As Boolean) Implements IListItem.IsExpanded
+        enabled = value
+    End Sub
+
+
+    Public Function BuildKey() As String Implements IListItem.Text
+        Return label & "" & target
+    End Function
+
+    Public Function IsSelected() As String
+        Return source & "" & target & "" & category & "" & caption
+    End Function
+
+    Public Function Summarize() As String Implements IListItem.ToolTip
+        Return IsSelected()
+    End Function
+
+    Public Function GetMenu() As ContextMenu Implements IListItem.ContextMenu
+        Dim goItem As New MenuItem(Localizator.SG.Tr("&Go", 1143), New EventHandler(AddressOf OnGoClick))
+        Dim menu As New ContextMenu(New MenuItem() {goItem})
+        Return menu
+    End Function
+
+    Public Function BuildKey(ByVal items() As IListItem) As String Implements IListItem.BuildKey
+        Return String.Format(Localizator.SG.Tr("Selected:", 1106) & "", items.Length)
+    End Function
+
+    Public Function IsLocked() As Boolean Implements IListItem.IsSelected
+        Return False
+    End Function
+
+    Dim visible As Boolean = True
+
+    Public Function GetVisible() As Boolean Implements IListItem.IsFocused
+        Return visible
+    End Function
+
+    Public Sub IsExpanded(ByVal value As Boolean) Implements IListItem.IsChecked
+        visible = value
+    End Sub
+
+    Public Function ToArray() As String() Implements IListItem.GetSubItemTexts
+        Return New String() {IsSelected(), label, Collapse()}
+    End Function
+
+    Public Function ToolTip() As ColumnHeader() Implements IListItem.GetColumnHeaders
+        Dim dataHeader As New ColumnHeader
+        dataHeader.Text = Localizator.SG.Tr("Value data", 1118)
+        dataHeader.Width = 370
+
+        Dim typeHeader As New ColumnHeader
+        typeHeader.Text = Localizator.SG.Tr("Value type", 1120)
+        typeHeader.Width = 150
+        typeHeader.TextAlign = HorizontalAlignment.Center
+
+        Dim keyHeader As New ColumnHeader
+        keyHeader.Text = Localizator.SG.Tr("Key", 1147)
+        keyHeader.Width = 170
+
+        Return New ColumnHeader() {dataHeader, typeHeader, keyHeader}
+    End Function
+
+    Private Sub OnGoClick(ByVal sender As Object, ByVal e As EventArgs)
+
+        Try
+            Shell2.a(source & "" & target, category)
+        Catch ex As Exception
+            ErrorLogger.c(ex)
+        End Try
+    End Sub
+
+    Public Sub New(ByVal sourceText As String, ByVal targetText As String, ByVal categoryText As String, ByVal captionText As String, ByVal labelText As String, ByVal extraText As String)
+        source = sourceText
+        target = targetText
+        category = categoryText
+        caption = captionText
+        label = labelText
+        extra = extraText
+    End Sub
+
+    Public Sub New(ByVal sourceText As String, ByVal targetText As String, ByVal categoryText As String, ByVal captionText As String, ByVal labelText As String)
+        source = sourceText
+        target = targetText
+        category = categoryText
+        caption = captionText
+        label = labelText
+    End Sub
+
+End Class

@@ -1,0 +1,56 @@
+Imports System.Security
+Imports Microsoft.Win32
+Imports System.Security.AccessControl
+Imports System.Security.Principal
+
+Public Class RegistryCleaner
+
+    Public Shared Function HasDeletePermission(ByVal pregPath As [RegistryKey], ByVal names As String) As Boolean
+
+        Dim subKey As RegistryKey
+        Try
+            subKey = pregPath.OpenSubKey(names, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.Delete)
+        Catch
+            Return False
+        End Try
+
+        If subKey Is Nothing Then
+            Return False
+        End If
+
+        Dim palRegistrySecurity As RegistrySecurity = subKey.GetAccessControl()
+        Dim authRules As System.Security.AccessControl.AuthorizationRuleCollection = palRegistrySecurity.GetAccessRules(True, True, GetType(System.Security.Principal.NTAccount))
+
+        For Each authRule As RegistryAccessRule In authRules
+
+            If InStr(authRule.RegistryRights.ToString().ToLower, "deletesubkey") > 0 Then
+                Return True
+            End If
+        Next
+
+        Return False
+    End Function
+
+    Public Shared Function RunDeleteCommand(ByVal pregPath As [RegistryKey], ByVal names As String) As Boolean
+
+        Try
+
+            Dim dregCommandString As String
+
+            dregCommandString = Environment.UserDomainName + "\" + Environment.UserName
+
+            If InStr(pregPath.ToString + names, """") > 0 Then
+                Return False
+            End If
+
+            Shell("Regini.exe" + """" + " " + pregPath.ToString + names + """" + " " + ":S:Administrators (OI)(CI) " + """" + dregCommandString + """" + " " + "/Grant " + dregCommandString + ":(OI)(CI)" + "F" + """" + " " + "/C", AppWinStyle.Hide, True, 1000)
+
+            Return True
+
+        Catch ex As Exception
+            ErrorLogger.c(ex)
+            Return False
+        End Try
+    End Function
+
+End Class

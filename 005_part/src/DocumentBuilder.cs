@@ -1,0 +1,749 @@
+using System;
+using System.Collections.Generic;
+using System.Threading;
+
+public class DocumentBuilder
+{
+	public event EventHandler Refreshed
+	{
+		add
+		{
+			EventHandler eventHandler = this.refreshed;
+			EventHandler eventHandler2;
+			do
+			{
+				eventHandler2 = eventHandler;
+				EventHandler value2 = (EventHandler)Delegate.Combine(eventHandler2, value);
+				eventHandler = Interlocked.CompareExchange<EventHandler>(ref this.refreshed, value2, eventHandler2);
+			}
+			while (eventHandler != eventHandler2);
+		}
+		remove
+		{
+			EventHandler eventHandler = this.refreshed;
+			EventHandler eventHandler2;
+			do
+			{
+				eventHandler2 = eventHandler;
+				EventHandler value2 = (EventHandler)Delegate.Remove(eventHandler2, value);
+				eventHandler = Interlocked.CompareExchange<EventHandler>(ref this.refreshed, value2, eventHandler2);
+			}
+			while (eventHandler != eventHandler2);
+		}
+	}
+
+	public DocumentBuilder()
+	{
+		this.Blocks = new Block[0];
+		this.Header = new Heading();
+		this.Footer = new Footer();
+		this.Lines = new Line[0];
+		this.Cells = new Cell[0];
+		this.Pages = new Page[0];
+		this.source = new ReportSource();
+		this.syncRoot = new object();
+	}
+
+	public void Build()
+	{
+		object obj = this.syncRoot;
+		lock (obj)
+		{
+			this.source.aq();
+			this.source.a(string.Empty, Module.a("PzelPzel4zYzl", 18), 65535);
+			this.BuildPages();
+			this.source.a(ref this.PageNumber);
+		}
+	}
+
+	public void Refresh()
+	{
+		object obj = this.syncRoot;
+		lock (obj)
+		{
+			this.source.n();
+			this.UpdateElements();
+			this.BuildBlocks();
+			this.BuildHeader();
+			this.BuildFooter();
+			this.BuildLines();
+			this.BuildCells();
+		}
+		if (this.refreshed != null)
+		{
+			this.refreshed(this, EventArgs.Empty);
+		}
+	}
+
+	public void Reset()
+	{
+		object obj = this.syncRoot;
+		lock (obj)
+		{
+			if (this.source != null)
+			{
+				this.source.d();
+				this.source.b();
+			}
+		}
+	}
+
+	public Element FindElement(Orientation orientation, int index, ElementType type, int number)
+	{
+		Page page = this.FindPage(orientation, index);
+		if (page != null)
+		{
+			int count = 0;
+			Element[] array = page.d();
+			for (int j = 0; j < array.Length; j++)
+			{
+				Element element = array[j];
+				if (element.e() == type)
+				{
+					if (count == number)
+					{
+						return element;
+					}
+					count++;
+				}
+			}
+		}
+		return null;
+	}
+
+	private Page FindPage(Orientation orientation, int index)
+	{
+		int count = 0;
+		foreach (Page page in this.Pages)
+		{
+			if (page.c() == orientation)
+			{
+				if (count == index)
+				{
+					return page;
+				}
+				count++;
+			}
+		}
+		return null;
+	}
+
+	private void BuildBlocks()
+	{
+		int num = this.source.o();
+		this.Blocks = new Block[num];
+		for (int i = 0; i < num; i++)
+		{
+			Block block = new Block();
+			block.d(this.source.aa(i));
+			block.c(this.source.l(i));
+			block.a(this.source.i(i));
+			block.e(this.source.al(i));
+			float num2 = this.source.ag(i);
+			if (this.source.a(num2))
+			{
+				if (num2 < 0.1f)
+				{
+					float num3 = num2 * 1000f;
+					block.d(num3 + 0.5f);
+					block.f(Module.a("PzelPzel4zYzl", 15));
+				}
+				else
+				{
+					block.d(num2);
+					block.f(Module.a("PzelPzel4zYzl", 15));
+				}
+			}
+			int z = 0;
+			block.b(this.source.b(16777472, ref z, ref z));
+			block.a(this.source.t(i));
+			block.b(this.source.x(i));
+			block.g(this.source.ak(i));
+			block.d(this.source.ao(i));
+			block.c(this.source.ah(i));
+			block.a(this.source.s(i));
+			block.b(this.source.k(i));
+			block.a(this.GetFeatures(i));
+			int num4 = this.source.aj(i);
+			block.a(new Segment[num4]);
+			for (int j = 0; j < num4; j++)
+			{
+				block.b()[j] = new Segment();
+				block.b()[j].a((float)((int)(this.source.e(i, j) * 10.0 + 0.5) / 10.0));
+				block.b()[j].b(this.source.f(i, j));
+				Element element = this.FindElement(Orientation.b, i, ElementType.b, j);
+				if (element != null)
+				{
+					block.b()[j].a(element);
+				}
+			}
+			block.a((float)((int)(this.source.a() * 10.0 + 0.5)) / 10f);
+			block.c((float)((int)(this.source.f(i) * 10.0 + 0.5)) / 10f);
+			this.BuildLineItems(block, i);
+			block.e(this.source.u(i));
+			bool first;
+			bool second;
+			this.source.a(i, out first, out second);
+			block.a(first);
+			block.d(second);
+			this.source.b(i, out first, out second);
+			block.c(first);
+			block.b(second);
+			block.i(this.source.af(i));
+			block.f(this.source.ai(i));
+			this.Blocks[i] = block;
+		}
+	}
+
+	private void BuildLineItems(Block block, int index)
+	{
+		List<LineItem> list = new List<LineItem>();
+		int num = this.source.c(index);
+		block.h(num);
+		int num2 = 0;
+		int num3 = 0;
+		int num4 = 0;
+		int num5 = 0;
+		for (int i = 1; i <= num; i++)
+		{
+			this.source.a(index, i, 1, ref num2, ref num3);
+			if (num3 > 0)
+			{
+				this.source.b(index, i, 1, ref num4, ref num5);
+				LineItem item = new LineItem();
+				item.e(num2);
+				item.d(num3);
+				item.a(i);
+				item.b(num4);
+				item.c(num5);
+				item.a(LineKind.a);
+				list.Add(item);
+			}
+			this.source.a(index, i, 2, ref num2, ref num3);
+			if (num3 > 0)
+			{
+				this.source.b(index, i, 2, ref num4, ref num5);
+				LineItem item2 = new LineItem();
+				item2.e(num2);
+				item2.d(num3);
+				item2.a(i);
+				item2.b(num4);
+				item2.c(num5);
+				item2.a(LineKind.b);
+				list.Add(item2);
+			}
+			this.source.a(index, i, 4, ref num2, ref num3);
+			if (num3 > 0)
+			{
+				this.source.b(index, i, 4, ref num4, ref num5);
+				LineItem item3 = new LineItem();
+				item3.e(num2);
+				item3.d(num3);
+				item3.a(i);
+				item3.b(num4);
+				item3.c(num5);
+				item3.a(LineKind.c);
+				list.Add(item3);
+			}
+			this.source.a(index, i, 3, ref num2, ref num3);
+			if (num3 > 0)
+			{
+				this.source.b(index, i, 3, ref num4, ref num5);
+				LineItem item4 = new LineItem();
+				item4.e(num2);
+				item4.d(num3);
+				item4.a(i);
+				item4.b(num4);
+				item4.c(num5);
+				item4.a(LineKind.d);
+				list.Add(item4);
+			}
+		}
+		block.a(list.ToArray());
+	}
+
+	private string[] GetFeatures(int index)
+	{
+		List<string> list = new List<string>();
+		if (this.source.i(index, 2))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 1))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 4))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		else if (this.source.i(index, 3))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 5))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 6))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 7))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 8))
+		{
+			list.Add(Module.a("PzelPzel4zYzl333zl", 9));
+		}
+		if (this.source.i(index, 9))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 12))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 13))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 14))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 16))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 17))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		if (this.source.i(index, 18))
+		{
+			list.Add(Module.a("PzelPzel4zYzl", 9));
+		}
+		return list.ToArray();
+	}
+
+	private void BuildHeader()
+	{
+		this.Header.m(this.source.aj());
+		this.Header.j(this.source.ao());
+		this.Header.c(this.source.u());
+		this.Header.e(this.source.g());
+		this.Header.k(this.source.p());
+		this.Header.i(this.source.h());
+		this.Header.f(this.source.af());
+		this.Header.h(this.source.i());
+		this.Header.g(this.source.al());
+		this.Header.d(this.source.q());
+		this.Header.a(this.source.am());
+		this.Header.l(this.source.ag());
+		try
+		{
+			int num = 0;
+			int num2 = 0;
+			this.source.a(ref num, ref num2);
+			if (num == 4)
+			{
+				this.Header.b(Module.a("PzelPzel4zYzl", 4));
+			}
+			else if (num == 3)
+			{
+				this.Header.b(Module.a("PzelPzel4zYzl", 4));
+			}
+			else
+			{
+				this.Header.b(Module.a("PzelPzel4zYzl", 4) + num);
+			}
+			this.Header.a(num2);
+		}
+		catch
+		{
+			this.Header.b(Module.a("PzelPzel4zYzl", 4));
+		}
+	}
+
+	private void BuildFooter()
+	{
+		this.Footer.a(DocumentBuilder.GetStatusText(this.source.v()));
+		this.Footer.a(this.source.w());
+		this.Footer.g(this.source.l());
+		this.Footer.b((float)((int)(this.source.m() * 10.0 + 0.5)) / 10f);
+		this.Footer.a((float)((int)(this.source.ab() * 10.0 + 0.5)) / 10f);
+		this.Footer.f(this.source.j());
+		this.Footer.c(this.source.ak());
+		this.Footer.e(this.source.e());
+		this.Footer.b(this.source.ad());
+		this.Footer.d(this.source.r());
+	}
+
+	private static string GetStatusText(int status)
+	{
+		switch (status)
+		{
+		case 1:
+			return Module.a("PzelPzel4zbl", 6);
+		case 2:
+			return Module.a("PzelPzel40slzl", 6);
+		case 3:
+			return Module.a("PzelPzel40I]{tzl", 6);
+		case 4:
+			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzllPpeeppemR", 6);
+		case 5:
+			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+		case 6:
+			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+		case 7:
+			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+		case 8:
+			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+		case 9:
+			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+		}
+		return string.Empty;
+	}
+
+	private void BuildLines()
+	{
+		this.Lines = new Line[this.source.ae()];
+		for (int i = 0; i < this.Lines.Length; i++)
+		{
+			Line line = new Line();
+			line.b(DocumentBuilder.GetStatusText(this.source.am(i)));
+			line.a(this.source.ae(i));
+			line.ln(string.Format(Module.a("PzelPzel4zYzl", 2), this.source.ab(i), this.source.an(i)));
+			line.a(this.source.n(i));
+			line.d(this.source.@as(i));
+			line.e(this.source.h(i));
+			int num2 = 0;
+			int num3 = 0;
+			this.source.c(i, ref num2, ref num3);
+			line.b(num3);
+			line.ln(num2);
+			line.a(this.BuildBoxes(i));
+			Line.Box[] boxes = this.BuildRangeBoxes(i);
+			if (boxes.Length > 0)
+			{
+				line.a(boxes);
+			}
+			boxes = this.BuildGroupBoxes(i);
+			if (boxes.Length > 0)
+			{
+				line.a(boxes);
+			}
+			this.Lines[i] = line;
+		}
+	}
+
+	private Line.Box[] BuildBoxes(int index)
+	{
+		float r = this.source.r(index);
+		float e = this.source.e(index);
+		float p = this.source.p(index);
+		float ad = this.source.ad(index);
+		int y = this.source.y(index);
+		List<Line.Box> list = new List<Line.Box>();
+		for (int n = 0; n < y; n++)
+		{
+			float num = ReportSource.f4;
+			float num2 = ReportSource.f4;
+			float num3 = ReportSource.f4;
+			this.source.a(index, n, ref num, ref num2, ref num3);
+			if (this.source.a(num))
+			{
+				Line.Box box = new Line.Box();
+				box.d((int)num);
+				box.c((int)num2);
+				box.a((int)Math.Ceiling((double)(r * num / 1000f)));
+				box.b((int)Math.Ceiling((double)(e * num / 1000f)));
+				box.g((int)Math.Ceiling((double)(p * num / 1000f)));
+				box.e((int)Math.Ceiling((double)(ad * num / 1000f)));
+				box.a(num3);
+				list.Add(box);
+			}
+		}
+		return list.ToArray();
+	}
+
+	private Line.Box[] BuildRangeBoxes(int index)
+	{
+		int num = 0;
+		int num2 = this.source.e(index, ref num);
+		List<Line.Box> list = new List<Line.Box>();
+		for (int j = 0; j < num2; j++)
+		{
+			float num3 = ReportSource.f4;
+			float num4 = ReportSource.f4;
+			float num5 = ReportSource.f4;
+			float num6 = ReportSource.f4;
+			float num7 = ReportSource.f4;
+			float num8 = ReportSource.f4;
+			float num9 = ReportSource.f4;
+			this.source.a(index, j, ref num3, ref num4, ref num5, ref num6, ref num7, ref num8, ref num9);
+			if (this.source.a(num3))
+			{
+				Line.Box box = new Line.Box();
+				box.d((int)num3);
+				box.c((int)num4);
+				box.a((int)Math.Ceiling((double)(num5 * num3 / 1000f)));
+				box.b((int)Math.Ceiling((double)(num7 * num3 / 1000f)));
+				box.g((int)Math.Ceiling((double)(num6 * num3 / 1000f)));
+				box.e((int)Math.Ceiling((double)(num8 * num3 / 1000f)));
+				list.Add(box);
+			}
+		}
+		return list.ToArray();
+	}
+
+	private Line.Box[] BuildGroupBoxes(int index)
+	{
+		int num = 0;
+		int num2 = this.source.c(index, ref num);
+		List<Line.Box> list = new List<Line.Box>();
+		int num3 = ReportSource.f3;
+		int num4 = ReportSource.f3;
+		float num5 = ReportSource.f4;
+		float num6 = ReportSource.f4;
+		float num7 = ReportSource.f4;
+		float num8 = ReportSource.f4;
+		float num9 = ReportSource.f4;
+		for (int j = 0; j < num2; j++)
+		{
+			this.source.a(index, j, ref num5, ref num7, ref num6, ref num9, ref num4, ref num8);
+			for (int k = 0; k < this.source.j(index, j); k++)
+			{
+				float num10 = 0f;
+				float num11 = num7 = ReportSource.f4;
+				this.source.a(index, j, k, ref num10, ref num11);
+				if (this.source.a(num10))
+				{
+					Line.Box box = new Line.Box();
+					box.d((int)num10);
+					box.c(k);
+					box.a((int)Math.Ceiling((double)(num5 * num3 / 1000f)));
+					box.b((int)Math.Ceiling((double)(num7 * num3 / 1000f)));
+					box.b((int)Math.Ceiling((double)(num6 * num3 / 1000f)));
+					box.g((int)Math.Ceiling((double)(num6 * num3 / 1000f)));
+					box.a(num9);
+					list.Add(box);
+				}
+			}
+		}
+		return list.ToArray();
+	}
+
+	private void BuildCells()
+	{
+		int num = this.source.f();
+		this.Cells = new Cell[num];
+		for (int i = 0; i < num; i++)
+		{
+			Cell cell = new Cell();
+			cell.d(this.source.ac(i));
+			cell.b(this.source.o(i));
+			float num2 = this.source.a(i);
+			if (num2 < 0.1f)
+			{
+				float num3 = num2 * 1000f;
+				cell.a(Convert.ToString((int)(num3 + 0.5f)) + Module.a("PzelPzel4zYzl", 6));
+			}
+			else
+			{
+				cell.a(Convert.ToString(num2) + Module.a("PzelPzel4zYzl", 6));
+			}
+			int num4 = 0;
+			if (this.source.d(i, ref num4))
+			{
+				cell.a(num4);
+			}
+			cell.c(this.GetModeText(i));
+			int num5 = ReportSource.f3;
+			if (this.source.a(i, ref num5))
+			{
+				if (this.source.b(num5))
+				{
+					cell.b(num5);
+				}
+			}
+			cell.a(this.BuildFragments(i));
+			cell.d(this.source.g(i));
+			cell.c(this.source.d(i, 0));
+			cell.b(this.source.d(i, 7));
+			cell.a(this.source.d(i, 4));
+			cell.f(this.source.z(i));
+			cell.e(this.source.aq(i));
+			cell.e(this.source.k());
+			cell.f(this.source.ap());
+			int num6 = -1;
+			int num7 = -1;
+			if (this.source.a(i, ref num6, ref num7))
+			{
+				cell.c(num6);
+				cell.g(num7);
+			}
+			this.Cells[i] = cell;
+		}
+	}
+
+	private Cell.Fragment[] BuildFragments(int index)
+	{
+		int num = this.source.m(index);
+		Cell.Fragment[] array = new Cell.Fragment[num];
+		for (int j = 0; j < num; j++)
+		{
+			Cell.Fragment fragment = new Cell.Fragment();
+			fragment.a(this.source.h(index, j));
+			fragment.f(this.source.b(index, j, 0));
+			fragment.d(this.source.b(index, j, 7));
+			fragment.a(this.source.b(index, j, 4));
+			fragment.c(this.source.c(index, j, 0));
+			fragment.b(this.source.c(index, j, 7));
+			fragment.e(this.source.c(index, j, 4));
+			array[j] = fragment;
+		}
+		return array;
+	}
+
+	private string GetModeText(int index)
+	{
+		int num = ReportSource.f3;
+		if (!this.source.b(index, ref num))
+		{
+			return string.Empty;
+		}
+		int num2 = num;
+		if (num2 > 48)
+		{
+			if (num2 == 64)
+			{
+				return Module.a("PzelPzel4zYzl", 1);
+			}
+			if (num2 == 80)
+			{
+				return Module.a("PzelPzel4zYzl", 1);
+			}
+		}
+		else
+		{
+			switch (num2)
+			{
+			case 1:
+				return Module.a("PzelPzel4zYzl", 1);
+			case 2:
+				return Module.a("PzelPzel4zYzl", 1);
+			case 3:
+				return Module.a("PzelPzel4zYzl", 1);
+			}
+			if (num2 == 48)
+			{
+				return Module.a("PzelPzel4zYzl", 1);
+			}
+		}
+		return string.Format(Module.a("PzelPzel4zYzl0%pzl", 1), num);
+	}
+
+	private void UpdateElements()
+	{
+		foreach (Page page in this.Pages)
+		{
+			Element[] array = page.d();
+			for (int i = 0; i < array.Length; i++)
+			{
+				Element element = array[i];
+				string text = string.Empty;
+				int num = 0;
+				float num2 = 0f;
+				float num3 = 0f;
+				float num4 = 0f;
+				if (this.source.a(page.a(), element.a(), (int)element.e(), ref text, ref num, ref num2, ref num3, ref num4))
+				{
+					element.a(num);
+					element.c(num2);
+					element.b(num3);
+					element.a(num4);
+				}
+			}
+		}
+	}
+
+	private Element[] BuildElements(int pageIndex)
+	{
+		List<Element> list = new List<Element>();
+		Array values = Enum.GetValues(typeof(ElementType));
+		foreach (object obj in values)
+		{
+			ElementType type = (ElementType)obj;
+			int num = this.source.k(pageIndex, (int)type);
+			for (int i = 0; i < num; i++)
+			{
+				string text = string.Empty;
+				int num2 = 0;
+				float num3 = 0f;
+				float num4 = 0f;
+				float num5 = 0f;
+				if (this.source.a(pageIndex, i, (int)type, ref text, ref num2, ref num3, ref num4, ref num5))
+				{
+					Element element = new Element();
+					element.a(text);
+					element.b(i);
+					element.c(pageIndex);
+					element.a(num2);
+					element.c(num3);
+					element.b(num4);
+					element.a(num5);
+					element.a(type);
+					list.Add(element);
+				}
+			}
+		}
+		return list.ToArray();
+	}
+
+	private void BuildPages()
+	{
+		List<Page> list = new List<Page>();
+		int num = this.source.c();
+		for (int i = 0; i < num; i++)
+		{
+			string text = this.source.d(i);
+			int num2 = this.source.ap(i);
+			int num3 = this.source.ar(i);
+			Element[] array = this.BuildElements(i);
+			if (array.Length > 0)
+			{
+				Page page = new Page();
+				page.a(text);
+				page.a((Orientation)num2);
+				page.b(i);
+				page.a(num3);
+				page.a(array);
+				list.Add(page);
+			}
+		}
+		this.Pages = list.ToArray();
+	}
+
+	public Block[] Blocks;
+
+	public Heading Header;
+
+	public Footer Footer;
+
+	public Line[] Lines;
+
+	public Cell[] Cells;
+
+	public Page[] Pages;
+
+	public int PageNumber;
+
+	private EventHandler refreshed;
+
+	private readonly ReportSource source;
+
+	public readonly object syncRoot;
+}

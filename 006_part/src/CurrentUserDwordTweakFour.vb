@@ -1,0 +1,25 @@
+Imports Microsoft.Win32
+Public Class CurrentUserDwordTweakFour
+    Implements Interfaces.IBooleanTweaker
+
+    Private ReadOnly Property Name As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return Localizator.SG.Tr("NotShowRecentlyOpDocsInStartMenu", 2362, New Object() {})
+        End Get
+    End Property
+
+    Private ReadOnly Property Description As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+    Private Property Value As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.GetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "Nofavorites", 0, True)
+        End Get
+        Set(value As Boolean)
+            If value Then RegistryHelper.SetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "Nofavorites", 1, RegistryValueKind.DWord) Else _
+            RegistryHelper.SetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "Nofavorites", 0, RegistryValueKind.DWord)
+        End Set
+    End Property
+End Class

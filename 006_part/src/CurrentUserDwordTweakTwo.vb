@@ -1,0 +1,24 @@
+Imports Microsoft.Win32
+Public Class CurrentUserDwordTweakTwo
+    Implements Interfaces.IBooleanTweaker
+    Private ReadOnly Property Name As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return Localizator.SG.Tr("RestoreOnLogon", 2354, New Object() {})
+        End Get
+    End Property
+
+    Private ReadOnly Property Description As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+    Private Property Value As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.GetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\RestoreOnLogon", "RestoreOnLogon", 0, True)
+        End Get
+        Set(value As Boolean)
+            If value Then RegistryHelper.SetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 1, RegistryValueKind.DWord) Else _
+            RegistryHelper.SetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 0, RegistryValueKind.DWord)
+        End Set
+    End Property
+End Class

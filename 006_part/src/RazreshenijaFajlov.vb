@@ -1,0 +1,65 @@
+Public Class ClassesRootTweaker
+    Implements Interfaces.IBooleanTweaker
+
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return Localizator.SG.Tr(Module1.a("", 10), 2301) 'Запретить показывать информацию в Проводнике
+        End Get
+    End Property
+
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            If RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 19), Module1.a("", 19), 0, True) Then
+                Return Not RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 19), Module1.a("", 19), 0, True)
+            Else
+                Return True
+            End If
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper.b(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13))
+                RegistryHelper.b(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13))
+            Else
+                RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13), "", Microsoft.Win32.RegistryValueKind.String)
+                RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13), "", Microsoft.Win32.RegistryValueKind.String)
+            End If
+        End Set
+    End Property
+
+End Class
+
+Public Class LocalMachineDwordTweaker
+    Implements Interfaces.IBooleanTweaker
+
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return Localizator.SG.Tr(Localizator.SG.Tr(Module1.a("", 6), 2296), 2296) '"Запретить установку пакетов тем"
+        End Get
+    End Property
+
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return Localizator.SG.Tr(Localizator.SG.Tr(Module1.a("", 14), 2296), 2296) ' Запретить установку пакетов тем
+        End Get
+    End Property
+
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 2), Module1.a("", 2), 0, True)
+        End Get
+        Set(ByVal value As Boolean)
+            If value Then
+                RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 0), Module1.a("", 0), 1, Microsoft.Win32.RegistryValueKind.DWord)
+            Else
+                RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 0), Module1.a("", 0), 0, Microsoft.Win32.RegistryValueKind.DWord)
+            End If
+        End Set
+    End Property
+
+End Class

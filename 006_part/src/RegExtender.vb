@@ -1,0 +1,192 @@
+Imports Localizator
+
+Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier, make it inherited and extend from this Class.
+    Public Shared CurrentKey As Microsoft.Win32.RegistryKey
+    Public Shared LastValueName As String
+
+    Public Shared RootKey As Microsoft.Win32.RegistryKey = Nothing
+
+
+    Public Class RegistryFlagHelper 'common Class for REGISTRY flags, computes yes no value.
+        Public Shared Function ReadFlag(ByVal subkey As String, ByVal valueename As String) As Boolean
+            Try
+                CurrentKey = RootKey.OpenSubKey(subkey)
+                Dim objval As Object
+                objval = CurrentKey.GetValue(valueename)
+                If objval Is Nothing Then Return False
+                If objval = 1 Then
+                    Return True
+                Else : Return False
+                End If
+            Catch
+                Return False
+            End Try
+
+        End Function
+        Public Shared Function ContainsValueName(ByVal useit As Boolean, ByVal subkeyname As String, ByVal valude As String) As Boolean
+
+            Dim ValueNames() As String
+            Dim i As Integer
+            Dim res As Boolean = False
+
+            If Not useit Then
+                Return res
+            End If
+
+            Try
+                CurrentKey = RootKey.OpenSubKey(subkeyname)
+
+                ValueNames = CurrentKey.GetValueNames
+                For i = 0 To ValueNames.Length - 1 Step 1
+
+                    LastValueName = ValueNames(i)
+                    If LastValueName.ToLower = valude.ToLower Then
+
+
+                        If CurrentKey.GetValue(valude) = 0 Then
+                            Return True
+                        End If
+                    End If
+                Next
+            Catch
+                Return False
+            End Try
+            Return False
+        End Function
+        Public Shared Sub WriteFlag(ByVal subkeyname As String, ByVal valude As String, ByVal write As Boolean)
+            Try
+                CurrentKey = RootKey.CreateSubKey(subkeyname)
+                If write Then
+                    CurrentKey.SetValue(valude, 1, Microsoft.Win32.RegistryValueKind.DWord)
+                Else : CurrentKey.DeleteValue(valude, False)
+                End If
+            Catch
+            End Try
+
+        End Sub
+        Public Shared Sub ToggleFlag(ByVal useit As Boolean, ByVal subkeyname As String, ByVal valude As String, ByVal write As Boolean)
+            If useit Then
+            Else : Exit Sub
+            End If
+            Try
+                CurrentKey = RootKey.CreateSubKey(subkeyname)
+                If write Then
+                    CurrentKey.SetValue(valude, 0, Microsoft.Win32.RegistryValueKind.DWord)
+                Else
+                    CurrentKey.DeleteValue(valude, False)
+                End If
+            Catch
+
+            End Try
+
+        End Sub
+
+    End Class
+    Public Class RegistryStringMatcher
+        Public Shared Function MatchesStringValue(ByVal subkey As String, ByVal valueename As String, ByVal str As String) As Boolean
+            Try
+                CurrentKey = RootKey.OpenSubKey(subkey)
+                Dim objval As Object
+                objval = CurrentKey.GetValue(valueename)
+                If objval Is Nothing Then Return False
+                If CStr(objval).ToLower = str.ToLower Then
+                    Return True
+                Else : Return False
+                End If
+            Catch
+                Return False
+            End Try
+
+        End Function
+
+        Public Shared Sub WriteStringValue(ByVal subkey As String, ByVal valueename As String, ByVal str As String, ByVal write As Boolean)
+            Try
+                CurrentKey = RootKey.CreateSubKey(subkey)
+                If write Then
+                    CurrentKey.SetValue(valueename, str, Microsoft.Win32.RegistryValueKind.String)
+                Else
+                    CurrentKey.DeleteValue(valueename, False)
+                End If
+            Catch
+
+            End Try
+
+        End Sub
+    End Class
+    Public Class RegistryIntHelper
+        Public Shared Function ReadDword(ByVal subkey As String, ByVal valueename As String) As Integer
+            Dim res As Integer = Nothing
+
+            Try
+                CurrentKey = RootKey.OpenSubKey(subkey)
+
+                res = CInt(CurrentKey.GetValue(valueename, -1))
+
+            Catch
+
+            End Try
+            Return res
+
+        End Function
+
+        Public Shared Sub WriteDword(ByVal subkey As String, ByVal valueename As String, ByVal int As Integer)
+            Try
+                CurrentKey = RootKey.CreateSubKey(subkey)
+                CurrentKey.SetValue(valueename, int, Microsoft.Win32.RegistryValueKind.DWord)
+            Catch
+
+            End Try
+        End Sub
+
+
+    End Class
+    Public Class RegistryStringValue
+        Public Shared Function ReadString(ByVal subkey As String, ByVal valueename As String) As String
+
+            Try
+                CurrentKey = RootKey.OpenSubKey(subkey)
+                Dim str As String
+                str = CStr(CurrentKey.GetValue(valueename, ""))
+                Return str
+            Catch
+
+            End Try
+            Return ""
+        End Function
+
+        Public Shared Sub WriteString(ByVal subkey As String, ByVal valueename As String, ByVal str As String)
+            Try
+                Dim rmk As Microsoft.Win32.RegistryKey = RootKey.CreateSubKey(subkey)
+                rmk.SetValue(valueename, str, Microsoft.Win32.RegistryValueKind.String)
+            Catch
+
+            End Try
+        End Sub
+    End Class
+End Class
+Public Class CurrentUserBoolTweaker
+    Inherits RegistryAccess
+    Implements Interfaces.IBooleanTweaker
+
+    Private ReadOnly Property Name_() As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return SG.Tr("Show Hidden Files/Folders", 2416)
+        End Get
+    End Property
+    Private ReadOnly Property Description_() As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return SG.Tr("Change the state of Hidden Files/Folders", 2417)
+        End Get
+    End Property
+
+    Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            RootKey = Microsoft.Win32.Registry.CurrentUser
+            Return RegistryFlagHelper.ReadFlag("", "")
+        End Get
+        Set(ByVal value As Boolean)
+            RootKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryFlagHelper.WriteFlag("", "", value)
+        End Set
+    End Property
+End Class

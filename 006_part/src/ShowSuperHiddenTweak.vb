@@ -1,0 +1,28 @@
+Public Class ShowSuperHiddenTweak
+    Inherits RegistryAccess
+    Implements Interfaces.IBooleanTweaker
+
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return (_Name)
+        End Get
+    End Property
+
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            RootKey = Microsoft.Win32.Registry.CurrentUser
+            Return (RegistryFlagHelper.ReadFlag(kIndexingHomeKey, kValue))
+        End Get
+        Set(ByVal value As Boolean)
+            RootKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryFlagHelper.WriteFlag(kIndexingHomeKey, kValue, value)
+        End Set
+    End Property
+
+End Class

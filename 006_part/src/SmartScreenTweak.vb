@@ -1,0 +1,30 @@
+Public Class SmartScreenTweak
+    Inherits RegistryAccess
+    Implements Interfaces.IBooleanTweaker
+
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
+        Get
+            Return (Localizator.SG.Tr(_Name, 2576))
+        End Get
+    End Property
+
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
+        Get
+            RootKey = Microsoft.Win32.Registry.CurrentUser
+            Dim helper As Boolean = RegistryFlagHelper.ContainsValueName(True, kSmartDriverSigningHomeKey, kSmartDriverSigning)
+
+            Return (helper)
+        End Get
+        Set(ByVal value As Boolean)
+            RootKey = Microsoft.Win32.Registry.CurrentUser
+            RegistryFlagHelper.ToggleFlag(True, kSmartDriverSigningHomeKey, kSmartDriverSigning, value)
+        End Set
+    End Property
+
+End Class
