@@ -62,7 +62,7 @@ public class FlatCheckBox : CheckBox
         const System.Int32 t = 4;
 
         using (var bitmapStream = Assembly.GetAssembly(typeof (FlatCheckBox)).GetManifestResourceStream(Module.a(string.Empty, t) + resourceName))
-            return new Bitmap(bitmapStream);
+            return bitmapStream == null ? new Bitmap(14, 14) : new Bitmap(bitmapStream);
     }
 
     public FlatCheckBox()

@@ -28,25 +28,25 @@ public sealed partial class MessageDialog : BaseForm
         this.label_message = new System.Windows.Forms.Label();
         this.linkLabel_yes = new System.Windows.Forms.LinkLabel();
         this.linkLabel_no = new System.Windows.Forms.LinkLabel();
-        this.panel1.SuspendLayout();
-        ((System.ComponentModel.ISupportInitialize)(this.closebutton)).BeginInit();
-        ((System.ComponentModel.ISupportInitialize)(this.maximizebutton)).BeginInit();
-        ((System.ComponentModel.ISupportInitialize)(this.minimizebutton)).BeginInit();
-        ((System.ComponentModel.ISupportInitialize)(this.helpbutton)).BeginInit();
+        this.panel.SuspendLayout();
+        ((System.ComponentModel.ISupportInitialize)(this.closeBox)).BeginInit();
+        ((System.ComponentModel.ISupportInitialize)(this.maximizeBox)).BeginInit();
+        ((System.ComponentModel.ISupportInitialize)(this.minimizeBox)).BeginInit();
+        ((System.ComponentModel.ISupportInitialize)(this.helpBox)).BeginInit();
         this.SuspendLayout();
         // 
-        // cheatSexyTitleBar1
+        // titleLabel
         // 
-        this.cheatSexyTitleBar1.Size = new System.Drawing.Size(691, 18);
-        this.cheatSexyTitleBar1.Text = "Message";
+        this.titleLabel.Size = new System.Drawing.Size(691, 18);
+        this.titleLabel.Text = "Message";
         // 
-        // panel1
+        // panel
         // 
-        this.panel1.Controls.Add(this.linkLabel_no);
-        this.panel1.Controls.Add(this.linkLabel_yes);
-        this.panel1.Controls.Add(this.label_message);
-        this.panel1.Controls.Add(this.linkLabel_ok);
-        this.panel1.Size = new System.Drawing.Size(518, 98);
+        this.panel.Controls.Add(this.linkLabel_no);
+        this.panel.Controls.Add(this.linkLabel_yes);
+        this.panel.Controls.Add(this.label_message);
+        this.panel.Controls.Add(this.linkLabel_ok);
+        this.panel.Size = new System.Drawing.Size(518, 98);
         // 
         // linkLabel_ok
         // 
@@ -112,12 +112,12 @@ public sealed partial class MessageDialog : BaseForm
         this.Text = "CustomMessageBox";
         this.Shown += new System.EventHandler(this.MessageDialog_Shown);
         this.TextChanged += new System.EventHandler(this.MessageDialog_TextChanged);
-        this.panel1.ResumeLayout(false);
-        this.panel1.PerformLayout();
-        ((System.ComponentModel.ISupportInitialize)(this.closebutton)).EndInit();
-        ((System.ComponentModel.ISupportInitialize)(this.maximizebutton)).EndInit();
-        ((System.ComponentModel.ISupportInitialize)(this.minimizebutton)).EndInit();
-        ((System.ComponentModel.ISupportInitialize)(this.helpbutton)).EndInit();
+        this.panel.ResumeLayout(false);
+        this.panel.PerformLayout();
+        ((System.ComponentModel.ISupportInitialize)(this.closeBox)).EndInit();
+        ((System.ComponentModel.ISupportInitialize)(this.maximizeBox)).EndInit();
+        ((System.ComponentModel.ISupportInitialize)(this.minimizeBox)).EndInit();
+        ((System.ComponentModel.ISupportInitialize)(this.helpBox)).EndInit();
         this.ResumeLayout(false);
 
     }

@@ -13,7 +13,7 @@ public sealed partial class MessageDialog : BaseForm
 
         linkLabel_yes.LinkColor = linkLabel_no.LinkColor = linkLabel_ok.LinkColor = ProductSettings.BorderColor;
 
-        maximizebutton.Visible = false;
+        maximizeBox.Visible = false;
     }
 
     #region ok window
@@ -67,6 +67,8 @@ public sealed partial class MessageDialog : BaseForm
     {
         lock (typeof (MessageDialog))
         {
+            if (ProductSettings.GetTempFolder().Length == 0)
+                return;
             if (!Directory.Exists(ProductSettings.BasePath))
                 Directory.CreateDirectory(ProductSettings.BasePath);
 

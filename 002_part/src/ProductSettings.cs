@@ -132,14 +132,14 @@ public class ProductSettings {
               ReportFileName   = Module.a(string.Empty, t);
               HelpFileName     = Module.a(string.Empty, t);
               UpdateUrl        = Module.a(string.Empty, t);
-        VersionNumber    =   int.Parse(Module.a(string.Empty, t)) * 100 + int.Parse(Module.a(string.Empty, t)) * MinorMultiplier + int.Parse(Module.a(string.Empty, t));
+        VersionNumber    =   int.Parse(VersionMajor) * 100 + int.Parse(VersionMinor) * MinorMultiplier + int.Parse(VersionBuild);
 
               ServerAddress    = Module.a(string.Empty, t);
 
               ProxyAddress     = Module.a(string.Empty, t);
 
-              RetryCount       = Convert.ToInt32(Module.a(string.Empty, t));
-              TimeoutSeconds   = Convert.ToInt32(Module.a(string.Empty, t));
+              int.TryParse(Module.a(string.Empty, t), out RetryCount);
+              int.TryParse(Module.a(string.Empty, t), out TimeoutSeconds);
 
 
         /* Many Controls Colors */
@@ -179,6 +179,6 @@ public class ProductSettings {
 
               UiHost           = new Control();
 
-              ProductGuid      = new Guid(Module.a(string.Empty, t));
+              Guid.TryParse(Module.a(string.Empty, t), out ProductGuid);
     }
 }

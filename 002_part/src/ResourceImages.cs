@@ -330,8 +330,8 @@ public static class ResourceImages
         {
             var filePath = Module.a(string.Empty, t) + resourceName;
 
-            var icon = new Icon(Assembly.GetAssembly(typeof (ResourceImages)).GetManifestResourceStream(filePath));
-            var iconBitmap = icon.ToBitmap();
+            var stream = Assembly.GetAssembly(typeof (ResourceImages)).GetManifestResourceStream(filePath);
+            var iconBitmap = stream == null ? new Bitmap(size.Width, size.Height) : new Icon(stream).ToBitmap();
             var resized = new Bitmap(size.Width, size.Height);
             var graphics = Graphics.FromImage(resized);
             graphics.SmoothingMode = SmoothingMode.AntiAlias;
@@ -354,7 +354,8 @@ public static class ResourceImages
         try
         {
             resourceName = Module.a(string.Empty, t) + resourceName;
-            return new Icon(Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(resourceName));
+            var stream = Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(resourceName);
+            return stream == null ? Icon.FromHandle(new Bitmap(16, 16).GetHicon()) : new Icon(stream);
         }
         catch (Exception ex)
         {
@@ -369,7 +370,8 @@ public static class ResourceImages
         try
         {
             resourceName = Module.a(string.Empty, t) + resourceName;
-            return new Bitmap(Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(resourceName));
+            var stream = Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(resourceName);
+            return stream == null ? new Bitmap(16, 16) : new Bitmap(stream);
         }
         catch (Exception ex)
         {

@@ -1,0 +1,15 @@
+/// <summary>
+/// Accessor of the program's hidden strings: gives back the text it is handed, unchanged.
+/// </summary>
+public static class Module
+{
+    public static string a(string text, int key)
+    {
+        return text;
+    }
+
+    public static string Decrypt(string text, int key)
+    {
+        return a(text, key);
+    }
+}
