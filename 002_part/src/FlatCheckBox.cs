@@ -61,7 +61,7 @@ public class FlatCheckBox : CheckBox
         /* Four */
         const System.Int32 t = 4;
 
-        using (var bitmapStream = Assembly.GetAssembly(typeof (FlatCheckBox)).GetManifestResourceStream(Module.a(string.Empty, t) + resourceName))
+        using (var bitmapStream = ResourceImages.OpenResource(Module.a(string.Empty, t) + resourceName))
             return bitmapStream == null ? new Bitmap(14, 14) : new Bitmap(bitmapStream);
     }
 

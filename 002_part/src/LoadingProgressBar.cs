@@ -113,7 +113,7 @@ public class LoadingProgressBar : UserControl
 
     public int Progress
     {
-        get{ return m_nValue * Width / 100; }
+        get{ return m_nValue * 100 / Width; }
         set { m_nValue = value * Width / 100; }
     }
 

@@ -330,7 +330,7 @@ public static class ResourceImages
         {
             var filePath = Module.a(string.Empty, t) + resourceName;
 
-            var stream = Assembly.GetAssembly(typeof (ResourceImages)).GetManifestResourceStream(filePath);
+            var stream = OpenResource(filePath);
             var iconBitmap = stream == null ? new Bitmap(size.Width, size.Height) : new Icon(stream).ToBitmap();
             var resized = new Bitmap(size.Width, size.Height);
             var graphics = Graphics.FromImage(resized);
@@ -354,7 +354,7 @@ public static class ResourceImages
         try
         {
             resourceName = Module.a(string.Empty, t) + resourceName;
-            var stream = Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(resourceName);
+            var stream = OpenResource(resourceName);
             return stream == null ? Icon.FromHandle(new Bitmap(16, 16).GetHicon()) : new Icon(stream);
         }
         catch (Exception ex)
@@ -370,12 +370,20 @@ public static class ResourceImages
         try
         {
             resourceName = Module.a(string.Empty, t) + resourceName;
-            var stream = Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(resourceName);
+            var stream = OpenResource(resourceName);
             return stream == null ? new Bitmap(16, 16) : new Bitmap(stream);
         }
         catch (Exception ex)
         {
             throw new Exception(Module.a(string.Empty, t) + resourceName + Module.a(string.Empty, t), ex);
         }
+    }
+
+    /// <summary>
+    /// The embedded resource of that name; null where the name is empty or finds nothing.
+    /// </summary>
+    internal static System.IO.Stream OpenResource(string name)
+    {
+        return name.Length == 0 ? null : Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(name);
     }
 }

@@ -8,9 +8,9 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
     Private _workerThread As Thread
     Protected _statusMessage As String
 
-    Public Event Closed As EventHandler
-    Public Event Progress As EventHandler(Of T0)
-    Public Event StatusChanged As EventHandler
+    Public Event Closed As EventHandler Implements IEventSource(Of T0).Closed
+    Public Event Progress As EventHandler(Of T0) Implements IEventSource(Of T0).ItemsChanged
+    Public Event StatusChanged As EventHandler Implements IEventSource(Of T0).Changed
 
     Protected MustOverride Sub Title()
 
@@ -21,37 +21,39 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
             End SyncLock
             RaiseEvent StatusChanged(Me, EventArgs.Empty)
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
-    Private Sub AddClosedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Changed
+    Private Sub AddClosedHandler(ByVal handler As EventHandler)
         AddHandler Closed, handler
     End Sub
 
-    Private Sub RemoveClosedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Changed2
+    Private Sub RemoveClosedHandler(ByVal handler As EventHandler)
         RemoveHandler Closed, handler
     End Sub
 
-    Private Sub AddProgressHandler(ByVal handler As EventHandler(Of T0)) Implements IEventSource(Of T0).Changed
+    Private Sub AddProgressHandler(ByVal handler As EventHandler(Of T0))
         AddHandler Progress, handler
     End Sub
 
-    Private Sub RemoveProgressHandler(ByVal handler As EventHandler(Of T0)) Implements IEventSource(Of T0).Changed2
+    Private Sub RemoveProgressHandler(ByVal handler As EventHandler(Of T0))
         RemoveHandler Progress, handler
     End Sub
 
-    Private Sub AddStatusChangedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Closed
+    Private Sub AddStatusChangedHandler(ByVal handler As EventHandler)
         AddHandler StatusChanged, handler
     End Sub
 
-    Private Sub RemoveStatusChangedHandler(ByVal handler As EventHandler) Implements IEventSource(Of T0).Closed2
+    Private Sub RemoveStatusChangedHandler(ByVal handler As EventHandler)
         RemoveHandler StatusChanged, handler
     End Sub
 
-    Public Function GetStatus() As String Implements IEventSource(Of T0).Title
-        Return _statusMessage
-    End Function
+    Public ReadOnly Property GetStatus() As String Implements IEventSource(Of T0).Title
+        Get
+            Return _statusMessage
+        End Get
+    End Property
 
     Public Sub Changed(ByVal runAsync As Boolean) Implements IEventSource(Of T0).SetEnabled
 
@@ -78,13 +80,17 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         _running = False
     End Sub
 
-    Public Function IsRunning() As Boolean Implements IEventSource(Of T0).IsEnabled
-        Return _running
-    End Function
+    Public ReadOnly Property IsRunning() As Boolean Implements IEventSource(Of T0).IsEnabled
+        Get
+            Return _running
+        End Get
+    End Property
 
-    Public Sub SetEnabled(ByVal value As Boolean) Implements IEventSource(Of T0).Changed
-        _running = value
-    End Sub
+    Public WriteOnly Property SetEnabled() As Boolean Implements IEventSource(Of T0).IsChanged
+        Set(ByVal value As Boolean)
+            _running = value
+        End Set
+    End Property
 
     Public Sub Cancel() Implements IWorkerThread.a
         [Stop]()

@@ -7,6 +7,9 @@ Public MustInherit Class PacedRequester
     Dim requestCount As Integer
     Dim delayValue As Integer
 
+    Protected ag As RegistryKey, ae As String, af As String
+    Protected be As Boolean = True, ay As Boolean = True
+
     Public ReadOnly Property Delay As Integer
         Get
             If delayValue = 0 Then
@@ -51,7 +54,7 @@ Public MustInherit Class PacedRequester
             Catch ex As CancelledException
                 Throw
             Catch ex As Exception
-                ErrorLogger.c(ex)
+                MessageDialog.LogException(ex)
             End Try
         End SyncLock
         Return False
@@ -96,7 +99,7 @@ Public MustInherit Class PacedRequester
             Catch ex As CancelledException
                 Throw
             Catch ex As Exception
-                ErrorLogger.c(ex)
+                MessageDialog.LogException(ex)
             End Try
         End SyncLock
         Return False

@@ -42,9 +42,11 @@ Public Class PageEntry
 
     Dim caption As String
 
-    Public Function Name() As String Implements IListItem.Name
-        Return caption
-    End Function
+    Public ReadOnly Property Name() As String Implements IListItem.Name
+        Get
+            Return caption
+        End Get
+    End Property
 
     Public Sub SetCaption(ByVal value As String)
         caption = value
@@ -72,7 +74,7 @@ Public Class PageEntry
         extra = value
     End Sub
 
-    Public ReadOnly Property FullKey As String
+    Public ReadOnly Property FullKey As String Implements IListItem.Text
         Get
             Return BuildKey()
         End Get
@@ -86,10 +88,10 @@ Public Class PageEntry
 
     Property Value As Boolean Implements IBooleanTweaker.Value
         Get
-            Return GetEnabled()
+            Return GetEnabled
         End Get
         Set(ByVal newValue As Boolean)
-            IsChecked(newValue)
+            GetEnabled = newValue
         End Set
     End Property
 
@@ -99,16 +101,17 @@ Public Class PageEntry
         Threading.Thread.Sleep(50)
     End Sub
 
-    Public Function GetEnabled() As Boolean Implements IListItem.IsExpanded
-        Return enabled
-    End Function
+    Public Property GetEnabled() As Boolean Implements IListItem.IsExpanded
+        Get
+            Return enabled
+        End Get
+        Set(ByVal value As Boolean)
+            enabled = value
+        End Set
+    End Property
 
-    Public Sub IsChecked(ByVal value As Boolean) Implements IListItem.IsExpanded
-        enabled = value
-    End Sub
 
-
-    Public Function BuildKey() As String Implements IListItem.Text
+    Public Function BuildKey() As String
         Return label & "" & target
     End Function
 
@@ -116,33 +119,43 @@ Public Class PageEntry
         Return source & "" & target & "" & category & "" & caption
     End Function
 
-    Public Function Summarize() As String Implements IListItem.ToolTip
-        Return IsSelected()
-    End Function
+    Public ReadOnly Property Summarize() As String Implements IListItem.ToolTip, IBooleanTweaker.Description
+        Get
+            Return IsSelected()
+        End Get
+    End Property
 
-    Public Function GetMenu() As ContextMenu Implements IListItem.ContextMenu
-        Dim goItem As New MenuItem(Localizator.SG.Tr("&Go", 1143), New EventHandler(AddressOf OnGoClick))
-        Dim menu As New ContextMenu(New MenuItem() {goItem})
-        Return menu
-    End Function
+    Public ReadOnly Property GetMenu() As ContextMenu Implements IListItem.ContextMenu
+        Get
+            Dim goItem As New MenuItem(Localizator.SG.Tr("&Go", 1143), New EventHandler(AddressOf OnGoClick))
+            Dim menu As New ContextMenu(New MenuItem() {goItem})
+            Return menu
+        End Get
+    End Property
 
     Public Function BuildKey(ByVal items() As IListItem) As String Implements IListItem.BuildKey
         Return String.Format(Localizator.SG.Tr("Selected:", 1106) & "", items.Length)
     End Function
 
-    Public Function IsLocked() As Boolean Implements IListItem.IsSelected
-        Return False
-    End Function
+    Public ReadOnly Property IsLocked() As Boolean Implements IListItem.IsSelected
+        Get
+            Return False
+        End Get
+    End Property
 
     Dim visible As Boolean = True
 
-    Public Function GetVisible() As Boolean Implements IListItem.IsFocused
-        Return visible
-    End Function
+    Public ReadOnly Property GetVisible() As Boolean Implements IListItem.IsFocused
+        Get
+            Return visible
+        End Get
+    End Property
 
-    Public Sub IsExpanded(ByVal value As Boolean) Implements IListItem.IsChecked
-        visible = value
-    End Sub
+    Public WriteOnly Property SetVisible() As Boolean Implements IListItem.IsChecked
+        Set(ByVal value As Boolean)
+            visible = value
+        End Set
+    End Property
 
     Public Function ToArray() As String() Implements IListItem.GetSubItemTexts
         Return New String() {IsSelected(), label, Collapse()}
@@ -170,7 +183,7 @@ Public Class PageEntry
         Try
             Shell2.a(source & "" & target, category)
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 

@@ -48,7 +48,7 @@ Public Class RegistryCleaner
             Return True
 
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
             Return False
         End Try
     End Function

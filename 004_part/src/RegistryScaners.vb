@@ -47,7 +47,7 @@ Public Class RegistryPathScanner
                         Throw
 
                     Catch ex As Exception
-                        ErrorLogger.c(ex)
+                        MessageDialog.LogException(ex)
                     End Try
 
                 Next i
@@ -58,7 +58,7 @@ Public Class RegistryPathScanner
             Throw
 
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
 
     End Sub
@@ -82,7 +82,7 @@ Public Class RegistryKeyScanner
             Throw
 
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
 
     End Sub
@@ -117,7 +117,7 @@ Public Class RegistryKeyScanner
                     Throw
 
                 Catch ex As Exception
-                    ErrorLogger.c(ex)
+                    MessageDialog.LogException(ex)
                 End Try
 
                 i += 1
@@ -127,7 +127,7 @@ Public Class RegistryKeyScanner
             Throw
 
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
 
     End Sub
@@ -183,7 +183,7 @@ Public Class RegistryKeyScanner
             Throw
 
         Catch ex1 As Exception
-            ErrorLogger.c(ex1)
+            MessageDialog.LogException(ex1)
         End Try
 
 
@@ -225,7 +225,7 @@ Public Class RegistryKeyScanner
             Throw
 
         Catch ex2 As Exception
-            ErrorLogger.c(ex2)
+            MessageDialog.LogException(ex2)
         End Try
 
     End Sub
@@ -287,7 +287,7 @@ Public Class RegistryValueFixer
                         Throw
 
                     Catch ex As Exception
-                        ErrorLogger.c(ex)
+                        MessageDialog.LogException(ex)
                     End Try
 
                     i += 1
@@ -298,7 +298,7 @@ Public Class RegistryValueFixer
             Throw
 
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
 
     End Sub

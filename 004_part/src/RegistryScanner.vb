@@ -20,7 +20,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
         Return ""
     End Function
@@ -31,7 +31,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
         Return False
     End Function
@@ -126,7 +126,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
         Return ""
     End Function
@@ -140,7 +140,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -163,13 +163,13 @@ Public Class RegistryScanner
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
-                    ErrorLogger.c(ex)
+                    MessageDialog.LogException(ex)
                 End Try
             Next
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -179,7 +179,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -204,13 +204,13 @@ Public Class RegistryScanner
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
-                    ErrorLogger.c(ex)
+                    MessageDialog.LogException(ex)
                 End Try
             Next
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -259,7 +259,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
             Exit Sub
         End Try
 
@@ -282,7 +282,7 @@ Public Class RegistryScanner
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -305,13 +305,13 @@ Public Class RegistryScanner
                         Me.Enqueue(A_0.Name, A_1, ae, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 19), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 19))
                     End If
                 Catch ex As Exception
-                    ErrorLogger.c(ex)
+                    MessageDialog.LogException(ex)
                 End Try
             Next
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -348,13 +348,13 @@ Public Class RegistryScanner
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
-                    ErrorLogger.c(ex)
+                    MessageDialog.LogException(ex)
                 End Try
             Next
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 
@@ -385,7 +385,7 @@ Public Class RegistryScanner
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
-                    ErrorLogger.c(ex) : af = ""
+                    MessageDialog.LogException(ex) : af = ""
                 End Try
 
                 Try
@@ -399,13 +399,13 @@ Public Class RegistryScanner
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
-                    ErrorLogger.c(ex)
+                    MessageDialog.LogException(ex)
                 End Try
             Next
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
-            ErrorLogger.c(ex)
+            MessageDialog.LogException(ex)
         End Try
     End Sub
 

@@ -14,11 +14,11 @@ Public Class CurrentUserDwordTweakTwo
     End Property
     Private Property Value As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\RestoreOnLogon", "RestoreOnLogon", 0, True)
+            Return RegistryHelper.GetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 0, True)
         End Get
         Set(value As Boolean)
-            If value Then RegistryHelper.SetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 1, RegistryValueKind.DWord) Else _
-            RegistryHelper.SetVal(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 0, RegistryValueKind.DWord)
+            If value Then RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 1, RegistryValueKind.DWord) Else _
+            RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "RestoreOnLogon", 0, RegistryValueKind.DWord)
         End Set
     End Property
 End Class

@@ -20,11 +20,11 @@ Public Class CurrentUserRegistryToggle
     Private Property Value() As Boolean Implements IBooleanTweaker.Value
         Get
             RootKey = Registry.CurrentUser
-            Return RegistryFlagHelper.ReadFlag("Hidden", "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced")
+            Return RegistryFlagHelper.ReadFlag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "Hidden")
         End Get
         Set(ByVal Value As Boolean)
             RootKey = Registry.CurrentUser
-            RegistryFlagHelper.WriteFlag("Hidden", "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", Value)
+            RegistryFlagHelper.WriteFlag("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "Hidden", Value)
         End Set
     End Property
 End Class

@@ -1,5 +1,6 @@
 Public Class DualHiveFlagTweak
     Implements Interfaces.IBooleanTweaker
+    Private Const kCabinetState As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\CabinetState"
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get

@@ -1,5 +1,8 @@
 Public Class DwordUserTweakOne
     Implements Interfaces.IBooleanTweaker
+    Private Const kHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
+    Private Const kValue As String = "ShowInfoTip"
+    Private Const _Name As String = "ShowInfoTip"
 
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value

@@ -1,6 +1,7 @@
 Public Class FileExtensionsTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
+    Private Const kName As String = "HideFileExt"
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get

@@ -14,13 +14,13 @@ Public Class CurrentUserToggleTweaker : Implements Interfaces.IBooleanTweaker
     End Property
     Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, "", "", 0, True)
+            Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, "", "", 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, "", "", 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -72,7 +72,7 @@ Public Class LocalMachineToggleTweaker : Implements Interfaces.IBooleanTweaker
     End Property
     Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim res As Integer = Convert.ToInt32(RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, "", "", 0))
+            Dim res As Integer = Convert.ToInt32(RegistryHelper.GetValue(Microsoft.Win32.Registry.LocalMachine, "", "", 0))
             If res = 4 Then
                 Return True
             ElseIf res = 2 Then
@@ -82,9 +82,9 @@ Public Class LocalMachineToggleTweaker : Implements Interfaces.IBooleanTweaker
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, "", "", 4, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.LocalMachine, "", "", 4, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, "", "", 2, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.LocalMachine, "", "", 2, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property
@@ -104,14 +104,14 @@ Public Class CurrentUserDwordTweaker : Implements Interfaces.IBooleanTweaker
     End Property
     Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, "", "", 0, True)
+            Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 0, True)
 
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, "", "", 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, "", "", 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
 
         End Set

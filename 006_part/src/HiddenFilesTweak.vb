@@ -1,6 +1,7 @@
 Public Class HiddenFilesTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
+    Private Const kDesktop As String = "Control Panel\Desktop"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get

@@ -19,13 +19,13 @@ Public Class IT_AeroTheme
 
     Private Property Value As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "TransparentEnabled", 0, True)
+            Return RegistryHelper.GetValue(Registry.CurrentUser, "Control Panel\Desktop", "TransparentEnabled", 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "TransparentEnabled", 1, RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Registry.CurrentUser, "Control Panel\Desktop", "TransparentEnabled", 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "TransparentEnabled", 0, RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Registry.CurrentUser, "Control Panel\Desktop", "TransparentEnabled", 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

@@ -19,10 +19,10 @@ Public Class IT_Mkbuttonsize
 
     Private Property Value As Integer Implements IIntervalSelecter.Value
         Get
-            Return Convert.ToInt32(RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "MenuShowDelay", 5000))
+            Return Convert.ToInt32(RegistryHelper.GetValue(Registry.CurrentUser, "Control Panel\Desktop", "MenuShowDelay", 5000))
         End Get
         Set(ByVal value As Integer)
-            RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "MenuShowDelay", value, RegistryValueKind.String)
+            RegistryHelper.SetValue(Registry.CurrentUser, "Control Panel\Desktop", "MenuShowDelay", value, RegistryValueKind.String)
         End Set
     End Property
 

@@ -19,7 +19,7 @@ Public Class IT_ServiceStart
 
     Private Property Value As Boolean Implements IBooleanTweaker.Value
         Get
-            Dim startValue As Integer = Convert.ToInt32(RegistryHelper.RegKey(Registry.LocalMachine, "", "", 0))
+            Dim startValue As Integer = Convert.ToInt32(RegistryHelper.GetValue(Registry.LocalMachine, "", "", 0))
             If startValue = 4 Then
                 Return True
             ElseIf startValue = 2 Then
@@ -29,9 +29,9 @@ Public Class IT_ServiceStart
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.RegKey(Registry.LocalMachine, "", "", 4, RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Registry.LocalMachine, "", "", 4, RegistryValueKind.DWord)
             Else
-                RegistryHelper.RegKey(Registry.LocalMachine, "", "", 2, RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Registry.LocalMachine, "", "", 2, RegistryValueKind.DWord)
             End If
         End Set
     End Property

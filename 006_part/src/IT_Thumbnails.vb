@@ -19,13 +19,13 @@ Public Class IT_Thumbnails
 
     Private Property Value As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.RegKey(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnails", 0, True)
+            Return RegistryHelper.GetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnails", 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.RegKey(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnails", 1, RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnails", 1, RegistryValueKind.DWord)
             Else
-                RegistryHelper.RegKey(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnails", 0, RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "DisableThumbnails", 0, RegistryValueKind.DWord)
             End If
         End Set
     End Property

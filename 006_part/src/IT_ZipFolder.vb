@@ -19,13 +19,13 @@ Public Class IT_ZipFolder
 
     Private Property Value As Boolean Implements IBooleanTweaker.Value
         Get
-            Return ".zip\CompressedFolder" = Convert.ToString(RegistryHelper.RegKey(Registry.ClassesRoot, "Folder", "", 0))
+            Return ".zip\CompressedFolder" = Convert.ToString(RegistryHelper.GetValue(Registry.ClassesRoot, "Folder", "", 0))
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.RegKey(Registry.ClassesRoot, "Folder", "", ".zip\CompressedFolder", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, "Folder", "", ".zip\CompressedFolder", RegistryValueKind.String)
             Else
-                RegistryHelper.RegDelKey(Registry.ClassesRoot, "Folder")
+                RegistryHelper.DeleteKey(Registry.ClassesRoot, "Folder")
             End If
         End Set
     End Property

@@ -19,18 +19,18 @@ Public Class IT_unkball
 
     Private Property Value As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", 0, True)
+            Return RegistryHelper.GetValue(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", 0, True)
         End Get
         Set(ByVal value As Boolean)
             Dim disable As Byte() = New Byte(3) {25, 0, 0, 0}
             Dim enable As Byte() = New Byte(3) {0, 0, 0, 0}
 
             If value Then
-                RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", enable, RegistryValueKind.Binary)
-                RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", disable, RegistryValueKind.Binary)
+                RegistryHelper.SetValue(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", enable, RegistryValueKind.Binary)
+                RegistryHelper.SetValue(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", disable, RegistryValueKind.Binary)
             Else
-                RegistryHelper.RegKey(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", disable, RegistryValueKind.Binary)
-                RegistryHelper.RegDelVal(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask")
+                RegistryHelper.SetValue(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask", disable, RegistryValueKind.Binary)
+                RegistryHelper.DeleteValue(Registry.CurrentUser, "Control Panel\Desktop", "UserPreferencesMask")
             End If
 
         End Set

@@ -18,7 +18,7 @@ Public Class LocalMachineDwordInvertToggle
 
     Private Property Value() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, "System\CurrentControlSet\Control\Session Manager\Memory Management", "SystemResponsiveness", 0, False)
+            Return RegistryHelper.GetValue(Registry.LocalMachine, "System\CurrentControlSet\Control\Session Manager\Memory Management", "SystemResponsiveness", 0, False)
         End Get
         Set(ByVal Value As Boolean)
             If Value Then

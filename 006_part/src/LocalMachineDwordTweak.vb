@@ -18,7 +18,7 @@ Public Class LocalMachineDwordTweak
 
     Private Property Value() As Boolean Implements IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetBoolean(Registry.LocalMachine, "Software\Microsoft\Windows NT\CurrentVersion\App Management", "NeverKill", 0, True)
+            Return RegistryHelper.GetValue(Registry.LocalMachine, "Software\Microsoft\Windows NT\CurrentVersion\App Management", "NeverKill", 0, True)
         End Get
         Set(ByVal Value As Boolean)
             If Value Then

@@ -20,11 +20,11 @@ Public Class LocalMachineKeyToggle
     Private Property Value() As Boolean Implements IBooleanTweaker.Value
         Get
             RootKey = Registry.LocalMachine
-            Return RegistryStringMatcher.MatchesStringValue("{CABFCA27-D649-4FD7-845E-B0DF320A99C7}", "Software\Microsoft\Windows\CurrentVersion\Explorer\ComDlg32\CLSID", "Common Places ItemsDisplayed=*3")
+            Return RegistryStringMatcher.MatchesStringValue("Software\Microsoft\Windows\CurrentVersion\Explorer\ComDlg32\CLSID", "{CABFCA27-D649-4FD7-845E-B0DF320A99C7}", "Common Places ItemsDisplayed=*3")
         End Get
         Set(ByVal value As Boolean)
             RootKey = Registry.LocalMachine
-            RegistryStringMatcher.WriteStringValue("{CABFCA27-D649-4FD7-845E-B0DF320A99C7}", "Software\Microsoft\Windows\CurrentVersion\Explorer\ComDlg32\CLSID", "Common Places ItemsDisplayed=*3", value)
+            RegistryStringMatcher.WriteStringValue("Software\Microsoft\Windows\CurrentVersion\Explorer\ComDlg32\CLSID", "{CABFCA27-D649-4FD7-845E-B0DF320A99C7}", "Common Places ItemsDisplayed=*3", value)
         End Set
     End Property
 End Class

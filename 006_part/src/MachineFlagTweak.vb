@@ -1,5 +1,9 @@
 <Interfaces.VistaOnly()> Public Class MachineFlagTweak
     Implements Interfaces.IBooleanTweaker
+    Private Const kUAC As String = "Software\Microsoft\Windows\CurrentVersion\Policies\System"
+    Private Const kValue As String = "ConsentPromptBehaviorAdmin"
+    Private Const _Name As String = "ConsentPromptBehaviorAdmin"
+    Private Const _Description As String = "UAC asks for consent without the secure desktop"
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get

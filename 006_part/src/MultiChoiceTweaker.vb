@@ -21,7 +21,7 @@ Public Class MultiChoiceTweaker
         Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 17))
-                    Return Convert.ToInt32(subKey.GetValue(Module1.a("", 17), Module1.a("", 17))) = 2
+                    Return Val(subKey.GetValue(Module1.a("", 17), Module1.a("", 17))) = 2
                 End Using
             End Get
             Set(ByVal value As Boolean)
@@ -52,7 +52,7 @@ Public Class MultiChoiceTweaker
         Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 19))
-                    Return Convert.ToInt32(subKey.GetValue(Module1.a("", 19), Module1.a("", 19))) = 1
+                    Return Val(subKey.GetValue(Module1.a("", 19), Module1.a("", 19))) = 1
                 End Using
             End Get
             Set(ByVal value As Boolean)
@@ -83,7 +83,7 @@ Public Class MultiChoiceTweaker
         Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
                 Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 14))
-                    Return Convert.ToInt32(subKey.GetValue(Module1.a("", 14), Module1.a("", 14))) = 0
+                    Return Val(subKey.GetValue(Module1.a("", 14), Module1.a("", 14))) = 0
                 End Using
             End Get
             Set(ByVal value As Boolean)

@@ -15,19 +15,19 @@ Public Class ClassesRootTweaker
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            If RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 19), Module1.a("", 19), 0, True) Then
-                Return Not RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 19), Module1.a("", 19), 0, True)
+            If RegistryHelper.GetValue(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 19), Module1.a("", 19), 0, True) Then
+                Return Not RegistryHelper.GetValue(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 19), Module1.a("", 19), 0, True)
             Else
                 Return True
             End If
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.b(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13))
-                RegistryHelper.b(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13))
+                RegistryHelper.DeleteValue(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13))
+                RegistryHelper.DeleteValue(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13))
             Else
-                RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13), "", Microsoft.Win32.RegistryValueKind.String)
-                RegistryHelper.a(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13), "", Microsoft.Win32.RegistryValueKind.String)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13), "", Microsoft.Win32.RegistryValueKind.String)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.ClassesRoot, Module1.a("", 13), Module1.a("", 13), "", Microsoft.Win32.RegistryValueKind.String)
             End If
         End Set
     End Property
@@ -51,13 +51,13 @@ Public Class LocalMachineDwordTweaker
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 2), Module1.a("", 2), 0, True)
+            Return RegistryHelper.GetValue(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 2), Module1.a("", 2), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 0), Module1.a("", 0), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 0), Module1.a("", 0), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper.a(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 0), Module1.a("", 0), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.LocalMachine, Module1.a("", 0), Module1.a("", 0), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property

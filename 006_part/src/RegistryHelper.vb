@@ -12,14 +12,18 @@ Public Class RegistryHelper
         End Using
     End Function
 
-    ''' <summary>True when (value &lt;&gt; 0) = sense.</summary>
+    ''' <summary>True when (value &lt;&gt; 0) = sense: binary data is 0 when all its bytes are, a text that is no number is not 0.</summary>
     Public Shared Function GetValue(ByVal root As RegistryKey, ByVal key As String, ByVal name As String, ByVal defaultValue As Object, ByVal sense As Boolean) As Boolean
-        Dim number As Integer
-        Integer.TryParse(Convert.ToString(GetValue(root, key, name, defaultValue)), number)
-        Return (number <> 0) = sense
+        Dim value As Object = GetValue(root, key, name, defaultValue)
+        Dim number As Double
+        If TypeOf value Is Byte() Then Return Array.Exists(DirectCast(value, Byte()), Function(b) b <> 0) = sense
+        If Double.TryParse(Convert.ToString(value), number) Then Return (number <> 0) = sense
+        Return sense
     End Function
 
     Public Shared Sub SetValue(ByVal root As RegistryKey, ByVal key As String, ByVal name As String, ByVal value As Object, ByVal kind As RegistryValueKind)
+        ' Text kinds take the value's text, as .NET does; Mono's registry would refuse a number here.
+        If kind = RegistryValueKind.String OrElse kind = RegistryValueKind.ExpandString Then value = Convert.ToString(value)
         Using subKey As RegistryKey = root.CreateSubKey(key)
             subKey.SetValue(name, value, kind)
         End Using

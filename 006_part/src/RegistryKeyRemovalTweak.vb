@@ -1,5 +1,8 @@
 Public Class RegistryKeyRemovalTweak
     Implements Interfaces.IBooleanTweaker
+    Private Const kAdvanced As String = "HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
+    Private Const kName As String = "Reset Explorer advanced settings"
+    Private Const kDescription As String = "Deletes the Explorer\Advanced key of the current user"
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get

@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-Friend Class ShellNotifier
+Public Class ShellNotifier
     Public Enum ShellChangeEvent As UInteger
         AllEvents = &H7FFFFFFF
         AssociationChanged = &H8000000

@@ -1,5 +1,9 @@
 Public Class ShellRefreshTweak
     Implements Interfaces.IBooleanTweaker
+    Private Const kExtendedContextMenuHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer"
+    Private Const kExtendedContextMenu As String = "ExtendedContextMenu"
+    Private Const kFileTweaksUrl As String = "about:blank"
+    Private Const _Name As String = "ExtendedContextMenu"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get

@@ -1,6 +1,9 @@
 Public Class ShowSuperHiddenTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
+    Private Const kIndexingHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
+    Private Const kValue As String = "ShowSuperHidden"
+    Private Const _Name As String = "ShowSuperHidden"
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get

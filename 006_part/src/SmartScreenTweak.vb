@@ -1,6 +1,9 @@
 Public Class SmartScreenTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
+    Private Const kSmartDriverSigningHomeKey As String = "Software\Policies\Microsoft\Windows NT\Driver Signing"
+    Private Const kSmartDriverSigning As String = "BehaviorOnFailedVerify"
+    Private Const _Name As String = "BehaviorOnFailedVerify"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get

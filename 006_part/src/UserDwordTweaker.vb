@@ -19,13 +19,13 @@ Public Class UserDwordTweaker
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 12), Module1.a("", 12), 0, True)
+            Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 12), Module1.a("", 12), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 19), Module1.a("", 19), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 19), Module1.a("", 19), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper.a(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 19), Module1.a("", 19), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 19), Module1.a("", 19), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property

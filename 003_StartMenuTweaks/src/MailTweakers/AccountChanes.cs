@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace MailTweakers
 {
@@ -17,6 +18,12 @@ namespace MailTweakers
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows Mail", "No Modify Accts", 0, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows Mail", "No Modify Accts", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace MailTweakers
 {
@@ -17,6 +18,12 @@ namespace MailTweakers
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows Mail\Mail", "HTTP Mail Enabled", 0, false); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows Mail\Mail", "HTTP Mail Enabled", value ? 0 : 1, RegistryValueKind.DWord); }
         }
 
         #endregion

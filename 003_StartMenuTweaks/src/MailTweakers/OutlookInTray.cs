@@ -1,4 +1,5 @@
 using Interfaces;
+using Microsoft.Win32;
 
 namespace MailTweakers
 {
@@ -17,6 +18,12 @@ namespace MailTweakers
         public string Description
         {
             get { return Localizator.SG.Get(2091, "If set then Outlook will go System Tray on minimize."); }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Outlook\Preferences", "MinToTray", 0, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Outlook\Preferences", "MinToTray", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

@@ -1,4 +1,5 @@
 using Interfaces;
+using Microsoft.Win32;
 
 namespace MailTweakers
 {
@@ -17,6 +18,12 @@ namespace MailTweakers
 		public string Description
 		{
 			get { return string.Empty; }
+		}
+
+		public bool Value
+		{
+			get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Policies\Microsoft\Office\12.0\Outlook\Today", "Disable", 0, true); }
+			set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Policies\Microsoft\Office\12.0\Outlook\Today", "Disable", value ? 1 : 0, RegistryValueKind.DWord); }
 		}
 
 		#endregion

@@ -1,4 +1,5 @@
 using Interfaces;
+using Microsoft.Win32;
 
 namespace MailTweakers
 {
@@ -17,6 +18,12 @@ namespace MailTweakers
         public string Description
         {
             get { return string.Empty; }
+        }
+
+        public string Value
+        {
+            get { return (string)RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Outlook\Today", "Url", string.Empty); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Outlook\Today", "Url", value, RegistryValueKind.String); }
         }
 
         #endregion

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace MailTweakers
 {
@@ -18,6 +19,12 @@ namespace MailTweakers
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows Mail", "NoSplash", 0, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows Mail", "NoSplash", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

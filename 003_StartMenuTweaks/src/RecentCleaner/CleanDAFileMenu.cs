@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace RecentCleaner
 {
@@ -17,6 +18,11 @@ namespace RecentCleaner
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            RegistryHelper.DeleteKey(Registry.CurrentUser, @"Software\SpeedBit\Download Accelerator\Recent File List");
         }
         #endregion
     }

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace RecentCleaner
 {
@@ -18,6 +19,15 @@ namespace RecentCleaner
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            const string preferences = @"Software\RealNetworks\RealPlayer\6.0\Preferences";
+            using (RegistryKey key = Registry.CurrentUser.OpenSubKey(preferences))
+                foreach (string clip in key == null ? new string[0] : key.GetSubKeyNames())
+                    if (clip.StartsWith("MostRecentClips", StringComparison.OrdinalIgnoreCase))
+                        RegistryHelper.DeleteKey(Registry.CurrentUser, preferences + "\\" + clip);
         }
 
 

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using Interfaces;
+using Microsoft.Win32;
 
 
 namespace RecentCleaner
@@ -24,6 +25,12 @@ namespace RecentCleaner
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            RegistryHelper.DeleteKey(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Explorer\RecentDocs");
+            FolderCleaner.Clear(Environment.GetFolderPath(Environment.SpecialFolder.Recent));
         }
 
 

@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 
 namespace RecentCleaner
 {
@@ -17,6 +18,13 @@ namespace RecentCleaner
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            foreach (DriveInfo drive in DriveInfo.GetDrives())
+                foreach (string bin in new[] { "$Recycle.Bin", "RECYCLER" })
+                    FolderCleaner.Clear(Path.Combine(drive.Name, bin));
         }
 
 		#endregion

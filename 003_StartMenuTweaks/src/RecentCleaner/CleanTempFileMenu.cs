@@ -22,6 +22,12 @@ namespace RecentCleaner
             get { return String.Empty; }
         }
 
+        public void Launch()
+        {
+            foreach (string variable in new[] { "TEMP", "TMP" })
+                FolderCleaner.Clear(Environment.GetEnvironmentVariable(variable));
+        }
+
 
         #endregion
     }

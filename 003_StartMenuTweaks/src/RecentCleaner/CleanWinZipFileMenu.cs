@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace RecentCleaner
 {
@@ -19,6 +20,11 @@ namespace RecentCleaner
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            RegistryHelper.DeleteKey(Registry.CurrentUser, @"Software\Nico Mak Computing\WinZip\filemenu");
         }
 
 

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace SecurityTweaks
 {
@@ -18,6 +19,12 @@ namespace SecurityTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.LocalMachine, @"SOFTWARE\Policies\Microsoft\Windows\WindowsUpdate\AU", "NoAutoUpdate", 0, true); }
+            set { RegistryHelper.SetValue(Registry.LocalMachine, @"SOFTWARE\Policies\Microsoft\Windows\WindowsUpdate\AU", "NoAutoUpdate", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

@@ -1,3 +1,5 @@
+using Microsoft.Win32;
+
 namespace SecurityTweaks
 {
     /// <summary>
@@ -15,6 +17,12 @@ namespace SecurityTweaks
         public string Description
         {
             get { return Localizator.SG.Get(1978, "Don't prompt for Windows Update device driver search when new hardware is installed"); }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.LocalMachine, @"SOFTWARE\Policies\Microsoft\Windows\DriverSearching", "DontSearchWindowsUpdate", 0, true); }
+            set { RegistryHelper.SetValue(Registry.LocalMachine, @"SOFTWARE\Policies\Microsoft\Windows\DriverSearching", "DontSearchWindowsUpdate", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

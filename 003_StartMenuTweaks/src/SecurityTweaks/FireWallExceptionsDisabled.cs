@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace SecurityTweaks
 {
@@ -17,6 +18,12 @@ namespace SecurityTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.LocalMachine, @"SYSTEM\CurrentControlSet\Services\SharedAccess\Parameters\FirewallPolicy\StandardProfile", "DoNotAllowExceptions", 0, true); }
+            set { RegistryHelper.SetValue(Registry.LocalMachine, @"SYSTEM\CurrentControlSet\Services\SharedAccess\Parameters\FirewallPolicy\StandardProfile", "DoNotAllowExceptions", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

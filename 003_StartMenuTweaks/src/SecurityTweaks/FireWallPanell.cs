@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 
 namespace SecurityTweaks
 {
@@ -16,6 +17,11 @@ namespace SecurityTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            Process.Start("control.exe", "firewall.cpl");
         }
         #endregion
     }

@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 
 namespace SecurityTweaks
 {
@@ -17,6 +18,11 @@ namespace SecurityTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            Process.Start("rundll32.exe", "InetCpl.cpl,ClearMyTracksByProcess 32");
         }
 
 

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace SecurityTweaks
 {
@@ -17,6 +18,12 @@ namespace SecurityTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Internet Explorer\New Windows", "PopupMgr", 1, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Internet Explorer\New Windows", "PopupMgr", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace SecurityTweaks
 {
@@ -17,6 +18,12 @@ namespace SecurityTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return string.Equals(Convert.ToString(RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Internet Explorer\Main", "Use FormSuggest", "no")), "yes", StringComparison.OrdinalIgnoreCase); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Internet Explorer\Main", "Use FormSuggest", value ? "yes" : "no", RegistryValueKind.String); }
         }
 
         #endregion

@@ -1,3 +1,5 @@
+using Microsoft.Win32;
+
 namespace SecurityTweaks
 {
     /// <summary>
@@ -15,6 +17,12 @@ namespace SecurityTweaks
         public string Description
         {
             get { return string.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.LocalMachine, @"SOFTWARE\Policies\Microsoft\Windows\WindowsUpdate\AU", "NoAUShutdownOption", 0, true); }
+            set { RegistryHelper.SetValue(Registry.LocalMachine, @"SOFTWARE\Policies\Microsoft\Windows\WindowsUpdate\AU", "NoAUShutdownOption", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

@@ -1,3 +1,5 @@
+using Microsoft.Win32;
+
 namespace SecurityTweaks
 {
     /// <summary>
@@ -13,6 +15,11 @@ namespace SecurityTweaks
         public string Description
         {
             get { return string.Empty; }
+        }
+
+        public void Launch()
+        {
+            RegistryHelper.DeleteKey(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Word\Data");
         }
     }
 }

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace StartMenuTweaks
 {
@@ -20,6 +21,12 @@ namespace StartMenuTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoSearchInternetInStartMenu", 0, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoSearchInternetInStartMenu", value ? 1 : 0, RegistryValueKind.DWord); }
         }
 
         #endregion

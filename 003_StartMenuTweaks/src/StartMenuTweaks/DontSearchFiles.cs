@@ -22,6 +22,12 @@ namespace StartMenuTweaks
             get { return String.Empty; }
         }
 
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoSearchFilesInStartMenu", 0, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoSearchFilesInStartMenu", value ? 1 : 0, RegistryValueKind.DWord); }
+        }
+
         #endregion
     }
 }

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace StartMenuTweaks
 {
@@ -17,5 +18,11 @@ namespace StartMenuTweaks
             get { return String.Empty; }
         }
 
+
+        public bool Value
+        {
+            get { return RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "Start_NotifyNewApps", 1, true); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "Start_NotifyNewApps", value ? 1 : 0, RegistryValueKind.DWord); }
+        }
     }
 }

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace StartMenuTweaks
 {
@@ -18,6 +19,11 @@ namespace StartMenuTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            RegistryHelper.DeleteKey(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Explorer\MenuOrder\Start Menu");
         }
 
 

@@ -1,4 +1,5 @@
 using System;
+using Microsoft.Win32;
 
 namespace StartMenuTweaks
 {
@@ -17,6 +18,12 @@ namespace StartMenuTweaks
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public bool Value
+        {
+            get { return string.Equals(Convert.ToString(RegistryHelper.GetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "StartMenuAdminTools", "no")), "yes", StringComparison.OrdinalIgnoreCase); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "StartMenuAdminTools", value ? "yes" : "no", RegistryValueKind.String); }
         }
 
         #endregion

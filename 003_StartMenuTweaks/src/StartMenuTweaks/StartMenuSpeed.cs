@@ -1,3 +1,6 @@
+using System;
+using Microsoft.Win32;
+
 namespace StartMenuTweaks
 {
     /// <summary>
@@ -28,6 +31,12 @@ namespace StartMenuTweaks
         public string Description
         {
             get { return string.Empty; }
+        }
+
+        public int Value
+        {
+            get { return Convert.ToInt32(RegistryHelper.GetValue(Registry.CurrentUser, @"Control Panel\Desktop", "MenuShowDelay", 400)); }
+            set { RegistryHelper.SetValue(Registry.CurrentUser, @"Control Panel\Desktop", "MenuShowDelay", value.ToString(), RegistryValueKind.String); }
         }
     }
 }

@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 
 namespace SystemTools
 {
@@ -19,6 +20,11 @@ namespace SystemTools
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            Process.Start("dfrgui.exe");
         }
 
         #endregion

@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 
 namespace SystemTools
 {
@@ -17,6 +18,11 @@ namespace SystemTools
         public string Description
         {
             get { return String.Empty; }
+        }
+
+        public void Launch()
+        {
+            Process.Start("mmc.exe", "lusrmgr.msc");
         }
 
         #endregion

@@ -1,0 +1,23 @@
+''' <summary>
+''' A file that holds one text value: a() reads it, b(text) writes it. A file with an empty path is not written.
+''' </summary>
+Public Class ValueStore
+    Implements IDisposable
+    Private ReadOnly path As String
+
+    Public Sub New(ByVal path As String)
+        Me.path = path
+    End Sub
+
+    Public Function a() As String
+        If path = "" OrElse Not IO.File.Exists(path) Then Return ""
+        Return IO.File.ReadAllText(path)
+    End Function
+
+    Public Sub b(ByVal text As String)
+        If path <> "" Then IO.File.WriteAllText(path, text)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
+End Class
