@@ -517,17 +517,17 @@ public class DocumentBuilder
 			for (int k = 0; k < this.source.j(index, j); k++)
 			{
 				float num10 = 0f;
-				float num11 = num7 = ReportSource.f4;
+				float num11 = ReportSource.f4;
 				this.source.a(index, j, k, ref num10, ref num11);
 				if (this.source.a(num10))
 				{
 					Line.Box box = new Line.Box();
 					box.d((int)num10);
 					box.c(k);
-					box.a((int)Math.Ceiling((double)(num5 * num3 / 1000f)));
-					box.b((int)Math.Ceiling((double)(num7 * num3 / 1000f)));
-					box.b((int)Math.Ceiling((double)(num6 * num3 / 1000f)));
-					box.g((int)Math.Ceiling((double)(num6 * num3 / 1000f)));
+					box.a((int)Math.Ceiling((double)(num5 * num10 / 1000f)));
+					box.b((int)Math.Ceiling((double)(num7 * num10 / 1000f)));
+					box.e((int)Math.Ceiling((double)(num8 * num10 / 1000f)));
+					box.g((int)Math.Ceiling((double)(num6 * num10 / 1000f)));
 					box.a(num9);
 					list.Add(box);
 				}
