@@ -3,7 +3,7 @@ partial class MainForm2
     private System.ComponentModel.IContainer components;
     private GroupListControl sidePanel;
     private System.Windows.Forms.Panel tableLayoutPanel;
-    private TitleLabel lineLabel;
+    private LoadingProgressBar lineLabel;
     private SidebarPanel statusLabel;
     private System.Windows.Forms.PictureBox resizeBox;
 
@@ -15,11 +15,10 @@ partial class MainForm2
 
     private void InitializeComponent()
     {
-        System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(MainForm2));
         this.tableLayoutPanel = new System.Windows.Forms.Panel();
         this.resizeBox = new System.Windows.Forms.PictureBox();
         this.statusLabel = new SidebarPanel();
-        this.lineLabel = new TitleLabel();
+        this.lineLabel = new LoadingProgressBar();
         this.sidePanel = new GroupListControl();
         this.panel.SuspendLayout();
         ((System.ComponentModel.ISupportInitialize)(this.titleIconBox)).BeginInit();
@@ -123,7 +122,7 @@ partial class MainForm2
         this.BackColor = System.Drawing.SystemColors.Control;
         this.ClientSize = new System.Drawing.Size(746, 439);
         this.DoubleBuffered = true;
-        this.Icon = ((System.Drawing.Icon)(resources.GetObject("$this.Icon")));
+        this.Icon = ResourceImages.LoadIcon("");
         this.MaximizeBox = false;
         this.Name = "MainForm";
         this.Text = "";

@@ -3,7 +3,6 @@ using System.Windows.Forms;
 using System.Drawing;
 using System.IO;
 using System.ComponentModel;
-using System.Runtime.InteropServices;
 using System.Threading;
 
 using Microsoft.Win32;
@@ -19,9 +18,6 @@ public sealed partial class MainForm2 : BaseForm
 
     public bool IsActive;
 
-    [DllImport("shell32.dll", EntryPoint = "SHChangeNotify", CharSet = CharSet.Auto)]
-    public static extern void SHChangeNotify(uint wEventId, uint uFlags, IntPtr dwItem1, IntPtr dwItem2);
-
     public MainForm2(StatusForm statusForm)
     {
         InitializeComponent();
@@ -31,13 +27,13 @@ public sealed partial class MainForm2 : BaseForm
         tableCreationThread.IsBackground = true;
         tableCreationThread.Start();
 
-        BackColor = AppConstants.MainFormColor;
-        ForeColor = AppConstants.MainFormForeColor;
+        BackColor = ProductSettings.PanelBackColor;
+        ForeColor = ProductSettings.TextColor;
 
-        Text = string.Format("{0} ({1}.{2}.{3}) [{4}]", Language.AppTittle, AppConstants.VersionMajor, AppConstants.VersionMinor, AppConstants.VersionBuild, Language.StatusUnchangedStr);
+        Text = string.Format("{0} ({1}.{2}.{3}) [{4}]", Language.AppTittle, ProductSettings.VersionMajor, ProductSettings.VersionMinor, ProductSettings.VersionBuild, Language.StatusUnchangedStr);
         Size = new Size(AppRegistry.Read<int>("Width", 746), AppRegistry.Read<int>("Height", 439));
 
-        ErrorLog.OwnerForm = this;
+        MessageDialog.CurrentDialog = this;
 
         minimizeBox.Visible = true;
         minimizeBox.Click += new EventHandler(OnMinimizeBoxClick);
@@ -45,14 +41,14 @@ public sealed partial class MainForm2 : BaseForm
 
         ConfigClick += new EventHandler(OnConfigClick);
 
-        if (AppConstants.IsDarkTheme || AppConstants.IsCompactMode)
+        if (ProductSettings.IsDarkTheme || ProductSettings.IsCompactMode)
             maximizeBox.Visible = false;
 
-        SettingsStore.Load(AppConstants.SettingsPath);
-        statusLabel.LoadState(AppConstants.GetStateKey());
-        statusLabel.CaptionColor = AppConstants.MainFormForeColor;
-        statusLabel.BackColor = AppConstants.MainFormColor;
-        statusLabel.ForeColor = AppConstants.MainFormForeColor;
+        SettingsStore.Load(ProductSettings.SettingsFileName);
+        statusLabel.LoadState(ProductSettings.GetStateKey());
+        statusLabel.CaptionColor = ProductSettings.TextColor;
+        statusLabel.BackColor = ProductSettings.PanelBackColor;
+        statusLabel.ForeColor = ProductSettings.TextColor;
         ThemeManager.Register(statusLabel);
 
         Closing += new CancelEventHandler(MainForm_Closing);
@@ -70,10 +66,10 @@ public sealed partial class MainForm2 : BaseForm
 
         statusLabel.ActionClick += new EventHandler(OnStatusPanelClick);
 
-        if (AppConstants.IsDarkTheme)
-            resizeBox.Image = IconLoader.Load("resize_dark");
+        if (ProductSettings.IsDarkTheme)
+            resizeBox.Image = ResourceImages.LoadBitmap("resize_dark");
         else
-            resizeBox.Image = IconLoader.Load("resize_light");
+            resizeBox.Image = ResourceImages.LoadBitmap("resize_light");
 
         resizeBox.MouseMove += new MouseEventHandler(OnResizeBoxMouseMove);
     }
@@ -85,13 +81,13 @@ public sealed partial class MainForm2 : BaseForm
     private void notifyIcon_Init()
     {
         notifyIcon.Icon = Icon;
-        notifyIcon.Text = AppConstants.AppTitle;
+        notifyIcon.Text = ProductSettings.ProductName;
         notifyIcon.DoubleClick += new EventHandler(OnDisplayDoubleClick);
 
         var menu = new ContextMenuStrip();
         var MenuItem_RestoreFromNotify = new ToolStripMenuItem("Restore", null, OnRestoreFromNotify);
         
-        try { MenuItem_RestoreFromNotify.Font = new Font(MenuItem_RestoreFromNotify.Font, FontStyle.Bold); } catch(Exception ex) { ErrorLog.Log(ex); }
+        try { MenuItem_RestoreFromNotify.Font = new Font(MenuItem_RestoreFromNotify.Font, FontStyle.Bold); } catch(Exception ex) { MessageDialog.LogException(ex); }
 
         var MenuItem_Exit = new ToolStripMenuItem("Exit", null, OnExitToolStripMenuItemClick);
         menu.Items.AddRange(new ToolStripItem[] { MenuItem_RestoreFromNotify, MenuItem_Exit });
@@ -143,7 +139,7 @@ public sealed partial class MainForm2 : BaseForm
     private void OnShown(object sender, EventArgs e)
     {
         Activate();
-        TempCleaner.FillOptions();
+        ScanSettings.Initialize();
 
         PageNavigator.Initialize();
 
@@ -183,9 +179,9 @@ public sealed partial class MainForm2 : BaseForm
         catch (Exception ex)
         {
             if (ex.Message.Contains("Page load error"))
-                ErrorLog.Log("Page load error");
+                MessageDialog.WriteLog("Page load error");
             else
-                ErrorLog.Show(ex);
+                MessageDialog.ShowError(ex.Message);
         }
     }
 
@@ -243,12 +239,12 @@ public sealed partial class MainForm2 : BaseForm
         Registry.Users.Close();
         Registry.CurrentConfig.Close();
 
-        UnselectedItems.AddNew(AppConstants.SettingsPath).Export();
-        statusLabel.SaveState(AppConstants.GetStateKey());
+        UnselectedItems.AddNew(ProductSettings.SettingsFileName).Export();
+        statusLabel.SaveState(ProductSettings.GetStateKey());
         notifyIcon.Visible = false;
-        SettingsStore.Save(AppConstants.SettingsPath);
+        SettingsStore.Save(ProductSettings.SettingsFileName);
 
-        SHChangeNotify(0x08000000u, 0u, IntPtr.Zero, IntPtr.Zero);
+        ShellNotifier.NotifyAssociationChanged();
     }
 
     protected override void RunStartupCheck(object sender, EventArgs e)
@@ -312,7 +308,7 @@ public sealed partial class MainForm2 : BaseForm
             string path = string.Format(@"{0}\7+Tweak.exe.config", tb_path);
             System.Diagnostics.Process.Start(path);
         }
-        catch (Exception ex) { ErrorLog.Show(ex); }
+        catch (Exception ex) { MessageDialog.ShowError(ex.Message); }
     }
     #endregion
 

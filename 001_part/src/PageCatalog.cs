@@ -20,37 +20,22 @@ internal static class PageCatalog
 		form.Status = "";
 
 		PageGroup second_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage6, "", "", false),
-			new ScanPage(BuildPage7, "", "", true),
-			new ScanPage(BuildPage8, "", ""),
-			new ScanPage(BuildPage9, "", "", true)
+			new ScanPage(BuildPage8, "", "")
 		});
 		form.Progress = 50;
 		form.Status = "";
 
 		PageGroup third_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage10, "", ""),
 			new ScanPage(BuildPage11, "", "", true),
-			new ScanPage(BuildPage12, "", ""),
-			new ScanPage(BuildPage13, "", ""),
 			new ScanPage(BuildControlPanelPage, "", "", true)
 		});
 		form.Progress = 70;
 		form.Status = "";
 		SystemHelper.ProcessEvents();
 
-		ScanPage page16 = new ScanPage(BuildPage16, "", "");
-		PageGroup fourth_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage15, "", ""),
-			page16
-		});
-
 		PageGroup fifth_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage17, "", ""),
-			new ScanPage(BuildPage18, "", "", true),
 			new ScanPage(BuildPage19, "", "", true),
-			new ScanPage(BuildSecurityPage, "", "", true),
-			new ScanPage(BuildPage21, "", "", true)
+			new ScanPage(BuildSecurityPage, "", "", true)
 		});
 		form.Progress = 95;
 		form.Status = "";
@@ -64,23 +49,12 @@ internal static class PageCatalog
 		});
 		form.Progress = 100;
 
-		PageGroup seventh_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage27, "", ""),
-			new ScanPage(BuildPage28, "", ""),
-			new ScanPage(BuildPage29, "", ""),
-			new ScanPage(BuildPage30, "", "")
-		});
-
-		return new PageGroup[]{ first_group, second_group, third_group, fourth_group, fifth_group, sixth_group, seventh_group };
+		return new PageGroup[]{ first_group, second_group, third_group, fifth_group, sixth_group };
 	}
 
 	private static GroupListControl BuildPage1()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-			new TweakSection("", IconLoader.GetIcon(""), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page1Launcher1(AppConstants.LauncherTarget, AppConstants.LauncherOptions)),
-				TweakControlFactory.CreateTweaker( new Page1Launcher2(AppConstants.LauncherTarget, AppConstants.LauncherOptions))
-			}),
 			new Page1Panel()
 		});
 	}
@@ -104,155 +78,117 @@ internal static class PageCatalog
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak1()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak2()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak3()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak4()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak5()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak6()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak7())
+				TweakControlFactory.CreateTweaker( new MailTweakers.AccountChanes()),
+				TweakControlFactory.CreateTweaker( new MailTweakers.HttpInWindowsMail()),
+				TweakControlFactory.CreateTweaker( new MailTweakers.OutlookInTray()),
+				TweakControlFactory.CreateTweaker( new MailTweakers.OutlookTodayPageEnabled()),
+				TweakControlFactory.CreateTweaker( new MailTweakers.WinMailBlockExeAtach()),
+				TweakControlFactory.CreateTweaker( new MailTweakers.WinMailSplashScreen()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.AllowAllUpdateFeatures())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak8()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak9()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak10()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak11()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak12()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak13()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak14())
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.AutomaticUpdate()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.DisableRegistryTools()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.DisableSystemRestore()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.DisableUpdateDeviceDriver()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.DisableWindowsHotkeys()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.FireWallEnabled()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.FireWallExceptionsDisabled())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak15()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak16()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak17()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak18())
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.FireWallNotificationsEnabled()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.IEAskToSavePasswords()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.IEEnableAutoComplete()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.IEEnablePopupBlocker())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak19()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak20()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak21()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak22()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak23()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak24()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak25()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak26()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak27()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak28())
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.IESugestFormItems()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.IESugestFormPassword()),
+				TweakControlFactory.CreateTweaker( new SecurityTweaks.InstallUpdatesOnShutdown()),
+				TweakControlFactory.CreateTweaker( new ClassesRootAssociationTweak()),
+				TweakControlFactory.CreateTweaker( new ClassesRootTweaker()),
+				TweakControlFactory.CreateTweaker( new CurrentUserBoolTweaker()),
+				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakFour()),
+				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakOne()),
+				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakThree()),
+				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakTwo())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak29()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak30()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak31()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak32())
+				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweaker()),
+				TweakControlFactory.CreateTweaker( new CurrentUserRegistryToggle()),
+				TweakControlFactory.CreateTweaker( new CurrentUserToggleTweaker()),
+				TweakControlFactory.CreateTweaker( new DualHiveFlagTweak())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak33()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak34()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak35()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak36()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak37()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak38()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak39()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak40()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak41()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak42())
+				TweakControlFactory.CreateTweaker( new DwordUserTweakOne()),
+				TweakControlFactory.CreateTweaker( new FileExtensionsTweak()),
+				TweakControlFactory.CreateTweaker( new HiddenFilesTweak()),
+				TweakControlFactory.CreateTweaker( new IT_AeroTheme()),
+				TweakControlFactory.CreateTweaker( new IT_Alttab()),
+				TweakControlFactory.CreateTweaker( new IT_ServiceStart()),
+				TweakControlFactory.CreateTweaker( new IT_Shutdown()),
+				TweakControlFactory.CreateTweaker( new IT_Thumbnails()),
+				TweakControlFactory.CreateTweaker( new IT_ZipFolder()),
+				TweakControlFactory.CreateTweaker( new IT_unkball())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak43()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak44()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak45())
+				TweakControlFactory.CreateTweaker( new LocalMachineDwordInvertToggle()),
+				TweakControlFactory.CreateTweaker( new LocalMachineDwordToggle()),
+				TweakControlFactory.CreateTweaker( new LocalMachineDwordTweak())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak46()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak47()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak48()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak49()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak50()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak51()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak52()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak53()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak54())
+				TweakControlFactory.CreateTweaker( new LocalMachineDwordTweaker()),
+				TweakControlFactory.CreateTweaker( new LocalMachineFlagTweak()),
+				TweakControlFactory.CreateTweaker( new LocalMachineKeyToggle()),
+				TweakControlFactory.CreateTweaker( new LocalMachineToggleTweaker()),
+				TweakControlFactory.CreateTweaker( new LocalMachineValueTweaker()),
+				TweakControlFactory.CreateTweaker( new RegistryFlagTweak()),
+				TweakControlFactory.CreateTweaker( new RegistryInverseTweak()),
+				TweakControlFactory.CreateTweaker( new RegistryKeyRemovalTweak()),
+				TweakControlFactory.CreateTweaker( new ShellRefreshTweak())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new Page5Tweak55()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak56()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak57()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak58()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak59()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak60()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak61()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak62()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak63()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak64()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak65()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak66()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak67()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak68()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak69()),
-				TweakControlFactory.CreateTweaker( new Page5Tweak70())
+				TweakControlFactory.CreateTweaker( new ShowSuperHiddenTweak()),
+				TweakControlFactory.CreateTweaker( new SmartScreenTweak()),
+				TweakControlFactory.CreateTweaker( new UserDwordTweaker()),
+				TweakControlFactory.CreateTweaker( new StartMenuTweaks.StartMenuSpeed()),
+				TweakControlFactory.CreateTweaker( new CurrentUserIntervalSetting()),
+				TweakControlFactory.CreateTweaker( new IT_Mkbuttonsize()),
+				TweakControlFactory.CreateTweaker( new IT_wdboost()),
+				TweakControlFactory.CreateTweaker( new LocalMachineIntervalSetting()),
+				TweakControlFactory.CreateTweaker( new MailTweakers.OutlookTodayPageLocation())
 			})
 		});
-	}
-
-	private static GroupListControl BuildPage6()
-	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page6Panel() });
-	}
-
-	private static GroupListControl BuildPage7()
-	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page7Panel1(), new Page7Panel2() });
 	}
 
 	private static GroupListControl BuildPage8()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-			new TweakSection("", IconLoader.GetIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet1())),
-			new TweakSection("", IconLoader.GetIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet2())),
-			new TweakSection("", IconLoader.GetIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet3())),
-			new TweakSection("", IconLoader.GetIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet4())),
-			new TweakSection("", IconLoader.GetIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet5()))
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet1())),
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet2())),
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet3())),
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet4()))
 		});
-	}
-
-	private static GroupListControl BuildPage9()
-	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page9Panel() });
-	}
-
-	private static GroupListControl BuildPage10()
-	{
-		return new Page10Control();
 	}
 
 	private static GroupListControl BuildPage11()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
-			new TweakSection("", IconLoader.GetIcon(""), Platform.IsVista(), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page11Tweak1()),
-				TweakControlFactory.CreateTweaker( new Page11Tweak2()),
-				TweakControlFactory.CreateTweaker( new Page11Tweak3()),
-				AppConstants.ExtraTweakControl,
-				TweakControlFactory.CreateTweaker( new Page11Select1()),
-				TweakControlFactory.CreateTweaker( new Page11Select2())
+			new TweakSection("", ResourceImages.LoadIcon(""), Platform.IsVista(), new Control[]{
+				TweakControlFactory.CreateTweaker( new CurrentUserBoolTweaker2()),
+				TweakControlFactory.CreateTweaker( new MachineFlagTweak()),
+				TweakControlFactory.CreateTweaker( new StringMatchTweaker()),
+				ProductSettings.UiHost,
+				TweakControlFactory.CreateTweaker( new MultiChoiceTweaker()),
+				TweakControlFactory.CreateTweaker( new RegistryChoiceTweak())
 			})
 		});
-	}
-
-	private static GroupListControl BuildPage12()
-	{
-		return new Page12Control();
-	}
-
-	private static GroupListControl BuildPage13()
-	{
-		return new Page13Control();
 	}
 
 	private static GroupListControl BuildControlPanelPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
-					new TweakSection("Control Panel", IconLoader.GetIcon("controlpanel"), new Control[]{
+					new TweakSection("Control Panel", ResourceImages.LoadIcon("controlpanel"), new Control[]{
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideAddHardware()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideAddRemovePrograms()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideDesktop()),
@@ -277,7 +213,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideWirelessLink( ))
 						}),
 
-					new TweakSection( "Control Panel: Disable",   IconLoader.GetIcon("controlpanel"), new Control[]{
+					new TweakSection( "Control Panel: Disable",   ResourceImages.LoadIcon("controlpanel"), new Control[]{
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.DisableAddRemovePrograms()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.DisableAddPrograms ()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.DisableChangeRemovePrograms()),
@@ -287,7 +223,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideAddProgramsFromMicrosoft()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideAddProgramsFromNetwork())}),
 
-					new TweakSection("Control Panel: Active Desktop", IconLoader.GetIcon("color"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
+					new TweakSection("Control Panel: Active Desktop", ResourceImages.LoadIcon("color"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
 						TweakControlFactory.CreateTweaker(new ControlPanelTweaks.DenyAccessToDisplay()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.DisableAnimationSettings()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.DisableColourScheme()),
@@ -299,13 +235,13 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker(  new ControlPanelTweaks.HideDisplayThemes())
 						}),
 
-					new TweakSection("Control Panel: Vista Additional Features", IconLoader.GetIcon("scheduled"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
+					new TweakSection("Control Panel: Vista Additional Features", ResourceImages.LoadIcon("scheduled"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
 						TweakControlFactory.CreateTweaker(new ControlPanelTweaks.VistaTurnOnOEM()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.VistaTurnOnPerfomanceCenter()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.VistaTurnOnPerfomanceProblems())
 						}),
 
-					new TweakSection("Control Panel: Region",   IconLoader.GetIcon("005"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
+					new TweakSection("Control Panel: Region",   ResourceImages.LoadIcon("005"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideAdministrative()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideGeographicLocation()),
 						TweakControlFactory.CreateTweaker( new ControlPanelTweaks.HideSelectLanguage()),
@@ -313,44 +249,11 @@ internal static class PageCatalog
 			});
 	}
 
-	private static GroupListControl BuildPage15()
-	{
-		return new GroupListControl("", false, new StyledPanel[]{ new Page15Panel1(), new Page15Panel2(), new Page15Panel3() });
-	}
-
-	private static GroupListControl BuildPage16()
-	{
-		return new Page16Control();
-	}
-
-	private static GroupListControl BuildPage17()
-	{
-		return new GroupListControl("", new StyledPanel[]{
-			new TweakSection("", IconLoader.GetIcon(""), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page17Select1())
-			}),
-			new TweakSection("", IconLoader.GetIcon(""), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page17Select2())
-			})
-		});
-	}
-
-	private static GroupListControl BuildPage18()
-	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page18Panel1(), new Page18Panel2() });
-	}
-
 	private static GroupListControl BuildPage19()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
-			new TweakSection("", IconLoader.GetIcon(""), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page19Tweak1(), true),
-				TweakControlFactory.CreateTweaker( new Page19Tweak2()),
-				TweakControlFactory.CreateTweaker( new Page19Tweak3()),
-				TweakControlFactory.CreateTweaker( new Page19Tweak4())
-			}),
-			new TweakSection("", IconLoader.GetIcon(""), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page19Select1())
+			new TweakSection("", ResourceImages.LoadIcon(""), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
+				TweakControlFactory.CreateTweaker( new VistaCurrentUserFlagTweak(), true)
 			})
 		});
 	}
@@ -358,7 +261,7 @@ internal static class PageCatalog
 	private static GroupListControl BuildSecurityPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
-				new TweakSection("Security",  IconLoader.GetIcon("nada"), new Control[]{
+				new TweakSection("Security",  ResourceImages.LoadIcon("nada"), new Control[]{
 						 TweakControlFactory.CreateTweaker(new SecurityTweaks.Disable83NameCreationOnNTFS() ),
 						 TweakControlFactory.CreateTweaker(new SecurityTweaks.DisableNTFSLastAccessTimeStamp() ),
 						 TweakControlFactory.CreateTweaker(new SecurityTweaks.DisableWindowsFileProtection() ),
@@ -368,15 +271,10 @@ internal static class PageCatalog
 		});
 	}
 
-	private static GroupListControl BuildPage21()
-	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page21Panel() });
-	}
-
 	private static GroupListControl BuildStartMenuPage()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-					new TweakSection("Windows Start Menu",   IconLoader.GetIcon("aha"), new Control[]{
+					new TweakSection("Windows Start Menu",   ResourceImages.LoadIcon("aha"), new Control[]{
 						TweakControlFactory.CreateTweaker( new StartMenuTweaks.HideMuzicFolder()),
 						TweakControlFactory.CreateTweaker( new StartMenuTweaks.HideControlPanel()),
 						TweakControlFactory.CreateTweaker(new StartMenuTweaks.CascadeControlPanel()),
@@ -406,14 +304,14 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker(  new StartMenuTweaks.ShowAdminTools() )
 						}),
 
-					new TweakSection("Windows Start Menu: Searching",  IconLoader.GetIcon("find_42"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
+					new TweakSection("Windows Start Menu: Searching",  ResourceImages.LoadIcon("find_42"), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{
 						TweakControlFactory.CreateTweaker( new StartMenuTweaks.DontSearchCommunications()),
 						TweakControlFactory.CreateTweaker( new StartMenuTweaks.RemoveSearchComputer() ),
 						TweakControlFactory.CreateTweaker( new StartMenuTweaks.DontSearchFiles()),
 						TweakControlFactory.CreateTweaker( new StartMenuTweaks.DontSearchFavHistory ()),
 						TweakControlFactory.CreateTweaker(  new StartMenuTweaks.DontSearchPrograms())
 						}),
-					new TweakSection("Windows Start Menu: Directory Resort",  IconLoader.GetIcon("23"), new Control[]{
+					new TweakSection("Windows Start Menu: Directory Resort",  ResourceImages.LoadIcon("23"), new Control[]{
 						 TweakControlFactory.CreateTweaker( new StartMenuTweaks.ResortStartMenu())
 						})
 		});
@@ -422,7 +320,7 @@ internal static class PageCatalog
 	private static GroupListControl BuildDesktopPage()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-					new TweakSection("Windows Desktop", IconLoader.GetIcon("desktop"), new Control[]{
+					new TweakSection("Windows Desktop", ResourceImages.LoadIcon("desktop"), new Control[]{
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.ShowMyCompOnDesktop()),
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.RestoreMyDocuments()),
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.RestoreMyNetworkPlaces()),
@@ -435,7 +333,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.NoPropertiesMyDocuments()),
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.NoPropertiesRecycleBin())
 						}),
-				    new TweakSection("Windows Desktop:Shortcuts",  IconLoader.GetIcon("delete"), new Control[]{
+				    new TweakSection("Windows Desktop:Shortcuts",  ResourceImages.LoadIcon("delete"), new Control[]{
 						TweakControlFactory.CreateTweaker( new CreatePrintersFolder()),
 						TweakControlFactory.CreateTweaker( new Desktop.CreateLockComputer()),
 						TweakControlFactory.CreateTweaker( new Desktop.CreateLogOff()),
@@ -445,7 +343,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new Desktop.CreateShutdown()),
 						TweakControlFactory.CreateTweaker( new Desktop.CreateSystemProperties())
 						}),
-					new TweakSection("Windows Desktop: User Interface",    IconLoader.GetIcon("compdesktop"), new Control[]{
+					new TweakSection("Windows Desktop: User Interface",    ResourceImages.LoadIcon("compdesktop"), new Control[]{
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.DeActivateDesktopInfoTip()),
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.DeactivateTaskbarBalloonInfo ()),
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.DisableDeskCleanUp()),
@@ -456,7 +354,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.RemovePrefixToShortcut()),
 						TweakControlFactory.CreateTweaker( new DesktopTweaks.Window3dEffect())
 						}),
-					new TweakSection("Taskbar",   IconLoader.GetIcon("Ovpl_03"), new Control[]{
+					new TweakSection("Taskbar",   ResourceImages.LoadIcon("Ovpl_03"), new Control[]{
 						TweakControlFactory.CreateTweaker( new AutoHideTaskbar()),
 						TweakControlFactory.CreateTweaker( new SecurityTweaks.DisableTaskbarContextMenu()),
 						TweakControlFactory.CreateTweaker( new HideClock()),
@@ -467,7 +365,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new LockTaskBar()),
 						TweakControlFactory.CreateTweaker( new MoveClockToStart())
 					 }),
-					 new TweakSection("Windows Explorer",  IconLoader.GetIcon("WindowsExplorer1"), new Control[]{
+					 new TweakSection("Windows Explorer",  ResourceImages.LoadIcon("WindowsExplorer1"), new Control[]{
 						TweakControlFactory.CreateTweaker( new DisableSEHJIT()),
 						TweakControlFactory.CreateTweaker( new DisableWindowsSecurityOverlayIcon()),
 						TweakControlFactory.CreateTweaker( new DoNotMapExplorerToSlowNetworkLocation()),
@@ -481,7 +379,7 @@ internal static class PageCatalog
 	private static GroupListControl BuildMediaPlayerPage()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-					new TweakSection("Windows Media Player",  IconLoader.GetIcon("network"), new Control[]{
+					new TweakSection("Windows Media Player",  ResourceImages.LoadIcon("network"), new Control[]{
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.DisableCodecDownload() ),
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.DisableDVDDataRetrieval()  ),
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.DisableMPAutorupdate()  ),
@@ -495,7 +393,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.HideSecurityTab()  ),
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.LeaveScreensaverEnabled()  )
 					}),
-					new TweakSection("Windows Media Player Backup",  IconLoader.GetIcon(""), new Control[]{
+					new TweakSection("Windows Media Player Backup",  ResourceImages.LoadIcon(""), new Control[]{
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.Backups.DisableBackupRestore()),
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.Backups.DisableBackupTab()) ,
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.Backups.DisableBackupToCDDV()),
@@ -503,7 +401,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.Backups.DisableBackupToNetwork()),
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.Backups.DisableRestoreTab())
 					}),
-					new TweakSection("Windows Media Player Explorer Integration",  IconLoader.GetIcon("mp + logo"), new Control[]{
+					new TweakSection("Windows Media Player Explorer Integration",  ResourceImages.LoadIcon("mp + logo"), new Control[]{
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.ExplorerIntegration.DisableMPThumbnails()),
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.ExplorerIntegration.DisableNetworkThumbnails()) ,
 						TweakControlFactory.CreateTweaker( new MediaPTweakers.ExplorerIntegration.DisableMPMenuBar())
@@ -514,7 +412,7 @@ internal static class PageCatalog
 	private static GroupListControl BuildErrorReportingPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
-				new TweakSection( "Windows Security Center", IconLoader.GetIcon("Security Center") , new Control[]{
+				new TweakSection( "Windows Security Center", ResourceImages.LoadIcon("Security Center") , new Control[]{
 					 TweakControlFactory.CreateTweaker(new WindowsErrorReports.DisableErrorReporting()   ) ,
 			 			TweakControlFactory.CreateTweaker( new WindowsErrorReports.ShowErrorReportingWindow()  ) ,
 			 			TweakControlFactory.CreateTweaker(new WindowsErrorReports.AutoCloseNonRespondingApps() ),
@@ -528,7 +426,7 @@ internal static class PageCatalog
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
 
-					new TweakSection( "Internet Explorer" ,  IconLoader.GetIcon("ie6_jupitor"), new Control[]{
+					new TweakSection( "Internet Explorer" ,  ResourceImages.LoadIcon("ie6_jupitor"), new Control[]{
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.DisableBrowserToolbarCustomizations()) ,
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.DisableChangesBrowserBar()) ,
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.DisableChangingToolbarSettings() ),
@@ -548,7 +446,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.LockToolbar() ),
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.PromtIEDownload() ) }),
 
-					new TweakSection( "Internet Explorer: Degrade",  IconLoader.GetIcon("xp server XP"), new Control[]{
+					new TweakSection( "Internet Explorer: Degrade",  ResourceImages.LoadIcon("xp server XP"), new Control[]{
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.ResortFavorites()),
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.DisableFavorites() ),
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.DisableFileNew() ),
@@ -565,7 +463,7 @@ internal static class PageCatalog
 
 					new LayerInternetExplorerShortcutPath (),
 
-					new TweakSection( "Internet Explorer: Options Window",  IconLoader.GetIcon("Settings"), new Control[]{
+					new TweakSection( "Internet Explorer: Options Window",  ResourceImages.LoadIcon("Settings"), new Control[]{
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.DisableAccessubilityOptions() ),
 						TweakControlFactory.CreateTweaker( new InternetExplorerTweaks.DisableAutoCompleteForms() ),
 						 TweakControlFactory.CreateTweaker( new InternetExplorerTweaks.DisableInternetConnectionWizard() ),
@@ -578,7 +476,7 @@ internal static class PageCatalog
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.HideProgramsTabIE() ),
 						 TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.HideSecurityTabIE() ) }),
 
-					new TweakSection( "Internet Explorer: Internet Explorer ProhibitBrowserBehavior", IconLoader.GetIcon("acc_security"), new Control[]{
+					new TweakSection( "Internet Explorer: Internet Explorer ProhibitBrowserBehavior", ResourceImages.LoadIcon("acc_security"), new Control[]{
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.ProhibitAddSiteZone() ),
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.ProhibitAdvancedSettings() ),
 						TweakControlFactory.CreateTweaker(new InternetExplorerTweaks.ProhibitAutomaticConfiguration() ),
@@ -607,27 +505,4 @@ internal static class PageCatalog
 		})});
 	}
 
-	private static GroupListControl BuildPage27()
-	{
-		return new GroupListControl("", new StyledPanel[]{ new Page27Panel() });
-	}
-
-	private static GroupListControl BuildPage28()
-	{
-		return new GroupListControl("", new StyledPanel[]{
-			new TweakSection("", IconLoader.GetIcon(""), new Control[]{
-				TweakControlFactory.CreateTweaker( new Page28Tweak())
-			})
-		});
-	}
-
-	private static GroupListControl BuildPage29()
-	{
-		return new GroupListControl("", new StyledPanel[]{ new Page29Panel() });
-	}
-
-	private static GroupListControl BuildPage30()
-	{
-		return new GroupListControl("", new StyledPanel[]{ new Page30Panel1(), new Page30Panel2(), new Page30Panel3() });
-	}
 }

@@ -22,11 +22,11 @@ internal class Program
     {
       try
       {
-        DebugLog.Write(Module.Decrypt("", iii));
-        AppRegistry.Init(Module.Decrypt("", iii), Module.Decrypt("", iii), new Guid(Module.Decrypt("", iii)));
-        SessionInit.Init(AppConstants.ProductName, AppConstants.GetVersion());
+        MessageDialog.WriteLog(Module.Decrypt("", iii));
+        AppRegistry.Init(Module.Decrypt("", iii), Module.Decrypt("", iii), Guid.TryParse(Module.Decrypt("", iii), out Guid id) ? id : Guid.Empty);
+        SessionInit.Init(ProductSettings.ProductName, ProductSettings.Version);
 
-        LocalizationSetup.Init(Assembly.GetAssembly(typeof(AppConstants)), Module.Decrypt("", iii), Module.Decrypt("", iii));
+        LocalizationSetup.Init(Assembly.GetAssembly(typeof(ProductSettings)), Module.Decrypt("", iii), Module.Decrypt("", iii));
 
         bool success;
         using (Mutex mutex = new Mutex(true, string.Format(Module.Decrypt("", iii), Module.Decrypt("", iii)), out success))
@@ -44,7 +44,7 @@ internal class Program
               break;
             }
 
-            if (AppConstants.ShowPlatformNotice &&
+            if (ProductSettings.ShowPlatformNotice &&
                 !(Environment.OSVersion.Version.Major == 6 && Environment.OSVersion.Version.Minor == 0))
             {
               string os = Module.Decrypt("", iii);
@@ -65,23 +65,23 @@ internal class Program
             {
               Application.ThreadException += new ThreadExceptionEventHandler(Application_ThreadException);
 
-              if (!Directory.Exists(AppConstants.DataDirectory))
-                Directory.CreateDirectory(AppConstants.DataDirectory);
+              if (ProductSettings.DataFolderPath.Length > 0 && !Directory.Exists(ProductSettings.DataFolderPath))
+                Directory.CreateDirectory(ProductSettings.DataFolderPath);
 
-              ErrorLog.SaveInfo(Module.Decrypt("", iii));
+              MessageDialog.WriteLog(Module.Decrypt("", iii));
               VistaOnlyAttribute.IsOnVista = Platform.IsVista();
               splashScreen.Start();
               Application.DoEvents();
 
-              if (File.Exists(AppConstants.GetLogFilePath()) &&
-                  new FileInfo(AppConstants.GetLogFilePath()).Length > 5242880L)
-                File.Delete(AppConstants.GetLogFilePath());
+              if (File.Exists(ProductSettings.GetTempFolder()) &&
+                  new FileInfo(ProductSettings.GetTempFolder()).Length > 5242880L)
+                File.Delete(ProductSettings.GetTempFolder());
             }
             catch (Exception ex)
             {
               Cursor.Current = Cursors.Default;
 
-              ErrorLog.Report(ex);
+              MessageDialog.ReportException(ex);
             }
 
             MainForm2 MainForm;
@@ -93,13 +93,13 @@ internal class Program
               Cursor.Current = Cursors.Default;
               Application.Run(MainForm);
 
-              ErrorLog.SaveInfo(Module.Decrypt("", iii));
+              MessageDialog.WriteLog(Module.Decrypt("", iii));
             }
             catch (Exception ex)
             {
               Cursor.Current = Cursors.Default;
 
-              ErrorLog.Report(ex);
+              MessageDialog.ReportException(ex);
             }
 
             break;
@@ -111,7 +111,7 @@ internal class Program
         try
         {
           Cursor.Current = Cursors.Default;
-          ErrorLog.Report(ex);
+          MessageDialog.ReportException(ex);
         }
         catch
         {
@@ -124,7 +124,7 @@ internal class Program
 
   private static void Application_ThreadException(object sender, System.Threading.ThreadExceptionEventArgs e)
   {
-    ErrorLog.Report(e.Exception);
+    MessageDialog.ReportException(e.Exception);
   }
   #endregion Methods
 }

@@ -5,7 +5,6 @@ using System.ComponentModel;
 using System.Threading;
 using System.Drawing.Drawing2D;
 
-using Utils;
 using Interfaces;
 
 public sealed class StatusForm : BaseForm
@@ -72,7 +71,7 @@ public sealed class StatusForm : BaseForm
 
   Label lbStatus;
   Label lbPercent;
-  ProgressStrip pbProgress;
+  LoadingProgressBar pbProgress;
 
   Bitmap bmTitle;
   int percent;
@@ -100,16 +99,16 @@ public sealed class StatusForm : BaseForm
 
     Text = string.Format(Module.Decrypt("", iii));
 
-    lbStatus.Text = string.Format(Module.Decrypt("", iii) + AppConstants.ProductName + Module.Decrypt("", iii));
+    lbStatus.Text = string.Format(Module.Decrypt("", iii) + ProductSettings.ProductName + Module.Decrypt("", iii));
 
-    aboutButton.Visible = false;
-    minimizeButton.Visible = false;
+    helpBox.Visible = false;
+    minimizeBox.Visible = false;
 
     Control.CheckForIllegalCrossThreadCalls = true;
 
-    this.Icon = IconLoader.GetIcon(Module.Decrypt("", iii));
+    this.Icon = ResourceImages.LoadIcon(Module.Decrypt("", iii));
 
-    lbStatus.BackColor = lbPercent.BackColor = pbProgress.BackColor = AppConstants.FormBackground;
+    lbStatus.BackColor = lbPercent.BackColor = pbProgress.BackColor = ProductSettings.PanelBackColor;
   }
   public void Start()
   {
@@ -126,7 +125,7 @@ public sealed class StatusForm : BaseForm
     {
       base.Show();
 
-      pbProgress.Reset();
+      pbProgress.StartAnimation();
     }
 
     while (true)
@@ -149,7 +148,7 @@ public sealed class StatusForm : BaseForm
     lock (locks)
       isActive = false;
 
-    pbProgress.Stop();
+    pbProgress.StopAnimation();
 
     thr.Join();
     Application.DoEvents();
@@ -171,12 +170,12 @@ public sealed class StatusForm : BaseForm
   private void basePanel_Paint(object sender, PaintEventArgs e){ DrawIcon(e.Graphics, -1, -1); }
   private void DrawIcon(Graphics gr, int delta_X, int delta_Y)
   {
-    gr.DrawImage(bmTitle, title.Width + delta_X - IconSize, delta_Y);
+    gr.DrawImage(bmTitle, titleLabel.Width + delta_X - IconSize, delta_Y);
   }
 
   private void RefreshBar()
   {
-    lock (locks) pbProgress.Percent = percent;
+    lock (locks) pbProgress.Progress = percent;
   }
   private void SetText()
   {
@@ -191,31 +190,31 @@ public sealed class StatusForm : BaseForm
   {
     this.lbStatus = new System.Windows.Forms.Label();
     this.lbPercent = new System.Windows.Forms.Label();
-    this.pbProgress = new ProgressStrip();
-    this.basePanel.SuspendLayout();
-    ((System.ComponentModel.ISupportInitialize)(this.minimizeButton)).BeginInit();
-    ((System.ComponentModel.ISupportInitialize)(this.aboutButton)).BeginInit();
-    ((System.ComponentModel.ISupportInitialize)(this.closeButton)).BeginInit();
-    ((System.ComponentModel.ISupportInitialize)(this.iconControl)).BeginInit();
+    this.pbProgress = new LoadingProgressBar();
+    this.panel.SuspendLayout();
+    ((System.ComponentModel.ISupportInitialize)(this.minimizeBox)).BeginInit();
+    ((System.ComponentModel.ISupportInitialize)(this.helpBox)).BeginInit();
+    ((System.ComponentModel.ISupportInitialize)(this.closeBox)).BeginInit();
+    ((System.ComponentModel.ISupportInitialize)(this.titleIconBox)).BeginInit();
     this.SuspendLayout();
 
     // title
-    this.title.Size = new System.Drawing.Size(640, 18);
-    this.title.Text = Module.Decrypt("", 1);
-    this.title.Paint += new System.Windows.Forms.PaintEventHandler(this.title_Paint);
+    this.titleLabel.Size = new System.Drawing.Size(640, 18);
+    this.titleLabel.Text = Module.Decrypt("", 1);
+    this.titleLabel.Paint += new System.Windows.Forms.PaintEventHandler(this.title_Paint);
 
     // basePanel
-    this.basePanel.Controls.Add(this.lbPercent);
-    this.basePanel.Controls.Add(this.lbStatus);
-    this.basePanel.Controls.Add(this.pbProgress);
-    this.basePanel.Size = new System.Drawing.Size(414, 91);
-    this.basePanel.Paint += new System.Windows.Forms.PaintEventHandler(this.basePanel_Paint);
+    this.panel.Controls.Add(this.lbPercent);
+    this.panel.Controls.Add(this.lbStatus);
+    this.panel.Controls.Add(this.pbProgress);
+    this.panel.Size = new System.Drawing.Size(414, 91);
+    this.panel.Paint += new System.Windows.Forms.PaintEventHandler(this.basePanel_Paint);
 
-    // minimizeButton
-    this.minimizeButton.Location = new System.Drawing.Point(619, 0);
+    // minimizeBox
+    this.minimizeBox.Location = new System.Drawing.Point(619, 0);
 
-    // aboutButton
-    this.aboutButton.Location = new System.Drawing.Point(601, 0);
+    // helpBox
+    this.helpBox.Location = new System.Drawing.Point(601, 0);
 
     // lbStatus
     this.lbStatus.AutoEllipsis = true;
@@ -241,7 +240,7 @@ public sealed class StatusForm : BaseForm
     this.pbProgress.Name = Module.Decrypt("", 1);
     this.pbProgress.Size = new System.Drawing.Size(391, 15);
     this.pbProgress.TabIndex = 0;
-    this.pbProgress.Percent = 0;
+    this.pbProgress.Progress = 0;
 
     // Form
     this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
@@ -251,11 +250,11 @@ public sealed class StatusForm : BaseForm
     this.Name = Module.Decrypt("", 1);
     this.Text = Module.Decrypt("", 1);
     this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.Form_FormClosing);
-    this.basePanel.ResumeLayout(false);
-    ((System.ComponentModel.ISupportInitialize)(this.minimizeButton)).EndInit();
-    ((System.ComponentModel.ISupportInitialize)(this.aboutButton)).EndInit();
-    ((System.ComponentModel.ISupportInitialize)(this.closeButton)).EndInit();
-    ((System.ComponentModel.ISupportInitialize)(this.iconControl)).EndInit();
+    this.panel.ResumeLayout(false);
+    ((System.ComponentModel.ISupportInitialize)(this.minimizeBox)).EndInit();
+    ((System.ComponentModel.ISupportInitialize)(this.helpBox)).EndInit();
+    ((System.ComponentModel.ISupportInitialize)(this.closeBox)).EndInit();
+    ((System.ComponentModel.ISupportInitialize)(this.titleIconBox)).EndInit();
     this.ResumeLayout(false);
   }
 

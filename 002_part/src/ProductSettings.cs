@@ -99,6 +99,21 @@ public class ProductSettings {
 
     public static readonly Guid ProductGuid;
 
+    public static readonly bool IsDarkTheme;
+    public static readonly bool IsCompactMode;
+
+    /// <summary>
+    /// Show the notice at start on a system other than the one the program is made for.
+    /// </summary>
+    public static bool ShowPlatformNotice;
+
+    /// <summary>
+    /// The registry name of the status panel's state.
+    /// </summary>
+    public static string GetStateKey() {
+        return "StatusPanel";
+    }
+
     public static string GetDataFolder() {
         /* Eight */
         const System.Int32 t = 8;
