@@ -13,16 +13,18 @@ public class ExistingTweaksTests
         .Where(t => t.BaseType == typeof(object) && new[] { "MailTweakers", "SecurityTweaks", "StartMenuTweaks", "RecentCleaner", "SystemTools" }.Contains(t.Namespace))
         .ToArray();
 
+    // Every boolean tweak of the library: the existing ones and those of the policy files beside them.
     public static IEnumerable<object[]> BooleanTweaks()
     {
-        return Tweaks.Where(t => typeof(IBooleanTweaker).IsAssignableFrom(t)).Select(t => new object[] { t.FullName });
+        return typeof(StartMenuTweaks.HideRun).Assembly.GetTypes()
+            .Where(t => t.IsPublic && !t.IsAbstract && typeof(IBooleanTweaker).IsAssignableFrom(t)).Select(t => new object[] { t.AssemblyQualifiedName });
     }
 
     [Theory]
     [MemberData(nameof(BooleanTweaks))]
     public void BooleanTweakReadsBackWhatItWrites(string type)
     {
-        var tweak = (IBooleanTweaker)Activator.CreateInstance(Tweaks.Single(t => t.FullName == type));
+        var tweak = (IBooleanTweaker)Activator.CreateInstance(Type.GetType(type));
         tweak.Value = true;
         Assert.True(tweak.Value);
         tweak.Value = false;

@@ -10,35 +10,10 @@ public class PoliciesPart1Tests
     const string ExplorerPolicies = @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer";
     const string DisallowCpl = ExplorerPolicies + @"\DisallowCpl";
 
-    static readonly Type[] Security = { typeof(SecurityTweaks.Disable83NameCreationOnNTFS), typeof(SecurityTweaks.DisableNTFSLastAccessTimeStamp),
-        typeof(SecurityTweaks.DisableTaskbarContextMenu), typeof(SecurityTweaks.DisableWindowsFileProtection), typeof(SecurityTweaks.HDBootDefrag),
-        typeof(SecurityTweaks.HDClearPagefileOnShutdown), typeof(SecurityTweaks.OptimizeHardDriveWhenIdle) };
-
-    static readonly Type[] Tweaks = typeof(ControlPanelTweaks.HideODBC).Assembly.GetTypes()
-        .Where(t => !t.IsAbstract && typeof(IBooleanTweaker).IsAssignableFrom(t) && (Security.Contains(t)
-            || new[] { "ControlPanelTweaks", "WindowsErrorReports", "MediaPTweakers" }.Any(n => t.Namespace != null && t.Namespace.StartsWith(n))))
-        .ToArray();
-
-    public static IEnumerable<object[]> All()
-    {
-        return Tweaks.Select(t => new object[] { t.FullName });
-    }
-
     static object Read(RegistryKey root, string key, string name)
     {
         using (RegistryKey k = root.OpenSubKey(key))
             return k == null ? null : k.GetValue(name);
-    }
-
-    [Theory]
-    [MemberData(nameof(All))]
-    public void TrueThenFalseReadsBack(string type)
-    {
-        var tweak = (IBooleanTweaker)Activator.CreateInstance(Tweaks.Single(t => t.FullName == type));
-        tweak.Value = true;
-        Assert.True(tweak.Value);
-        tweak.Value = false;
-        Assert.False(tweak.Value);
     }
 
     [Fact]

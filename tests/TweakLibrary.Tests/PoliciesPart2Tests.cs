@@ -8,33 +8,6 @@ using Xunit;
 
 public class PoliciesPart2Tests
 {
-    static readonly Type[] Unqualified = { typeof(AutoHideTaskbar), typeof(HideClock), typeof(HideSystemTray), typeof(HideTaskbar),
-        typeof(HideTaskbarGroups), typeof(HideWeb), typeof(LockTaskBar), typeof(MoveClockToStart), typeof(DisableSEHJIT),
-        typeof(DisableWindowsSecurityOverlayIcon), typeof(DoNotMapExplorerToSlowNetworkLocation), typeof(ExplorerOptimization),
-        typeof(HideBrowseButtons), typeof(ShowDrivesWithNoMedia) };
-
-    static readonly Type[] Tweaks = typeof(HideClock).Assembly.GetTypes()
-        .Where(t => !t.IsAbstract && (t.Namespace == "InternetExplorerTweaks" || t.Namespace == "DesktopTweaks" || Unqualified.Contains(t)))
-        .ToArray();
-
-    public static IEnumerable<object[]> BooleanTweaks()
-    {
-        return Tweaks.Where(t => typeof(IBooleanTweaker).IsAssignableFrom(t)).Select(t => new object[] { t.FullName });
-    }
-
-    [Theory]
-    [MemberData(nameof(BooleanTweaks))]
-    public void BooleanTweakReadsBackWhatItWrites(string type)
-    {
-        var tweak = (IBooleanTweaker)Activator.CreateInstance(Tweaks.Single(t => t.FullName == type));
-        tweak.Value = true;
-        Assert.True(tweak.Value);
-        tweak.Value = false;
-        Assert.False(tweak.Value);
-        tweak.Value = true;
-        Assert.True(tweak.Value);
-    }
-
     [Fact]
     public void StringTweakWritesStringsAndDeletesTheNullSide()
     {
