@@ -12,7 +12,7 @@ public class MessageDialogTests
         var timer = new Timer { Interval = 50 };
         timer.Tick += (s, e) =>
         {
-            var form = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Visible && pick(f));
+            var form = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Visible && f.Modal && pick(f));
             if (form == null)
                 return;
             timer.Stop();
