@@ -5,32 +5,19 @@ using Microsoft.Win32;
 /// Base of the tweaks that stand for one registry DWORD: True writes OnValue; False writes OffValue,
 /// or deletes the value where there is none (a policy left unset).
 /// </summary>
-public abstract class RegistryDwordTweak : Interfaces.IBooleanTweaker
+public abstract class RegistryDwordTweak : RegistryValueTweak
 {
-    private readonly RegistryKey root;
-    private readonly string key;
-    private readonly string valueName;
     private readonly int onValue;
     private readonly int? offValue;
 
     protected RegistryDwordTweak(string name, RegistryKey root, string key, string valueName, int onValue = 1, int? offValue = null)
+        : base(name, root, key, valueName)
     {
-        Name = name;
-        this.root = root;
-        this.key = key;
-        this.valueName = valueName;
         this.onValue = onValue;
         this.offValue = offValue;
     }
 
-    public string Name { get; }
-
-    public string Description
-    {
-        get { return string.Empty; }
-    }
-
-    public bool Value
+    public override bool Value
     {
         get { return Convert.ToInt32(RegistryHelper.GetValue(root, key, valueName, offValue ?? ~onValue)) == onValue; }
         set

@@ -5,32 +5,19 @@ using Microsoft.Win32;
 /// Base of the tweaks that stand for one registry string value ("yes"/"no", "1"/"0", ...):
 /// True writes OnValue, False writes OffValue; a null side deletes the value instead.
 /// </summary>
-public abstract class RegistryStringTweak : Interfaces.IBooleanTweaker
+public abstract class RegistryStringTweak : RegistryValueTweak
 {
-    private readonly RegistryKey root;
-    private readonly string key;
-    private readonly string valueName;
     private readonly string onValue;
     private readonly string offValue;
 
     protected RegistryStringTweak(string name, RegistryKey root, string key, string valueName, string onValue, string offValue)
+        : base(name, root, key, valueName)
     {
-        Name = name;
-        this.root = root;
-        this.key = key;
-        this.valueName = valueName;
         this.onValue = onValue;
         this.offValue = offValue;
     }
 
-    public string Name { get; }
-
-    public string Description
-    {
-        get { return string.Empty; }
-    }
-
-    public bool Value
+    public override bool Value
     {
         get { return Equals(RegistryHelper.GetValue(root, key, valueName, null) as string, onValue); }
         set
