@@ -104,7 +104,8 @@ public sealed class StatusForm : BaseForm
     helpBox.Visible = false;
     minimizeBox.Visible = false;
 
-    Control.CheckForIllegalCrossThreadCalls = true;
+    // Mono alone: its X11 driver also handles the splash window's events on the main thread, which this check would stop.
+    Control.CheckForIllegalCrossThreadCalls = Type.GetType("Mono.Runtime") == null;
 
     this.Icon = ResourceImages.LoadIcon(Module.Decrypt("", iii));
 

@@ -26,6 +26,16 @@ public class MainWindowTests
 		return form;
 	}
 
+	/// <summary>Runs Program.Main on its own STA thread, as a start does; when the thread ends, Mono frees the
+	/// single-instance mutex that Main leaves owned, so that the next start passes its check.</summary>
+	private static void RunMain()
+	{
+		var thread = new Thread(() => typeof(MainForm2).Assembly.GetType("Program").GetMethod("Main", Private).Invoke(null, null));
+		thread.SetApartmentState(ApartmentState.STA);
+		thread.Start();
+		thread.Join();
+	}
+
 	private static void Pending(bool changed) => typeof(ChangeTracker).GetField("changed", Private).SetValue(null, changed);
 
 	/// <summary>Runs action; every dialog of type T that opens meanwhile is answered with result. Gives the number answered.</summary>
@@ -182,6 +192,37 @@ public class MainWindowTests
 		}
 	}
 
+	/// <summary>Program.Main in an application domain of its own, so that the start is as cold as a real one.</summary>
+	public class ColdStart : MarshalByRefObject
+	{
+		/// <summary>Gives the forms open when the main window first shows (or a dialog first opens), then closes them.</summary>
+		public string[] Run()
+		{
+			string[] open = null;
+			Application.Idle += (s, e) =>
+			{
+				Form[] forms = Application.OpenForms.Cast<Form>().ToArray();
+				if (open == null && forms.OfType<MainForm2>().Any(f => f.Visible) || forms.Any(f => f.Modal))
+				{
+					open = open ?? forms.Select(f => f.GetType().Name).ToArray();
+					foreach (Form form in forms.Reverse())
+						form.Close();
+				}
+			};
+			RunMain();
+			return open;
+		}
+	}
+
+	[Fact]
+	public void StartClosesTheSplashAndLeavesTheMainWindowAlone()
+	{
+		AppDomain domain = AppDomain.CreateDomain("start", null, AppDomain.CurrentDomain.SetupInformation);
+		var start = (ColdStart)domain.CreateInstanceAndUnwrap(typeof(ColdStart).Assembly.FullName, typeof(ColdStart).FullName);
+		Assert.Equal(new[] { nameof(MainForm2) }, start.Run());
+		AppDomain.Unload(domain);
+	}
+
 	[Fact]
 	public void PlatformNoticeCancelEndsTheStart()
 	{
@@ -199,8 +240,7 @@ public class MainWindowTests
 		Application.Idle += watch;
 		try
 		{
-			MethodInfo main = typeof(MainForm2).Assembly.GetType("Program").GetMethod("Main", Private);
-			Assert.Equal(1, Answering<UpdateNoticeDialog>(DialogResult.Cancel, () => main.Invoke(null, null)));
+			Assert.Equal(1, Answering<UpdateNoticeDialog>(DialogResult.Cancel, RunMain));
 			Assert.False(windowOpened);
 		}
 		finally
