@@ -174,7 +174,7 @@ public sealed partial class MainForm2 : BaseForm
             content.ShowCurrentData();
 
             if (page.RequiresAdmin() && !SystemHelper.IsAdministrator())
-                new AccessDeniedForm(page.GetTitle()).ShowDialog();
+                using (AccessDeniedForm dialog = new AccessDeniedForm(page.GetTitle())) dialog.ShowDialog();
         }
         catch (Exception ex)
         {
@@ -276,7 +276,7 @@ public sealed partial class MainForm2 : BaseForm
 
                 if (page.RequiresAdmin() && !SystemHelper.IsAdministrator())
                 {
-                    new AccessDeniedForm(page.GetTitle()).ShowDialog();
+                    using (AccessDeniedForm dialog = new AccessDeniedForm(page.GetTitle())) dialog.ShowDialog();
                     return;
                 }
 

@@ -98,6 +98,7 @@ internal class Program
             catch (Exception ex)
             {
               Cursor.Current = Cursors.Default;
+              splashScreen.Stop();
 
               MessageDialog.ReportException(ex);
             }

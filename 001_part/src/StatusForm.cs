@@ -47,6 +47,7 @@ public sealed class StatusForm : BaseForm
 
       Icon i = new Icon(value, IconSize, IconSize);
       bmTitle = i.ToBitmap();
+      i.Dispose();
 
       if (bmTitle.Height != IconSize)
       {
@@ -59,6 +60,7 @@ public sealed class StatusForm : BaseForm
         gr.DrawImage(bmTitle, 0, 0, IconSize, IconSize);
 
         gr.Dispose();
+        bmTitle.Dispose();
 
         bmTitle = bm;
       }

@@ -90,6 +90,7 @@ public class HoverImageLabel : Label, ISupportInitialize
                     {
                         if (g != null)
                             g.Dispose();
+                        p.Dispose();
                     }
                 }
 
@@ -123,6 +124,7 @@ public class HoverImageLabel : Label, ISupportInitialize
                     {
                         if (g!= null)
                             g.Dispose();
+                        p.Dispose();
                     }
                 }
 

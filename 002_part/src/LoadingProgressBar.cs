@@ -54,6 +54,9 @@ public class LoadingProgressBar : UserControl
 
             if (m_nValue > 0)
                 g.DrawString((m_nValue * 100 / Width) + "%", Font, brush, (Width / 2) - 10, 1);
+
+            blackPen.Dispose();
+            borderPen.Dispose();
         }
     }
 
@@ -99,7 +102,7 @@ public class LoadingProgressBar : UserControl
                     if (!Active)
                         return;
 
-                    Invoke(new MethodInvoker(Refresh));
+                    BeginInvoke(new MethodInvoker(Refresh));
                 }
             }
             catch

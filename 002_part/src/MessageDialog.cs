@@ -30,6 +30,7 @@ public sealed partial class MessageDialog : BaseForm
         mb.label_message.Text = message;
         mb.Text = title;
         mb.ShowDialog();
+        mb.Dispose();
     }
 
     public static void ReportException(Exception e)
@@ -47,6 +48,7 @@ public sealed partial class MessageDialog : BaseForm
             {
                 ef.ShowDialog();
             }
+            ef.Dispose();
 
         }
         catch
@@ -85,6 +87,7 @@ public sealed partial class MessageDialog : BaseForm
         mb.label_message.Text = message;
         mb.Text = "Error";
         mb.ShowDialog();
+        mb.Dispose();
     }
 
     public static void ShowNotice(string message)
@@ -101,6 +104,7 @@ public sealed partial class MessageDialog : BaseForm
         mb.ShowInTaskbar = ShowInTaskbar;
         WriteLog(message);
         mb.ShowDialog();
+        mb.Dispose();
     }
     #endregion
 
@@ -116,6 +120,7 @@ public sealed partial class MessageDialog : BaseForm
         mb.linkLabel_ok.Visible = false;
 
         mb.ShowDialog();
+        mb.Dispose();
 
         return mb.DialogResult;
     }

@@ -43,11 +43,11 @@ public static class ResourceImages
         {
             if (lockedImage == null)
                 if (ProductSettings.IsLocked)
-                    lockedImage = (Image) LoadBitmap(Module.a(string.Empty, t)).Clone();
+                    using (Image image = LoadBitmap(Module.a(string.Empty, t))) lockedImage = (Image) image.Clone();
                 else if (ProductSettings.UseCachedImages)
-                    lockedImage = (Image) LoadBitmap(Module.a(string.Empty, t)).Clone();
+                    using (Image image = LoadBitmap(Module.a(string.Empty, t))) lockedImage = (Image) image.Clone();
                 else
-                    lockedImage = (Image) LoadBitmap(Module.a(string.Empty, t)).Clone();
+                    using (Image image = LoadBitmap(Module.a(string.Empty, t))) lockedImage = (Image) image.Clone();
 
             return lockedImage;
         }
@@ -338,6 +338,8 @@ public static class ResourceImages
             graphics.InterpolationMode = InterpolationMode.HighQualityBicubic;
             graphics.DrawImage(iconBitmap, 0, 0, size.Width, size.Height);
             graphics.Dispose();
+            iconBitmap.Dispose();
+            stream?.Dispose();
             return resized;
         }
         catch (Exception e)

@@ -22,34 +22,34 @@ Public MustInherit Class PacedRequester
     Protected Function IsKeyEmpty(ByVal parentKey As RegistryKey, ByVal subKeyName As String) As Boolean
         SyncLock GetType(PacedRequester)
             Try
-                Dim key As RegistryKey
-                key = parentKey.OpenSubKey(subKeyName, False)
+                Using key As RegistryKey = parentKey.OpenSubKey(subKeyName, False)
 
 
-                If Not (key Is Nothing) Then
-                    If key.ValueCount < 2 Then
-                        If key.GetValue("", Nothing) Is Nothing Then
-                            Dim names As String()
-                            names = key.GetValueNames
+                    If Not (key Is Nothing) Then
+                        If key.ValueCount < 2 Then
+                            If key.GetValue("", Nothing) Is Nothing Then
+                                Dim names As String()
+                                names = key.GetValueNames
 
-                            Dim index As Integer = 0
-                            Do While index < names.Length
-                                Dim name As String
-                                name = names(index)
+                                Dim index As Integer = 0
+                                Do While index < names.Length
+                                    Dim name As String
+                                    name = names(index)
 
-                                If Not (name = "") Then
-                                    Return False
-                                End If
+                                    If Not (name = "") Then
+                                        Return False
+                                    End If
 
-                                index += 1
-                            Loop
+                                    index += 1
+                                Loop
 
-                            Return True
+                                Return True
+                            End If
                         End If
+                    Else
+                        Return False
                     End If
-                Else
-                    Return False
-                End If
+                End Using
 
             Catch ex As CancelledException
                 Throw

@@ -9,7 +9,7 @@ Public Class RegistryCleaner
 
         Dim subKey As RegistryKey
         Try
-            subKey = pregPath.OpenSubKey(names, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.Delete)
+            subKey = pregPath.OpenSubKey(names, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.Delete Or RegistryRights.ReadPermissions)
         Catch
             Return False
         End Try
@@ -19,11 +19,12 @@ Public Class RegistryCleaner
         End If
 
         Dim palRegistrySecurity As RegistrySecurity = subKey.GetAccessControl()
+        subKey.Close()
         Dim authRules As System.Security.AccessControl.AuthorizationRuleCollection = palRegistrySecurity.GetAccessRules(True, True, GetType(System.Security.Principal.NTAccount))
 
         For Each authRule As RegistryAccessRule In authRules
 
-            If InStr(authRule.RegistryRights.ToString().ToLower, "deletesubkey") > 0 Then
+            If (authRule.RegistryRights And RegistryRights.Delete) = RegistryRights.Delete Then
                 Return True
             End If
         Next
@@ -43,7 +44,7 @@ Public Class RegistryCleaner
                 Return False
             End If
 
-            Shell("Regini.exe" + """" + " " + pregPath.ToString + names + """" + " " + ":S:Administrators (OI)(CI) " + """" + dregCommandString + """" + " " + "/Grant " + dregCommandString + ":(OI)(CI)" + "F" + """" + " " + "/C", AppWinStyle.Hide, True, 1000)
+            Shell("Regini.exe" + " " + """" + pregPath.ToString + "\" + names + """" + " " + ":S:Administrators (OI)(CI) " + """" + dregCommandString + """" + " " + "/Grant " + """" + dregCommandString + ":(OI)(CI)" + "F" + """" + " " + "/C", AppWinStyle.Hide, True, 1000)
 
             Return True
 

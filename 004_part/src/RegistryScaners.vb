@@ -101,6 +101,7 @@ Public Class RegistryKeyScanner
             If nnn Is Nothing Then Exit Sub
 
             sb = nnn.GetSubKeyNames
+            nnn.Close()
 
             i = 0
             While i < sb.Length

@@ -155,6 +155,7 @@ Public Class RegistryScanner
             If (rKey Is Nothing) Then Exit Sub
 
             nmaes = rKey.GetSubKeyNames
+            rKey.Close()
             For x As Integer = 0 To nmaes.Length - 1
                 item = nmaes(x)
                 Try
@@ -194,6 +195,7 @@ Public Class RegistryScanner
             subkey = A_0.OpenSubKey(A_1, False)
             If subkey Is Nothing Then Exit Sub
             nmaes = subkey.GetSubKeyNames
+            subkey.Close()
 
             For x As Integer = 0 To nmaes.Length - 1
                 item = nmaes(x)
@@ -308,6 +310,7 @@ Public Class RegistryScanner
                     MessageDialog.LogException(ex)
                 End Try
             Next
+            ag.Close()
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
@@ -325,6 +328,7 @@ Public Class RegistryScanner
             If subkey Is Nothing Then Exit Sub
 
             nmaes = subkey.GetSubKeyNames
+            subkey.Close()
             For x As Integer = 0 To nmaes.Length - 1
                 item = nmaes(x)
 
@@ -402,6 +406,7 @@ Public Class RegistryScanner
                     MessageDialog.LogException(ex)
                 End Try
             Next
+            ag.Close()
         Catch ex As CancelledException
             Throw
         Catch ex As Exception

@@ -51,7 +51,10 @@ Public NotInheritable Class ScanSettings
             Next
 
             For Each subFolder In folder.GetDirectories()
-                total = (total + FileSystemHelper.CalculateSize(subFolder))
+                Try
+                    total = (total + FileSystemHelper.CalculateSize(subFolder))
+                Catch ex As UnauthorizedAccessException
+                End Try
             Next
 
             Return total

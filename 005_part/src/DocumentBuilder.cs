@@ -69,9 +69,10 @@ public class DocumentBuilder
 			this.BuildLines();
 			this.BuildCells();
 		}
-		if (this.refreshed != null)
+		EventHandler eventHandler = this.refreshed;
+		if (eventHandler != null)
 		{
-			this.refreshed(this, EventArgs.Empty);
+			eventHandler(this, EventArgs.Empty);
 		}
 	}
 

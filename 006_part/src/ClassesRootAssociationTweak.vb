@@ -28,14 +28,14 @@ Public Class ClassesRootAssociationTweak
         End Get
         Set(ByVal Value As Boolean)
             If Value Then
-                RegistryHelper.SetValue(Registry.ClassesRoot, "*\command", "", "Notepad", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "", "", "", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "*\command", "", """%l""", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "", "", "", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "*\command", "", "Notepad", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "", "", "", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "*\command", "", """%l""", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, "", "", "", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit\command", "", "notepad.exe %1", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit", "", "", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open\command", "", "mshta.exe %1", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open", "", "", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit\command", "", "notepad.exe %1", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit", "", "", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open\command", "", "mshta.exe %1", RegistryValueKind.String)
+                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open", "", "", RegistryValueKind.String)
             Else
                 RegistryHelper.DeleteKey(Registry.ClassesRoot, ".hta\shell\edit")
                 RegistryHelper.DeleteKey(Registry.ClassesRoot, ".hta\shell\open")

@@ -15,11 +15,11 @@ Public Class CurrentUserDwordTweakOne
     End Property
     Private Property Value As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "NoOpenWith", 0, True)
+            Return RegistryHelper.GetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "WebView", 1, False)
         End Get
         Set(value As Boolean)
-            If value Then RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "NoOpenWith", 1, RegistryValueKind.DWord) Else _
-            RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "NoOpenWith", 0, RegistryValueKind.DWord)
+            If value Then RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "WebView", 0, RegistryValueKind.DWord) Else _
+            RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced", "WebView", 1, RegistryValueKind.DWord)
         End Set
     End Property
 End Class

@@ -15,11 +15,11 @@ Public Class CurrentUserDwordTweakThree
     End Property
     Private Property Value As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoThumbnailCache", 0, True)
+            Return RegistryHelper.GetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "TaskbarNoThumbnail", 0, True)
         End Get
         Set(value As Boolean)
-            If value Then RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoThumbnailCache", 1, RegistryValueKind.DWord) Else _
-            RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "NoThumbnailCache", 0, RegistryValueKind.DWord)
+            If value Then RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "TaskbarNoThumbnail", 1, RegistryValueKind.DWord) Else _
+            RegistryHelper.SetValue(Registry.CurrentUser, "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer", "TaskbarNoThumbnail", 0, RegistryValueKind.DWord)
         End Set
     End Property
 End Class

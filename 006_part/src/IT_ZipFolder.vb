@@ -25,7 +25,7 @@ Public Class IT_ZipFolder
             If value Then
                 RegistryHelper.SetValue(Registry.ClassesRoot, "Folder", "", ".zip\CompressedFolder", RegistryValueKind.String)
             Else
-                RegistryHelper.DeleteKey(Registry.ClassesRoot, "Folder")
+                RegistryHelper.DeleteValue(Registry.ClassesRoot, "Folder", "")
             End If
         End Set
     End Property

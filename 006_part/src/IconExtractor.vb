@@ -15,7 +15,10 @@ Public Module IconExtractor
 
     Public Function GetIconBitmap(ByVal file As String, ByVal resourceId As Integer) As Bitmap
         Try
-            Return Bitmap.FromHicon(ExtractIcon(Marshal.GetHINSTANCE(Reflection.Assembly.GetExecutingAssembly().GetModules()(0)), file, resourceId))
+            Dim hIcon As IntPtr = ExtractIcon(Marshal.GetHINSTANCE(Reflection.Assembly.GetExecutingAssembly().GetModules()(0)), file, resourceId)
+            Dim resBitmap As Bitmap = Bitmap.FromHicon(hIcon)
+            DestroyIcon(hIcon.ToInt32())
+            Return resBitmap
         Catch ex As Exception
         End Try
         Return Nothing
@@ -45,9 +48,9 @@ Public Module IconExtractor
             SHGetFileInfo(path, 256, info, infoSize, flags)
             Dim resIcon As Icon = Icon.FromHandle(info.IconHandle)
             If savePath IsNot Nothing AndAlso savePath <> "" Then
-                Dim stream As New IO.FileStream(savePath, IO.FileMode.Create)
-                resIcon.Save(stream)
-                stream.Close()
+                Using stream As New IO.FileStream(savePath, IO.FileMode.Create)
+                    resIcon.Save(stream)
+                End Using
             End If
             LoadedIcons.Add(resIcon)
             Return resIcon

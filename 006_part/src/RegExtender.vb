@@ -13,6 +13,7 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
                 CurrentKey = RootKey.OpenSubKey(subkey)
                 Dim objval As Object
                 objval = CurrentKey.GetValue(valueename)
+                CurrentKey.Close()
                 If objval Is Nothing Then Return False
                 If objval = 1 Then
                     Return True
@@ -107,6 +108,7 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
                 Else
                     CurrentKey.DeleteValue(valueename, False)
                 End If
+                CurrentKey.Close()
             Catch
 
             End Try
@@ -156,8 +158,9 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
         Public Shared Sub WriteString(ByVal subkey As String, ByVal valueename As String, ByVal str As String)
             Try
-                Dim rmk As Microsoft.Win32.RegistryKey = RootKey.CreateSubKey(subkey)
-                rmk.SetValue(valueename, str, Microsoft.Win32.RegistryValueKind.String)
+                Using rmk As Microsoft.Win32.RegistryKey = RootKey.CreateSubKey(subkey)
+                    rmk.SetValue(valueename, str, Microsoft.Win32.RegistryValueKind.String)
+                End Using
             Catch
 
             End Try

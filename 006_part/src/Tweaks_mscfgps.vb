@@ -4,6 +4,7 @@ Public Class RegistryFlagTweak
 
     Private Function IsEnabled() As Boolean
         Dim Value As Boolean
+        BaseIsEnabled = False
 
         Try
             CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 4))
@@ -25,6 +26,7 @@ Public Class RegistryFlagTweak
 
     Private Function IsEnabledUbuntu() As Boolean
         Dim Value As Boolean
+        UbuntuIsEnabled = False
 
         Try
             CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 1))

@@ -28,20 +28,27 @@ public class ControlsTests
     [Fact]
     public void LoadingProgressBarAnimatesShowsProgressAndStops()
     {
-        using (var form = new Form())
+        int progress = 0;
+        var ui = new Thread(() =>
         {
-            var bar = new LoadingProgressBar { Width = 200 };
-            form.Controls.Add(bar);
-            form.Show();
-            bar.StartAnimation();
-            bar.Progress = 40;
-            for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(10); }
-            var stop = new Thread(bar.StopAnimation);
-            stop.Start();
-            while (stop.IsAlive) Application.DoEvents();
-            Assert.Equal(40, bar.Progress);
-            Paint(bar);
-        }
+            using (var form = new Form())
+            {
+                var bar = new LoadingProgressBar { Width = 200 };
+                form.Controls.Add(bar);
+                form.Show();
+                bar.StartAnimation();
+                bar.Progress = 40;
+                for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(10); }
+                Thread.Sleep(50); // the animation thread now waits on this thread to repaint the bar
+                bar.StopAnimation();
+                progress = bar.Progress;
+                Paint(bar);
+            }
+        }) { IsBackground = true };
+        ui.SetApartmentState(ApartmentState.STA);
+        ui.Start();
+        Assert.True(ui.Join(5000), "StopAnimation on the bar's own thread never returned");
+        Assert.Equal(40, progress);
     }
 
     [Fact]

@@ -224,6 +224,19 @@ public class MainWindowTests
 	}
 
 	[Fact]
+	public void MainWindowThatFailsToOpenIsReportedAndTheSplashEnds()
+	{
+		AppRegistry.Init("", "", Guid.Empty);
+		AppRegistry.Write("Width", "wide");
+		try
+		{
+			Assert.Equal(1, Answering<Form>(DialogResult.No, RunMain));
+			Assert.Empty(Application.OpenForms.OfType<StatusForm>());
+		}
+		finally { AppRegistry.Write("Width", 746); }
+	}
+
+	[Fact]
 	public void PlatformNoticeCancelEndsTheStart()
 	{
 		Assert.False(Platform.IsVista());

@@ -179,6 +179,23 @@ Public Class ScannerTests
     End Sub
 
     <Fact>
+    Public Sub RegistryCleanerRunDeleteCommand_PassesTheKeyPathAsOneArgument()
+        ' A Regini.exe on PATH that keeps its arguments, one a line.
+        Dim regini = Path.Combine(dir, "Regini.exe"), oldPath = Environment.GetEnvironmentVariable("PATH")
+        IO.File.WriteAllText(regini, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > " & dir & "/args" & vbLf)
+        Process.Start("chmod", "+x " & regini).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & oldPath)
+        Try
+            RegistryCleaner.RunDeleteCommand(Registry.CurrentUser, "RsTestCleaner")
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
+        Dim args = IO.File.ReadAllLines(Path.Combine(dir, "args"))
+        Assert.Equal("HKEY_CURRENT_USER\RsTestCleaner", args.First())
+        Assert.Equal("/C", args.Last())
+    End Sub
+
+    <Fact>
     Public Sub ScanSettingsInitialize_ReadsTheProgramsOptions()
         Using k = Plant(Registry.CurrentUser, "Software\" & ProductSettings.CompanyName & "\" & ProductSettings.ProductName)
             k.SetValue("", "1")
@@ -210,5 +227,21 @@ Public Class ScannerTests
         Assert.False(ScanSettings.FileSystemHelper.IsFileFlagged(file))
         Assert.True(ScanSettings.FileSystemHelper.IsKnownTempFile(Path.Combine(dir, "Temp")))
         Assert.False(ScanSettings.FileSystemHelper.IsKnownTempFile(file))
+    End Sub
+
+    Private Declare Function seteuid Lib "libc" (ByVal euid As Integer) As Integer
+
+    <Fact>
+    Public Sub FileSystemHelperGetDirectorySize_CountsAroundASubfolderTheUserMayNotRead()
+        IO.File.WriteAllText(Path.Combine(dir, "a.txt"), "abc")
+        Directory.CreateDirectory(Path.Combine(dir, "locked"))
+        IO.File.WriteAllText(Path.Combine(dir, "locked", "b.txt"), "defg")
+        Process.Start("chmod", "000 " & Path.Combine(dir, "locked")).WaitForExit()
+        Assert.Equal(0, seteuid(65534)) ' nobody
+        Try
+            Assert.Equal("3", ScanSettings.FileSystemHelper.GetDirectorySize(dir))
+        Finally
+            seteuid(0)
+        End Try
     End Sub
 End Class

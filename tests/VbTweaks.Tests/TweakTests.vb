@@ -1,10 +1,10 @@
 Public Class TweakTests
     Private Shared ReadOnly Tweaks As Type() = GetType(RegistryHelper).Assembly.GetTypes().Where(Function(t) t.IsPublic).ToArray()
 
-    ' Left out, each for its own reason: ClassesRootAssociationTweak writes keys whose names are stripped but reads
-    ' .hta commands; RegistryFlagTweak and StringMatchTweaker tell their states apart only by hidden names and paths
-    ' (empty here, so both states fall on one value, one empty file path); RegistryKeyRemovalTweak is an action.
-    Private Shared ReadOnly NotReadBack As String() = {"ClassesRootAssociationTweak", "RegistryFlagTweak", "StringMatchTweaker", "RegistryKeyRemovalTweak"}
+    ' Left out, each for its own reason: RegistryFlagTweak and StringMatchTweaker tell their states apart only by
+    ' hidden names and paths (empty here, so both states fall on one value, one empty file path); RegistryKeyRemovalTweak
+    ' is an action.
+    Private Shared ReadOnly NotReadBack As String() = {"RegistryFlagTweak", "StringMatchTweaker", "RegistryKeyRemovalTweak"}
 
     Private Shared Function Create(Of T)(ByVal name As String) As T
         Return CType(Activator.CreateInstance(Tweaks.Single(Function(x) x.Name = name)), T)
@@ -64,6 +64,34 @@ Public Class TweakTests
         Assert.Equal(1, Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced").GetValue("Hidden"))
         Create(Of IBooleanTweaker)("LocalMachineKeyToggle").Value = True
         Assert.Equal("Common Places ItemsDisplayed=*3", Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\ComDlg32\CLSID").GetValue("{CABFCA27-D649-4FD7-845E-B0DF320A99C7}"))
+        Create(Of IBooleanTweaker)("CurrentUserRegistryToggle").Value = False
+        Create(Of IBooleanTweaker)("LocalMachineKeyToggle").Value = False
+    End Sub
+
+    <Fact>
+    Public Sub DwordTweaksWriteTheWindowsValueTheirNameTells()
+        Const policies As String = "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer"
+        Const advanced As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
+        Create(Of IBooleanTweaker)("CurrentUserDwordTweakFour").Value = True
+        Create(Of IBooleanTweaker)("CurrentUserDwordTweakThree").Value = True
+        Create(Of IBooleanTweaker)("CurrentUserDwordTweakOne").Value = True
+        Assert.Equal(1, Registry.CurrentUser.OpenSubKey(policies).GetValue("NoRecentDocsMenu"))
+        Assert.Equal(1, Registry.CurrentUser.OpenSubKey(policies).GetValue("TaskbarNoThumbnail"))
+        Assert.Equal(0, Registry.CurrentUser.OpenSubKey(advanced).GetValue("WebView"))
+        RegistryHelper.DeleteValue(Registry.CurrentUser, policies, "NoRecentDocsMenu")
+        RegistryHelper.DeleteValue(Registry.CurrentUser, policies, "TaskbarNoThumbnail")
+        RegistryHelper.DeleteValue(Registry.CurrentUser, advanced, "WebView")
+    End Sub
+
+    <Fact>
+    Public Sub ZipFolderTweakSwitchedOffKeepsTheFolderClassKey()
+        Dim existed As Boolean = Registry.ClassesRoot.OpenSubKey("Folder") IsNot Nothing
+        RegistryHelper.SetValue(Registry.ClassesRoot, "Folder", "VbTweaksTests", "kept", RegistryValueKind.String)
+        Dim tweak As IBooleanTweaker = Create(Of IBooleanTweaker)("IT_ZipFolder")
+        tweak.Value = True
+        tweak.Value = False
+        Assert.Equal("kept", RegistryHelper.GetValue(Registry.ClassesRoot, "Folder", "VbTweaksTests", Nothing))
+        If existed Then RegistryHelper.DeleteValue(Registry.ClassesRoot, "Folder", "VbTweaksTests") Else RegistryHelper.DeleteKey(Registry.ClassesRoot, "Folder")
     End Sub
 
     <Fact>
