@@ -32,10 +32,6 @@ Public Class ClassesRootAssociationTweak
                 RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit", "", "", RegistryValueKind.String)
                 RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open\command", "", "mshta.exe %1", RegistryValueKind.String)
                 RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open", "", "", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit\command", "", "notepad.exe %1", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\edit", "", "", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open\command", "", "mshta.exe %1", RegistryValueKind.String)
-                RegistryHelper.SetValue(Registry.ClassesRoot, ".hta\shell\open", "", "", RegistryValueKind.String)
             Else
                 RegistryHelper.DeleteKey(Registry.ClassesRoot, ".hta\shell\edit")
                 RegistryHelper.DeleteKey(Registry.ClassesRoot, ".hta\shell\open")
