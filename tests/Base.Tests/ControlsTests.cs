@@ -29,25 +29,31 @@ public class ControlsTests
     public void LoadingProgressBarAnimatesShowsProgressAndStops()
     {
         int progress = 0;
+        System.Exception error = null;
         var ui = new Thread(() =>
         {
-            using (var form = new Form())
+            try
             {
-                var bar = new LoadingProgressBar { Width = 200 };
-                form.Controls.Add(bar);
-                form.Show();
-                bar.StartAnimation();
-                bar.Progress = 40;
-                for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(10); }
-                Thread.Sleep(50); // the animation thread now waits on this thread to repaint the bar
-                bar.StopAnimation();
-                progress = bar.Progress;
-                Paint(bar);
+                using (var form = new Form())
+                {
+                    var bar = new LoadingProgressBar { Width = 200 };
+                    form.Controls.Add(bar);
+                    form.Show();
+                    bar.StartAnimation();
+                    bar.Progress = 40;
+                    for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(10); }
+                    Thread.Sleep(50); // the animation thread now waits on this thread to repaint the bar
+                    bar.StopAnimation();
+                    progress = bar.Progress;
+                    Paint(bar);
+                }
             }
+            catch (System.Exception e) { error = e; }
         }) { IsBackground = true };
         ui.SetApartmentState(ApartmentState.STA);
         ui.Start();
         Assert.True(ui.Join(5000), "StopAnimation on the bar's own thread never returned");
+        Assert.Null(error);
         Assert.Equal(40, progress);
     }
 
