@@ -330,17 +330,19 @@ public static class ResourceImages
         {
             var filePath = Module.a(string.Empty, t) + resourceName;
 
-            var stream = OpenResource(filePath);
-            var iconBitmap = stream == null ? new Bitmap(size.Width, size.Height) : new Icon(stream).ToBitmap();
-            var resized = new Bitmap(size.Width, size.Height);
-            var graphics = Graphics.FromImage(resized);
-            graphics.SmoothingMode = SmoothingMode.AntiAlias;
-            graphics.InterpolationMode = InterpolationMode.HighQualityBicubic;
-            graphics.DrawImage(iconBitmap, 0, 0, size.Width, size.Height);
-            graphics.Dispose();
-            iconBitmap.Dispose();
-            stream?.Dispose();
-            return resized;
+            using (var stream = OpenResource(filePath))
+            using (var icon = stream == null ? null : new Icon(stream))
+            using (var iconBitmap = icon == null ? new Bitmap(size.Width, size.Height) : icon.ToBitmap())
+            {
+                var resized = new Bitmap(size.Width, size.Height);
+                using (var graphics = Graphics.FromImage(resized))
+                {
+                    graphics.SmoothingMode = SmoothingMode.AntiAlias;
+                    graphics.InterpolationMode = InterpolationMode.HighQualityBicubic;
+                    graphics.DrawImage(iconBitmap, 0, 0, size.Width, size.Height);
+                }
+                return resized;
+            }
         }
         catch (Exception e)
         {
