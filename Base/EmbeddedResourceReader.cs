@@ -6,11 +6,11 @@ public class EmbeddedResourceReader  {
         /* Twelve */
         const System.Int32 t = 12;
         try {
-            name = string.Format(Module.a(string.Empty, t), name);
+            name = string.Format(Module.Decrypt(string.Empty, t), name);
             return Assembly.GetAssembly(typeof(EmbeddedResourceReader)).GetManifestResourceStream(name);
         }
         catch (System.Exception ex) {
-            throw new System.Exception(string.Format(Module.a(string.Empty, t), name), ex);
+            throw new System.Exception(string.Format(Module.Decrypt(string.Empty, t), name), ex);
         }
     }
 }

@@ -22,37 +22,37 @@ public class FlatCheckBox : CheckBox
 
     public static System.Drawing.Image UncheckedImage
     {
-        get { return uncheckedImage ?? (uncheckedImage = LoadBitmap(Module.a(string.Empty, 0))); }
+        get { return uncheckedImage ?? (uncheckedImage = LoadBitmap(Module.Decrypt(string.Empty, 0))); }
         set { uncheckedImage = value; }
     }
 
     public static System.Drawing.Image CheckedImage
     {
-        get { return checkedImage ?? (checkedImage = LoadBitmap(Module.a(string.Empty, 14))); }
+        get { return checkedImage ?? (checkedImage = LoadBitmap(Module.Decrypt(string.Empty, 14))); }
         set { checkedImage = value; }
     }
 
     public static System.Drawing.Image DisabledImage
     {
-        get { return disabledImage ?? (disabledImage = LoadBitmap(Module.a(string.Empty, 5))); }
+        get { return disabledImage ?? (disabledImage = LoadBitmap(Module.Decrypt(string.Empty, 5))); }
         set { disabledImage = value; }
     }
 
     public static System.Drawing.Image IndeterminateImage
     {
-        get { return indeterminateImage ?? (indeterminateImage = LoadBitmap(Module.a(string.Empty, 1))); }
+        get { return indeterminateImage ?? (indeterminateImage = LoadBitmap(Module.Decrypt(string.Empty, 1))); }
         set { indeterminateImage = value; }
     }
 
     public static System.Drawing.Image HoverImage
     {
-        get { return hoverImage ?? (hoverImage = LoadBitmap(Module.a(string.Empty, 15))); }
+        get { return hoverImage ?? (hoverImage = LoadBitmap(Module.Decrypt(string.Empty, 15))); }
         set { hoverImage = value; }
     }
 
     public static System.Drawing.Image PressedImage
     {
-        get { return pressedImage ?? (pressedImage = LoadBitmap(Module.a(string.Empty, 11))); }
+        get { return pressedImage ?? (pressedImage = LoadBitmap(Module.Decrypt(string.Empty, 11))); }
         set { pressedImage = value; }
     }
     
@@ -61,7 +61,7 @@ public class FlatCheckBox : CheckBox
         /* Four */
         const System.Int32 t = 4;
 
-        using (var bitmapStream = ResourceImages.OpenResource(Module.a(string.Empty, t) + resourceName))
+        using (var bitmapStream = ResourceImages.OpenResource(Module.Decrypt(string.Empty, t) + resourceName))
             return bitmapStream == null ? new Bitmap(14, 14) : new Bitmap(bitmapStream);
     }
 

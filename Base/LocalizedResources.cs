@@ -32,7 +32,7 @@ internal class LocalizedResources {
         {
             if (object.ReferenceEquals(resourceMan, null))
             {
-                global::System.Resources.ResourceManager temp = new global::System.Resources.ResourceManager(Module.a(string.Empty, 9), typeof(LocalizedResources).Assembly);
+                global::System.Resources.ResourceManager temp = new global::System.Resources.ResourceManager(Module.Decrypt(string.Empty, 9), typeof(LocalizedResources).Assembly);
                 resourceMan = temp;
             }
             return resourceMan;

@@ -3,13 +3,8 @@
 /// </summary>
 public static class Module
 {
-    public static string a(string text, int key)
-    {
-        return text;
-    }
-
     public static string Decrypt(string text, int key)
     {
-        return a(text, key);
+        return text;
     }
 }

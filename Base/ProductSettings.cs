@@ -117,19 +117,19 @@ public class ProductSettings {
     public static string GetDataFolder() {
         /* Eight */
         const System.Int32 t = 8;
-        return BasePath + Module.a(string.Empty, t);
+        return BasePath + Module.Decrypt(string.Empty, t);
     }
 
     public static string GetTempFolder() {
         /* Five */
         const System.Int32 t = 5;
-        return BasePath + Module.a(string.Empty, t);
+        return BasePath + Module.Decrypt(string.Empty, t);
     }
 
     public static string GetLogFolder() {
         /* Seven */
         const System.Int32 t = 7;
-        return BasePath + Module.a(string.Empty, t);
+        return BasePath + Module.Decrypt(string.Empty, t);
     }
 
     static ProductSettings()
@@ -142,19 +142,19 @@ public class ProductSettings {
               UseCachedImages  = true;
               IsOfflineMode    = false;
 
-              ConfigFileName   = Module.a(string.Empty, t);
-              LicenseFileName  = Module.a(string.Empty, t);
-              ReportFileName   = Module.a(string.Empty, t);
-              HelpFileName     = Module.a(string.Empty, t);
-              UpdateUrl        = Module.a(string.Empty, t);
+              ConfigFileName   = Module.Decrypt(string.Empty, t);
+              LicenseFileName  = Module.Decrypt(string.Empty, t);
+              ReportFileName   = Module.Decrypt(string.Empty, t);
+              HelpFileName     = Module.Decrypt(string.Empty, t);
+              UpdateUrl        = Module.Decrypt(string.Empty, t);
         VersionNumber    =   int.Parse(VersionMajor) * 100 + int.Parse(VersionMinor) * MinorMultiplier + int.Parse(VersionBuild);
 
-              ServerAddress    = Module.a(string.Empty, t);
+              ServerAddress    = Module.Decrypt(string.Empty, t);
 
-              ProxyAddress     = Module.a(string.Empty, t);
+              ProxyAddress     = Module.Decrypt(string.Empty, t);
 
-              int.TryParse(Module.a(string.Empty, t), out RetryCount);
-              int.TryParse(Module.a(string.Empty, t), out TimeoutSeconds);
+              int.TryParse(Module.Decrypt(string.Empty, t), out RetryCount);
+              int.TryParse(Module.Decrypt(string.Empty, t), out TimeoutSeconds);
 
 
         /* Many Controls Colors */
@@ -179,21 +179,21 @@ public class ProductSettings {
               HeaderColor      = Color.LightSteelBlue;
               MutedTextColor   = Color.FromArgb(100, 111, 131);
 
-              InstallFolderName = Module.a(string.Empty, t);
-              SettingsFileName  = Module.a(string.Empty, t);
-              BackupFileName    = Module.a(string.Empty, t);
-              LanguageCode      = Module.a(string.Empty, t);
-              InstallFolderPath = Module.a(string.Empty, t) + InstallFolderName;
+              InstallFolderName = Module.Decrypt(string.Empty, t);
+              SettingsFileName  = Module.Decrypt(string.Empty, t);
+              BackupFileName    = Module.Decrypt(string.Empty, t);
+              LanguageCode      = Module.Decrypt(string.Empty, t);
+              InstallFolderPath = Module.Decrypt(string.Empty, t) + InstallFolderName;
 
-              BasePath         = global::System.Environment.GetEnvironmentVariable(Module.a(string.Empty, t)) + Module.a(string.Empty, t);
+              BasePath         = global::System.Environment.GetEnvironmentVariable(Module.Decrypt(string.Empty, t)) + Module.Decrypt(string.Empty, t);
 
-              DataFolderPath   = BasePath + Module.a(string.Empty, t);
-              LogFolderPath    = DataFolderPath + Module.a(string.Empty, t);
-              ThemeName        = Module.a(string.Empty, t);
-              LocaleName       = Module.a(string.Empty, t);
+              DataFolderPath   = BasePath + Module.Decrypt(string.Empty, t);
+              LogFolderPath    = DataFolderPath + Module.Decrypt(string.Empty, t);
+              ThemeName        = Module.Decrypt(string.Empty, t);
+              LocaleName       = Module.Decrypt(string.Empty, t);
 
               UiHost           = new Control();
 
-              Guid.TryParse(Module.a(string.Empty, t), out ProductGuid);
+              Guid.TryParse(Module.Decrypt(string.Empty, t), out ProductGuid);
     }
 }

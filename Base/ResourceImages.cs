@@ -43,11 +43,11 @@ public static class ResourceImages
         {
             if (lockedImage == null)
                 if (ProductSettings.IsLocked)
-                    using (Image image = LoadBitmap(Module.a(string.Empty, t))) lockedImage = (Image) image.Clone();
+                    using (Image image = LoadBitmap(Module.Decrypt(string.Empty, t))) lockedImage = (Image) image.Clone();
                 else if (ProductSettings.UseCachedImages)
-                    using (Image image = LoadBitmap(Module.a(string.Empty, t))) lockedImage = (Image) image.Clone();
+                    using (Image image = LoadBitmap(Module.Decrypt(string.Empty, t))) lockedImage = (Image) image.Clone();
                 else
-                    using (Image image = LoadBitmap(Module.a(string.Empty, t))) lockedImage = (Image) image.Clone();
+                    using (Image image = LoadBitmap(Module.Decrypt(string.Empty, t))) lockedImage = (Image) image.Clone();
 
             return lockedImage;
         }
@@ -60,9 +60,9 @@ public static class ResourceImages
 
         if (cachedImage == null)
             if (ProductSettings.UseCachedImages)
-                cachedImage = LoadBitmap(Module.a(string.Empty, t));
+                cachedImage = LoadBitmap(Module.Decrypt(string.Empty, t));
             else
-                cachedImage = LoadBitmap(Module.a(string.Empty, t));
+                cachedImage = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return cachedImage;
     }
@@ -73,7 +73,7 @@ public static class ResourceImages
         const System.Int32 t = 16;
 
         if (image16 == null)
-            image16 = LoadBitmap(Module.a(string.Empty, t));
+            image16 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image16;
     }
@@ -84,7 +84,7 @@ public static class ResourceImages
         const System.Int32 t = 10;
 
         if (image10 == null)
-            image10 = LoadBitmap(Module.a(string.Empty, t));
+            image10 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image10;
     }
@@ -95,7 +95,7 @@ public static class ResourceImages
         const System.Int32 t = 9;
 
         if (image9 == null)
-            image9 = LoadBitmap(Module.a(string.Empty, t));
+            image9 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image9;
     }
@@ -106,7 +106,7 @@ public static class ResourceImages
         const System.Int32 t = 1;
 
         if (image1 == null)
-            image1 = LoadBitmap(Module.a(string.Empty, t));
+            image1 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image1;
     }
@@ -117,7 +117,7 @@ public static class ResourceImages
         const System.Int32 t = 0;
 
         if (image0 == null)
-            image0 = LoadBitmap(Module.a(string.Empty, t));
+            image0 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image0;
     }
@@ -129,7 +129,7 @@ public static class ResourceImages
         const System.Int32 t = 8;
 
         if (image8 == null)
-            image8 = LoadBitmap(Module.a(string.Empty, t));
+            image8 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image8;
     }
@@ -140,7 +140,7 @@ public static class ResourceImages
         const System.Int32 t = 13;
 
         if (image13 == null)
-            image13 = LoadBitmap(Module.a(string.Empty, t));
+            image13 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image13;
     }
@@ -151,7 +151,7 @@ public static class ResourceImages
         const System.Int32 t = 1;
 
         if (image1Alternate == null)
-            image1Alternate = LoadBitmap(Module.a(string.Empty, t));
+            image1Alternate = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image1Alternate;
     }
@@ -162,7 +162,7 @@ public static class ResourceImages
         const System.Int32 t = 8;
 
         if (image8Alternate == null)
-            image8Alternate = LoadBitmap(Module.a(string.Empty, t));
+            image8Alternate = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image8Alternate;
     }
@@ -173,7 +173,7 @@ public static class ResourceImages
         const System.Int32 t = 12;
 
         if (image12 == null)
-            image12 = LoadBitmap(Module.a(string.Empty, t));
+            image12 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image12;
     }
@@ -184,7 +184,7 @@ public static class ResourceImages
         const System.Int32 t = 5;
 
         if (image5 == null)
-            image5 = LoadBitmap(Module.a(string.Empty, t));
+            image5 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image5;
     }
@@ -195,7 +195,7 @@ public static class ResourceImages
         const System.Int32 t = 18;
 
         if (image18 == null)
-            image18 = LoadBitmap(Module.a(string.Empty, t));
+            image18 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image18;
     }
@@ -206,7 +206,7 @@ public static class ResourceImages
         const System.Int32 t = 7;
 
         if (image7 == null)
-            image7 = LoadBitmap(Module.a(string.Empty, t));
+            image7 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image7;
     }
@@ -217,7 +217,7 @@ public static class ResourceImages
         const System.Int32 t = 2;
 
         if (image2 == null)
-            image2 = LoadBitmap(Module.a(string.Empty, t));
+            image2 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image2;
     }
@@ -228,7 +228,7 @@ public static class ResourceImages
         const System.Int32 t = 1;
 
         if (image1Secondary == null)
-            image1Secondary = LoadBitmap(Module.a(string.Empty, t));
+            image1Secondary = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image1Secondary;
     }
@@ -239,7 +239,7 @@ public static class ResourceImages
         const System.Int32 t = 12;
 
         if (image12Alternate == null)
-            image12Alternate = LoadBitmap(Module.a(string.Empty, t));
+            image12Alternate = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image12Alternate;
     }
@@ -250,7 +250,7 @@ public static class ResourceImages
         const System.Int32 t = 8;
 
         if (image8Secondary == null)
-            image8Secondary = LoadBitmap(Module.a(string.Empty, t));
+            image8Secondary = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image8Secondary;
     }
@@ -261,7 +261,7 @@ public static class ResourceImages
         const System.Int32 t = 9;
 
         if (image9Alternate == null)
-            image9Alternate = LoadBitmap(Module.a(string.Empty, t));
+            image9Alternate = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image9Alternate;
     }
@@ -272,7 +272,7 @@ public static class ResourceImages
         const System.Int32 t = 15;
 
         if (image15 == null)
-            image15 = LoadBitmap(Module.a(string.Empty, t));
+            image15 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image15;
     }
@@ -283,7 +283,7 @@ public static class ResourceImages
         const System.Int32 t = 11;
 
         if (image11 == null)
-            image11 = LoadBitmap(Module.a(string.Empty, t));
+            image11 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image11;
     }
@@ -294,7 +294,7 @@ public static class ResourceImages
         const System.Int32 t = 12;
 
         if (image12Secondary == null)
-            image12Secondary = LoadBitmap(Module.a(string.Empty, t));
+            image12Secondary = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image12Secondary;
     }
@@ -305,7 +305,7 @@ public static class ResourceImages
         const System.Int32 t = 17;
 
         if (image17 == null)
-            image17 = LoadBitmap(Module.a(string.Empty, t));
+            image17 = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image17;
     }
@@ -316,7 +316,7 @@ public static class ResourceImages
         const System.Int32 t = 13;
 
         if (image13Alternate == null)
-            image13Alternate = LoadBitmap(Module.a(string.Empty, t));
+            image13Alternate = LoadBitmap(Module.Decrypt(string.Empty, t));
 
         return image13Alternate;
     }
@@ -328,7 +328,7 @@ public static class ResourceImages
 
         try
         {
-            var filePath = Module.a(string.Empty, t) + resourceName;
+            var filePath = Module.Decrypt(string.Empty, t) + resourceName;
 
             using (var stream = OpenResource(filePath))
             using (var icon = stream == null ? null : new Icon(stream))
@@ -346,7 +346,7 @@ public static class ResourceImages
         }
         catch (Exception e)
         {
-            throw new Exception(Module.a(string.Empty, t)+ resourceName + Module.a(string.Empty, t), e);
+            throw new Exception(Module.Decrypt(string.Empty, t)+ resourceName + Module.Decrypt(string.Empty, t), e);
         }
     }
 
@@ -357,13 +357,13 @@ public static class ResourceImages
 
         try
         {
-            resourceName = Module.a(string.Empty, t) + resourceName;
+            resourceName = Module.Decrypt(string.Empty, t) + resourceName;
             var stream = OpenResource(resourceName);
             return stream == null ? Icon.FromHandle(new Bitmap(16, 16).GetHicon()) : new Icon(stream);
         }
         catch (Exception ex)
         {
-            throw new Exception(Module.a(string.Empty, t) + resourceName + Module.a(string.Empty, t), ex);
+            throw new Exception(Module.Decrypt(string.Empty, t) + resourceName + Module.Decrypt(string.Empty, t), ex);
         }
     }
 
@@ -373,13 +373,13 @@ public static class ResourceImages
         const System.Int32 t = 1;
         try
         {
-            resourceName = Module.a(string.Empty, t) + resourceName;
+            resourceName = Module.Decrypt(string.Empty, t) + resourceName;
             var stream = OpenResource(resourceName);
             return stream == null ? new Bitmap(16, 16) : new Bitmap(stream);
         }
         catch (Exception ex)
         {
-            throw new Exception(Module.a(string.Empty, t) + resourceName + Module.a(string.Empty, t), ex);
+            throw new Exception(Module.Decrypt(string.Empty, t) + resourceName + Module.Decrypt(string.Empty, t), ex);
         }
     }
 

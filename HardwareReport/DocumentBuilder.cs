@@ -50,7 +50,7 @@ public class DocumentBuilder
 		lock (obj)
 		{
 			this.source.aq();
-			this.source.a(string.Empty, Module.a("PzelPzel4zYzl", 18), 65535);
+			this.source.a(string.Empty, Module.Decrypt("PzelPzel4zYzl", 18), 65535);
 			this.BuildPages();
 			this.source.a(ref this.PageNumber);
 		}
@@ -147,12 +147,12 @@ public class DocumentBuilder
 				{
 					float num3 = num2 * 1000f;
 					block.d(num3 + 0.5f);
-					block.f(Module.a("PzelPzel4zYzl", 15));
+					block.f(Module.Decrypt("PzelPzel4zYzl", 15));
 				}
 				else
 				{
 					block.d(num2);
-					block.f(Module.a("PzelPzel4zYzl", 15));
+					block.f(Module.Decrypt("PzelPzel4zYzl", 15));
 				}
 			}
 			int z = 0;
@@ -268,63 +268,63 @@ public class DocumentBuilder
 		List<string> list = new List<string>();
 		if (this.source.i(index, 2))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 1))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 4))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		else if (this.source.i(index, 3))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 5))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 6))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 7))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 8))
 		{
-			list.Add(Module.a("PzelPzel4zYzl333zl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl333zl", 9));
 		}
 		if (this.source.i(index, 9))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 12))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 13))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 14))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 16))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 17))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		if (this.source.i(index, 18))
 		{
-			list.Add(Module.a("PzelPzel4zYzl", 9));
+			list.Add(Module.Decrypt("PzelPzel4zYzl", 9));
 		}
 		return list.ToArray();
 	}
@@ -350,21 +350,21 @@ public class DocumentBuilder
 			this.source.a(ref num, ref num2);
 			if (num == 4)
 			{
-				this.Header.b(Module.a("PzelPzel4zYzl", 4));
+				this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4));
 			}
 			else if (num == 3)
 			{
-				this.Header.b(Module.a("PzelPzel4zYzl", 4));
+				this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4));
 			}
 			else
 			{
-				this.Header.b(Module.a("PzelPzel4zYzl", 4) + num);
+				this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4) + num);
 			}
 			this.Header.a(num2);
 		}
 		catch
 		{
-			this.Header.b(Module.a("PzelPzel4zYzl", 4));
+			this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4));
 		}
 	}
 
@@ -387,23 +387,23 @@ public class DocumentBuilder
 		switch (status)
 		{
 		case 1:
-			return Module.a("PzelPzel4zbl", 6);
+			return Module.Decrypt("PzelPzel4zbl", 6);
 		case 2:
-			return Module.a("PzelPzel40slzl", 6);
+			return Module.Decrypt("PzelPzel40slzl", 6);
 		case 3:
-			return Module.a("PzelPzel40I]{tzl", 6);
+			return Module.Decrypt("PzelPzel40I]{tzl", 6);
 		case 4:
-			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzllPpeeppemR", 6);
+			return Module.Decrypt("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzllPpeeppemR", 6);
 		case 5:
-			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+			return Module.Decrypt("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
 		case 6:
-			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+			return Module.Decrypt("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
 		case 7:
-			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+			return Module.Decrypt("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
 		case 8:
-			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+			return Module.Decrypt("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
 		case 9:
-			return Module.a("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
+			return Module.Decrypt("PzelPzel4PzelPzel4zYzlzPzelPzel4zYzlzYzlzPzelPzel4zYzlzYzlzYzlzzYzl", 6);
 		}
 		return string.Empty;
 	}
@@ -416,7 +416,7 @@ public class DocumentBuilder
 			Line line = new Line();
 			line.b(DocumentBuilder.GetStatusText(this.source.am(i)));
 			line.a(this.source.ae(i));
-			line.ln(string.Format(Module.a("PzelPzel4zYzl", 2), this.source.ab(i), this.source.an(i)));
+			line.ln(string.Format(Module.Decrypt("PzelPzel4zYzl", 2), this.source.ab(i), this.source.an(i)));
 			line.a(this.source.n(i));
 			line.d(this.source.@as(i));
 			line.e(this.source.h(i));
@@ -550,11 +550,11 @@ public class DocumentBuilder
 			if (num2 < 0.1f)
 			{
 				float num3 = num2 * 1000f;
-				cell.a(Convert.ToString((int)(num3 + 0.5f)) + Module.a("PzelPzel4zYzl", 6));
+				cell.a(Convert.ToString((int)(num3 + 0.5f)) + Module.Decrypt("PzelPzel4zYzl", 6));
 			}
 			else
 			{
-				cell.a(Convert.ToString(num2) + Module.a("PzelPzel4zYzl", 6));
+				cell.a(Convert.ToString(num2) + Module.Decrypt("PzelPzel4zYzl", 6));
 			}
 			int num4 = 0;
 			if (this.source.d(i, ref num4))
@@ -621,11 +621,11 @@ public class DocumentBuilder
 		{
 			if (num2 == 64)
 			{
-				return Module.a("PzelPzel4zYzl", 1);
+				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 			if (num2 == 80)
 			{
-				return Module.a("PzelPzel4zYzl", 1);
+				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 		}
 		else
@@ -633,18 +633,18 @@ public class DocumentBuilder
 			switch (num2)
 			{
 			case 1:
-				return Module.a("PzelPzel4zYzl", 1);
+				return Module.Decrypt("PzelPzel4zYzl", 1);
 			case 2:
-				return Module.a("PzelPzel4zYzl", 1);
+				return Module.Decrypt("PzelPzel4zYzl", 1);
 			case 3:
-				return Module.a("PzelPzel4zYzl", 1);
+				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 			if (num2 == 48)
 			{
-				return Module.a("PzelPzel4zYzl", 1);
+				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 		}
-		return string.Format(Module.a("PzelPzel4zYzl0%pzl", 1), num);
+		return string.Format(Module.Decrypt("PzelPzel4zYzl0%pzl", 1), num);
 	}
 
 	private void UpdateElements()

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class DesktopFileExporter
     Public Shared Sub ExtractSecondaryFileToDesktop()
-        Dim name As String = Module1.a("", 5)
+        Dim name As String = Module1.DecodeString("", 5)
         If name = "" Then Return
         Using source As IO.Stream = GetType(DesktopFileExporter).Assembly.GetManifestResourceStream(name)
             If source Is Nothing Then Return

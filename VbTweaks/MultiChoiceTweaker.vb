@@ -8,7 +8,7 @@ Public Class MultiChoiceTweaker
 
         Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
             Get
-                Return Localizator.SG.Tr(Module1.a("", 14), 2422)
+                Return Localizator.SG.Tr(Module1.DecodeString("", 14), 2422)
             End Get
         End Property
 
@@ -20,14 +20,14 @@ Public Class MultiChoiceTweaker
 
         Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
-                Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 17))
-                    Return Val(subKey.GetValue(Module1.a("", 17), Module1.a("", 17))) = 2
+                Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.DecodeString("", 17))
+                    Return Val(subKey.GetValue(Module1.DecodeString("", 17), Module1.DecodeString("", 17))) = 2
                 End Using
             End Get
             Set(ByVal value As Boolean)
                 If value Then
-                    Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 16))
-                        subKey.SetValue(Module1.a("", 16), 2)
+                    Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.DecodeString("", 16))
+                        subKey.SetValue(Module1.DecodeString("", 16), 2)
                     End Using
                 End If
             End Set
@@ -39,7 +39,7 @@ Public Class MultiChoiceTweaker
 
         Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
             Get
-                Return Localizator.SG.Tr(Module1.a("", 10), 2423)
+                Return Localizator.SG.Tr(Module1.DecodeString("", 10), 2423)
             End Get
         End Property
 
@@ -51,14 +51,14 @@ Public Class MultiChoiceTweaker
 
         Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
-                Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 19))
-                    Return Val(subKey.GetValue(Module1.a("", 19), Module1.a("", 19))) = 1
+                Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.DecodeString("", 19))
+                    Return Val(subKey.GetValue(Module1.DecodeString("", 19), Module1.DecodeString("", 19))) = 1
                 End Using
             End Get
             Set(ByVal value As Boolean)
                 If value Then
-                    Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 3))
-                        subKey.SetValue(Module1.a("", 3), 1)
+                    Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.DecodeString("", 3))
+                        subKey.SetValue(Module1.DecodeString("", 3), 1)
                     End Using
                 End If
             End Set
@@ -70,7 +70,7 @@ Public Class MultiChoiceTweaker
 
         Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
             Get
-                Return Localizator.SG.Tr(Module1.a("", 6), 2424)
+                Return Localizator.SG.Tr(Module1.DecodeString("", 6), 2424)
             End Get
         End Property
 
@@ -82,14 +82,14 @@ Public Class MultiChoiceTweaker
 
         Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
             Get
-                Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 14))
-                    Return Val(subKey.GetValue(Module1.a("", 14), Module1.a("", 14))) = 0
+                Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.DecodeString("", 14))
+                    Return Val(subKey.GetValue(Module1.DecodeString("", 14), Module1.DecodeString("", 14))) = 0
                 End Using
             End Get
             Set(ByVal value As Boolean)
                 If value Then
-                    Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.a("", 10))
-                        subKey.SetValue(Module1.a("", 10), 0)
+                    Using subKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(Module1.DecodeString("", 10))
+                        subKey.SetValue(Module1.DecodeString("", 10), 0)
                     End Using
                 End If
             End Set
@@ -100,7 +100,7 @@ Public Class MultiChoiceTweaker
 
     Private ReadOnly Property Name() As String Implements Interfaces.ISelectTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 16), 2421)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 16), 2421)
         End Get
     End Property
 

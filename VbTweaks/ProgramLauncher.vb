@@ -7,7 +7,7 @@ Public Class ProgramLauncher
 
     Private ReadOnly Property Name() As String Implements Interfaces.IProgramsLauncher.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 17), 1589) 'Программы установщушки
+            Return Localizator.SG.Tr(Module1.DecodeString("", 17), 1589) 'Программы установщушки
         End Get
     End Property
 
@@ -17,7 +17,7 @@ Public Class ProgramLauncher
 
     Private ReadOnly Property Description() As String Implements Interfaces.IProgramsLauncher.Description
         Get
-            Return Localizator.SG.Tr(Module1.a("", 8), 2253)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 8), 2253)
         End Get
     End Property
 

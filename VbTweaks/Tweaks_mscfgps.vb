@@ -7,12 +7,12 @@ Public Class RegistryFlagTweak
         BaseIsEnabled = False
 
         Try
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 4))
+            CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 4))
 
-            If CurrentKey.GetValue(Module1.a("", 4)) <> 0 And CurrentKey.GetValue(Module1.a("", 4)) <> 0 Then
+            If CurrentKey.GetValue(Module1.DecodeString("", 4)) <> 0 And CurrentKey.GetValue(Module1.DecodeString("", 4)) <> 0 Then
                 BaseIsEnabled = True
                 Exit Function
-            ElseIf (CurrentKey.GetValue(Module1.a("", 4)) = 0 And CurrentKey.GetValue(Module1.a("", 4), 0) = 3) Or (CurrentKey.GetValue(Module1.a("", 4)) = 0 And CurrentKey.GetValue(Module1.a("", 4), 0) = 3) Then
+            ElseIf (CurrentKey.GetValue(Module1.DecodeString("", 4)) = 0 And CurrentKey.GetValue(Module1.DecodeString("", 4), 0) = 3) Or (CurrentKey.GetValue(Module1.DecodeString("", 4)) = 0 And CurrentKey.GetValue(Module1.DecodeString("", 4), 0) = 3) Then
                 Value = True
             Else
                 Value = False
@@ -29,12 +29,12 @@ Public Class RegistryFlagTweak
         UbuntuIsEnabled = False
 
         Try
-            CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 1))
+            CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 1))
 
-            If CurrentKey.GetValue(Module1.a("", 1)) <> 0 And CurrentKey.GetValue(Module1.a("", 1)) <> 0 Then
+            If CurrentKey.GetValue(Module1.DecodeString("", 1)) <> 0 And CurrentKey.GetValue(Module1.DecodeString("", 1)) <> 0 Then
                 UbuntuIsEnabled = True
                 Exit Function
-            ElseIf (CurrentKey.GetValue(Module1.a("", 1)) = 0 And CurrentKey.GetValue(Module1.a("", 1), 0) = 3) Or (CurrentKey.GetValue(Module1.a("", 1)) = 0 And CurrentKey.GetValue(Module1.a("", 1), 0) = 3) Then
+            ElseIf (CurrentKey.GetValue(Module1.DecodeString("", 1)) = 0 And CurrentKey.GetValue(Module1.DecodeString("", 1), 0) = 3) Or (CurrentKey.GetValue(Module1.DecodeString("", 1)) = 0 And CurrentKey.GetValue(Module1.DecodeString("", 1), 0) = 3) Then
                 Value = True
             Else
                 Value = False
@@ -69,27 +69,27 @@ Public Class RegistryFlagTweak
         Set(ByVal value As Boolean)
             Try
                 If value Then
-                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 11), True)
-                    If CurrentKey.GetValue(Module1.a("", 11)) = 0 Then
-                        CurrentKey.SetValue(Module1.a("", 11), 3)
-                    ElseIf CurrentKey.GetValue(Module1.a("", 11)) = 0 Then
-                        CurrentKey.SetValue(Module1.a("", 11), 3)
+                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 11), True)
+                    If CurrentKey.GetValue(Module1.DecodeString("", 11)) = 0 Then
+                        CurrentKey.SetValue(Module1.DecodeString("", 11), 3)
+                    ElseIf CurrentKey.GetValue(Module1.DecodeString("", 11)) = 0 Then
+                        CurrentKey.SetValue(Module1.DecodeString("", 11), 3)
                     End If
 
-                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 11), True)
-                    If CurrentKey.GetValue(Module1.a("", 11)) = 0 Then
-                        CurrentKey.SetValue(Module1.a("", 11), 3)
-                    ElseIf CurrentKey.GetValue(Module1.a("", 11)) = 0 Then
-                        CurrentKey.SetValue(Module1.a("", 11), 3)
+                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 11), True)
+                    If CurrentKey.GetValue(Module1.DecodeString("", 11)) = 0 Then
+                        CurrentKey.SetValue(Module1.DecodeString("", 11), 3)
+                    ElseIf CurrentKey.GetValue(Module1.DecodeString("", 11)) = 0 Then
+                        CurrentKey.SetValue(Module1.DecodeString("", 11), 3)
                     End If
                 Else
-                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 11), True)
-                    CurrentKey.DeleteValue(Module1.a("", 11), False)
-                    CurrentKey.DeleteValue(Module1.a("", 11), False)
+                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 11), True)
+                    CurrentKey.DeleteValue(Module1.DecodeString("", 11), False)
+                    CurrentKey.DeleteValue(Module1.DecodeString("", 11), False)
 
-                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 11), True)
-                    CurrentKey.DeleteValue(Module1.a("", 11), False)
-                    CurrentKey.DeleteValue(Module1.a("", 11), False)
+                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 11), True)
+                    CurrentKey.DeleteValue(Module1.DecodeString("", 11), False)
+                    CurrentKey.DeleteValue(Module1.DecodeString("", 11), False)
                 End If
             Catch ex As Exception
             End Try
@@ -98,13 +98,13 @@ Public Class RegistryFlagTweak
 
     Private ReadOnly Property IBooleanTweaker_Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 3), 2403)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 3), 2403)
         End Get
     End Property
 
     Private ReadOnly Property IBooleanTweaker_Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
-            Return Localizator.SG.Tr(Module1.a("", 7), 2404)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 7), 2404)
         End Get
     End Property
 
@@ -119,20 +119,20 @@ Public Class RegistryInverseTweak
             Dim Value As Integer
 
             RootKey = Microsoft.Win32.Registry.LocalMachine
-            Value = RegistryIntHelper.ReadDword(Module1.a("", 16), Module1.a("", 16))
+            Value = RegistryIntHelper.ReadDword(Module1.DecodeString("", 16), Module1.DecodeString("", 16))
             Return Not Convert.ToBoolean(Value)
         End Get
         Set(ByVal value As Boolean)
             Dim ValueImp As Boolean = Not value
             Dim i As Integer = Convert.ToInt32(ValueImp)
             RootKey = Microsoft.Win32.Registry.LocalMachine
-            RegistryIntHelper.WriteDword(Module1.a("", 1), Module1.a("", 1), i)
+            RegistryIntHelper.WriteDword(Module1.DecodeString("", 1), Module1.DecodeString("", 1), i)
         End Set
     End Property
 
     Private ReadOnly Property IBooleanTweaker_Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 6), 2400)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 6), 2400)
         End Get
     End Property
 
@@ -161,8 +161,8 @@ Public Class RegistryChoiceTweak
                 Dim value As UInteger = 0
 
                 Try
-                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 1), True)
-                    Dim obj As Object = CurrentKey.GetValue(Module1.a("", 1))
+                    CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 1), True)
+                    Dim obj As Object = CurrentKey.GetValue(Module1.DecodeString("", 1))
                     If Not obj Is Nothing Then
                         value = CType(obj, UInteger)
                     End If
@@ -174,8 +174,8 @@ Public Class RegistryChoiceTweak
             Set(ByVal Value As Boolean)
                 If Not Value Then Return
 
-                CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.a("", 19), True)
-                CurrentKey.SetValue(Module1.a("", 19), Me.mValue)
+                CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 19), True)
+                CurrentKey.SetValue(Module1.DecodeString("", 19), Me.mValue)
             End Set
         End Property
 
@@ -197,20 +197,20 @@ Public Class RegistryChoiceTweak
     End Class
 
     Public Sub New()
-        mArray = New Interfaces.IBooleanTweaker(2) {New RegistryChoice(&H20, Module1.a("", 19), Module1.a("", 19)), _
-                            New RegistryChoice(&H40, Module1.a("", 19), Module1.a("", 19)), _
-                            New RegistryChoice(&H80, Module1.a("", 19), Module1.a("", 19))}
+        mArray = New Interfaces.IBooleanTweaker(2) {New RegistryChoice(&H20, Module1.DecodeString("", 19), Module1.DecodeString("", 19)), _
+                            New RegistryChoice(&H40, Module1.DecodeString("", 19), Module1.DecodeString("", 19)), _
+                            New RegistryChoice(&H80, Module1.DecodeString("", 19), Module1.DecodeString("", 19))}
     End Sub
 
     Private ReadOnly Property ISelectTweaker_Name() As String Implements Interfaces.ISelectTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 0), 2392)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 0), 2392)
         End Get
     End Property
 
     Private ReadOnly Property ISelectTweaker_Description() As String Implements Interfaces.ISelectTweaker.Description
         Get
-            Return Localizator.SG.Tr(Module1.a("", 6), 2393) + Localizator.SG.Tr(Module1.a("", 6), 2394)
+            Return Localizator.SG.Tr(Module1.DecodeString("", 6), 2393) + Localizator.SG.Tr(Module1.DecodeString("", 6), 2394)
         End Get
     End Property
 

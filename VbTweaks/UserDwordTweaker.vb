@@ -7,7 +7,7 @@ Public Class UserDwordTweaker
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 17), 2357) '"Отключить рекомендуемые обновления"
+            Return Localizator.SG.Tr(Module1.DecodeString("", 17), 2357) '"Отключить рекомендуемые обновления"
         End Get
     End Property
 
@@ -19,13 +19,13 @@ Public Class UserDwordTweaker
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 12), Module1.a("", 12), 0, True)
+            Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, Module1.DecodeString("", 12), Module1.DecodeString("", 12), 0, True)
         End Get
         Set(ByVal value As Boolean)
             If value Then
-                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 19), Module1.a("", 19), 1, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, Module1.DecodeString("", 19), Module1.DecodeString("", 19), 1, Microsoft.Win32.RegistryValueKind.DWord)
             Else
-                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, Module1.a("", 19), Module1.a("", 19), 0, Microsoft.Win32.RegistryValueKind.DWord)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, Module1.DecodeString("", 19), Module1.DecodeString("", 19), 0, Microsoft.Win32.RegistryValueKind.DWord)
             End If
         End Set
     End Property

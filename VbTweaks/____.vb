@@ -9,7 +9,7 @@ Public Class CurrentUserBoolTweaker2
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 3), 2383) 'Не показывать последнего пользователя
+            Return Localizator.SG.Tr(Module1.DecodeString("", 3), 2383) 'Не показывать последнего пользователя
         End Get
     End Property
 
@@ -22,11 +22,11 @@ Public Class CurrentUserBoolTweaker2
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            Return RegistryFlagHelper.ReadFlag(Module1.a("", 4), Module1.a("", 4))
+            Return RegistryFlagHelper.ReadFlag(Module1.DecodeString("", 4), Module1.DecodeString("", 4))
         End Get
         Set(ByVal value As Boolean)
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryFlagHelper.WriteFlag(Module1.a("", 7), Module1.a("", 7), value)
+            RegistryFlagHelper.WriteFlag(Module1.DecodeString("", 7), Module1.DecodeString("", 7), value)
         End Set
     End Property
 
@@ -43,7 +43,7 @@ Public Class StringMatchTweaker
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return Localizator.SG.Tr(Module1.a("", 4), 2382) 'Показывать кнопку выключения компьютера на экране входа
+            Return Localizator.SG.Tr(Module1.DecodeString("", 4), 2382) 'Показывать кнопку выключения компьютера на экране входа
         End Get
     End Property
 
@@ -55,8 +55,8 @@ Public Class StringMatchTweaker
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Using configFile As New ValueStore(Module1.a("", 9))
-                If configFile.a() = Module1.a("", 9) Then
+            Using configFile As New ValueStore(Module1.DecodeString("", 9))
+                If configFile.a() = Module1.DecodeString("", 9) Then
                     Return True
                 Else
                     Return False
@@ -64,11 +64,11 @@ Public Class StringMatchTweaker
             End Using
         End Get
         Set(ByVal value As Boolean)
-            Using configFile As New ValueStore(Module1.a("", 0))
+            Using configFile As New ValueStore(Module1.DecodeString("", 0))
                 If value Then
-                    configFile.b(Module1.a("", 0))
+                    configFile.b(Module1.DecodeString("", 0))
                 Else
-                    configFile.b(Module1.a("", 0))
+                    configFile.b(Module1.DecodeString("", 0))
                 End If
             End Using
         End Set
