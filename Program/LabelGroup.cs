@@ -2,8 +2,8 @@ using System.Drawing;
 using System.Windows.Forms;
 
 /// <summary>
-/// A bordered box that lists controls one under another, a line between rows: a(controls) fills it;
-/// b, c set the left and top margins, d the row height, e the gap beside and f the gap between rows.
+/// A bordered box that lists controls one under another (SetRows), a line between rows; the setters give
+/// the left and top margins, the row height, the gap beside and the gap between rows.
 /// </summary>
 public class LabelGroup : Panel
 {
@@ -11,13 +11,13 @@ public class LabelGroup : Panel
 
   public LabelGroup() { BorderStyle = BorderStyle.FixedSingle; }
 
-  public void b(int value) { left = value; }
-  public void c(int value) { top = value; }
-  public void d(int value) { rowHeight = value; }
-  public void e(int value) { sideGap = value; }
-  public void f(int value) { rowGap = value; }
+  public void SetLeftMargin(int value) { left = value; }
+  public void SetTopMargin(int value) { top = value; }
+  public void SetRowHeight(int value) { rowHeight = value; }
+  public void SetSideGap(int value) { sideGap = value; }
+  public void SetRowGap(int value) { rowGap = value; }
 
-  public void a(Control[] controls)
+  public void SetRows(Control[] controls)
   {
     Controls.Clear();
     for (int i = 0; i < controls.Length; i++)
