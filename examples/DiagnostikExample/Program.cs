@@ -1,4 +1,4 @@
-// Example: shows the program's "Diagnostik" form (MainForm), which nothing in the program opens:
+// Example: shows the program's "Diagnostik" form (DiagnostikForm), which nothing in the program opens:
 // its five labels grouped by a LabelGroup.
 using System.Windows.Forms;
 
@@ -6,6 +6,6 @@ static class Program
 {
   static void Main()
   {
-    Application.Run(new MainForm());
+    Application.Run(new DiagnostikForm());
   }
 }
