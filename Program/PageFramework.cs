@@ -6,7 +6,7 @@ using System.Windows.Forms;
 
 namespace INT.AppRoutine.Interfaces
 {
-	/// <summary>A page item that does its work when its page is opened through MainForm2.OpenItemByType.</summary>
+	/// <summary>A page item that does its work when its page is opened through MainWindow.OpenItemByType.</summary>
 	public interface IRunable
 	{
 		void StartRun();
@@ -165,7 +165,7 @@ public class TweakSection : StyledPanel
 }
 
 /// <summary>
-/// A vertical list of StyledPanels: a page's sections, or (in MainForm2's sidebar) the page groups.
+/// A vertical list of StyledPanels: a page's sections, or (in MainWindow's sidebar) the page groups.
 /// </summary>
 public class GroupListControl : UserControl
 {

@@ -84,14 +84,14 @@ internal class Program
               MessageDialog.ReportException(ex);
             }
 
-            MainForm2 MainForm;
+            MainWindow mainWindow;
             try
             {
-              MainForm = new MainForm2(splashScreen);
+              mainWindow = new MainWindow(splashScreen);
               splashScreen.Stop();
 
               Cursor.Current = Cursors.Default;
-              Application.Run(MainForm);
+              Application.Run(mainWindow);
 
               MessageDialog.WriteLog(Module.Decrypt("", iii));
             }

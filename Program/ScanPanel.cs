@@ -6,7 +6,7 @@ using INT.AppRoutine.Interfaces;
 /// <summary>
 /// A scanner page: StartRun starts its registry scanner in the background, the scanner's status shows above,
 /// each PageEntry it reports becomes a row (columns and headers from the entry, its tool tip and context menu).
-/// Its Scan link opens the page through PageNavigator, which MainForm2.OpenItemByType answers by starting it.
+/// Its Scan link opens the page through PageNavigator, which MainWindow.OpenItemByType answers by starting it.
 /// </summary>
 public class ScanPanel : StyledPanel, IRunable
 {
@@ -57,7 +57,7 @@ public class ScanPanel : StyledPanel, IRunable
 	}
 }
 
-// The scanner pages of the first page group; each type is the page's navigation key (MainForm2.OpenItemByType).
+// The scanner pages of the first page group; each type is the page's navigation key (MainWindow.OpenItemByType).
 public sealed class Page1Panel : ScanPanel { public Page1Panel() : base(new RegistryScanner()) { } }
 public sealed class Page2Panel : ScanPanel { public Page2Panel() : base(new RegistryPathScanner()) { } }
 public sealed class Page3Panel : ScanPanel { public Page3Panel() : base(new RegistryKeyScanner()) { } }

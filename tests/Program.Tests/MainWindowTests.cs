@@ -7,7 +7,7 @@ using System.Windows.Forms;
 using Microsoft.Win32;
 using Xunit;
 
-// The main window's own jobs as Program and MainForm2 join them: tray, exit check, size memory, resize grip,
+// The main window's own jobs as Program and MainWindow join them: tray, exit check, size memory, resize grip,
 // navigation by type, platform notice.
 public class MainWindowTests
 {
@@ -18,9 +18,9 @@ public class MainWindowTests
 	private static void Call(object target, string name, params object[] args) =>
 		target.GetType().GetMethod(name, Private).Invoke(target, args);
 
-	private static MainForm2 Start()
+	private static MainWindow Start()
 	{
-		var form = new MainForm2(new StatusForm());
+		var form = new MainWindow(new StatusForm());
 		form.Show();
 		Application.DoEvents();
 		return form;
@@ -30,7 +30,7 @@ public class MainWindowTests
 	/// single-instance mutex that Main leaves owned, so that the next start passes its check.</summary>
 	private static void RunMain()
 	{
-		var thread = new Thread(() => typeof(MainForm2).Assembly.GetType("Program").GetMethod("Main", Private).Invoke(null, null));
+		var thread = new Thread(() => typeof(MainWindow).Assembly.GetType("Program").GetMethod("Main", Private).Invoke(null, null));
 		thread.SetApartmentState(ApartmentState.STA);
 		thread.Start();
 		thread.Join();
@@ -60,7 +60,7 @@ public class MainWindowTests
 	public void MinimizeHidesToTrayAndEachWayBringsItBack()
 	{
 		Pending(false);
-		MainForm2 form = Start();
+		MainWindow form = Start();
 		var icon = (NotifyIcon)Field(form, "notifyIcon");
 		var status = (SidebarPanel)Field(form, "statusLabel");
 		ToolStripItem restore = icon.ContextMenuStrip.Items[0], exit = icon.ContextMenuStrip.Items[1];
@@ -93,7 +93,7 @@ public class MainWindowTests
 	[Fact]
 	public void ExitWithPendingChangesAsksFirst()
 	{
-		MainForm2 form = Start();
+		MainWindow form = Start();
 		var icon = (NotifyIcon)Field(form, "notifyIcon");
 		Pending(true);
 		try
@@ -113,7 +113,7 @@ public class MainWindowTests
 	public void ExitWithoutChangesClosesWithoutAsking()
 	{
 		Pending(false);
-		MainForm2 form = Start();
+		MainWindow form = Start();
 		Assert.Equal(0, Answering<ConfirmExitForm>(DialogResult.Cancel, () => Call(form, "RunStartupCheck", form, EventArgs.Empty)));
 		Assert.True(form.IsDisposed);
 	}
@@ -122,7 +122,7 @@ public class MainWindowTests
 	public void ClosingSavesSizeAndStatusPanelStateForTheNextStart()
 	{
 		Pending(false);
-		MainForm2 form = Start();
+		MainWindow form = Start();
 		var status = (SidebarPanel)Field(form, "statusLabel");
 		try
 		{
@@ -131,7 +131,7 @@ public class MainWindowTests
 			int folded = status.Height;
 			Call(form, "RunStartupCheck", form, EventArgs.Empty);
 
-			MainForm2 next = Start();
+			MainWindow next = Start();
 			Assert.Equal(new Size(900, 600), next.Size);
 			Assert.Equal(folded, ((SidebarPanel)Field(next, "statusLabel")).Height);
 			Call(next, "RunStartupCheck", next, EventArgs.Empty);
@@ -147,7 +147,7 @@ public class MainWindowTests
 	[Fact]
 	public void ResizeGripFollowsThePointerButNeverBelowTheMinimum()
 	{
-		MainForm2 form = Start();
+		MainWindow form = Start();
 		var grip = new MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0);
 
 		form.Location = Control.MousePosition;
@@ -167,7 +167,7 @@ public class MainWindowTests
 	{
 		typeof(PageNavigator).GetField("NeedLoadPage", Private).SetValue(null, null);
 		Registry.LocalMachine.CreateSubKey("Autoruns").SetValue("ghost", "/nonexistent/ghost.exe");
-		MainForm2 form = Start();
+		MainWindow form = Start();
 		try
 		{
 			PageNavigator.Open(typeof(Page2Panel));
@@ -202,7 +202,7 @@ public class MainWindowTests
 			Application.Idle += (s, e) =>
 			{
 				Form[] forms = Application.OpenForms.Cast<Form>().ToArray();
-				if (open == null && forms.OfType<MainForm2>().Any(f => f.Visible) || forms.Any(f => f.Modal))
+				if (open == null && forms.OfType<MainWindow>().Any(f => f.Visible) || forms.Any(f => f.Modal))
 				{
 					open = open ?? forms.Select(f => f.GetType().Name).ToArray();
 					foreach (Form form in forms.Reverse())
@@ -219,7 +219,7 @@ public class MainWindowTests
 	{
 		AppDomain domain = AppDomain.CreateDomain("start", null, AppDomain.CurrentDomain.SetupInformation);
 		var start = (ColdStart)domain.CreateInstanceAndUnwrap(typeof(ColdStart).Assembly.FullName, typeof(ColdStart).FullName);
-		Assert.Equal(new[] { nameof(MainForm2) }, start.Run());
+		Assert.Equal(new[] { nameof(MainWindow) }, start.Run());
 		AppDomain.Unload(domain);
 	}
 
@@ -244,7 +244,7 @@ public class MainWindowTests
 		bool windowOpened = false;
 		EventHandler watch = (s, e) =>
 		{
-			foreach (MainForm2 main in Application.OpenForms.OfType<MainForm2>().ToArray())
+			foreach (MainWindow main in Application.OpenForms.OfType<MainWindow>().ToArray())
 			{
 				windowOpened = true;
 				main.Close();

@@ -9,7 +9,7 @@ using Microsoft.Win32;
 
 using Scaners.Base;
 
-public sealed partial class MainForm2 : BaseForm
+public sealed partial class MainWindow : BaseForm
 {
     private readonly NotifyIcon notifyIcon = new NotifyIcon();
 
@@ -18,7 +18,7 @@ public sealed partial class MainForm2 : BaseForm
 
     public bool IsActive;
 
-    public MainForm2(StatusForm statusForm)
+    public MainWindow(StatusForm statusForm)
     {
         InitializeComponent();
         IsActive = true;

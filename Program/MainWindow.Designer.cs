@@ -1,4 +1,4 @@
-partial class MainForm2
+partial class MainWindow
 {
     private System.ComponentModel.IContainer components;
     private GroupListControl sidePanel;
