@@ -1,4 +1,0 @@
-[global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0")][global::System.Diagnostics.DebuggerNonUserCodeAttribute()]internal class Resources2 {private static global::System.Resources.ResourceManager resourceMan;private static global::System.Globalization.CultureInfo resourceCulture;internal Resources2(){}
-internal static global::System.Resources.ResourceManager ResourceManager{get{if (object.ReferenceEquals(resourceMan, null)){global::System.Resources.ResourceManager temp =new global::System.Resources.ResourceManager("_7Tweak.i9",typeof(Resources2).Assembly);resourceMan =temp;}return resourceMan;}}
-internal static global::System.Globalization.CultureInfo Culture{get{return resourceCulture;}set{resourceCulture =value;}}
-}
