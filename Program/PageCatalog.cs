@@ -10,10 +10,10 @@ internal static class PageCatalog
 		form.Status = "";
 
 		PageGroup first_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage1, typeof(Page1Panel), "", ""),
-			new ScanPage(BuildPage2, typeof(Page2Panel), "", "", false),
-			new ScanPage(BuildPage3, typeof(Page3Panel), "", "", true),
-			new ScanPage(BuildPage4, typeof(Page4Panel), "", "", true),
+			new ScanPage(BuildPage1, typeof(RegistryScanPanel), "", ""),
+			new ScanPage(BuildPage2, typeof(AutorunsScanPanel), "", "", false),
+			new ScanPage(BuildPage3, typeof(InternetExplorerScanPanel), "", "", true),
+			new ScanPage(BuildPage4, typeof(FileAssociationScanPanel), "", "", true),
 			new ScanPage(BuildPage5, "", "", true)
 		});
 		form.Progress = 30;
@@ -55,23 +55,23 @@ internal static class PageCatalog
 	private static GroupListControl BuildPage1()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-			new Page1Panel()
+			new RegistryScanPanel()
 		});
 	}
 
 	private static GroupListControl BuildPage2()
 	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page2Panel() });
+		return new GroupListControl("", true, new StyledPanel[]{ new AutorunsScanPanel() });
 	}
 
 	private static GroupListControl BuildPage3()
 	{
-		return new GroupListControl("", false, new StyledPanel[]{ new Page3Panel() });
+		return new GroupListControl("", false, new StyledPanel[]{ new InternetExplorerScanPanel() });
 	}
 
 	private static GroupListControl BuildPage4()
 	{
-		return new GroupListControl("", true, new StyledPanel[]{ new Page4Panel() });
+		return new GroupListControl("", true, new StyledPanel[]{ new FileAssociationScanPanel() });
 	}
 
 	private static GroupListControl BuildPage5()

@@ -58,7 +58,7 @@ public class ScanPanel : StyledPanel, IRunable
 }
 
 // The scanner pages of the first page group; each type is the page's navigation key (MainWindow.OpenItemByType).
-public sealed class Page1Panel : ScanPanel { public Page1Panel() : base(new RegistryScanner()) { } }
-public sealed class Page2Panel : ScanPanel { public Page2Panel() : base(new RegistryPathScanner()) { } }
-public sealed class Page3Panel : ScanPanel { public Page3Panel() : base(new RegistryKeyScanner()) { } }
-public sealed class Page4Panel : ScanPanel { public Page4Panel() : base(new RegistryValueFixer()) { } }
+public sealed class RegistryScanPanel : ScanPanel { public RegistryScanPanel() : base(new RegistryScanner()) { } }
+public sealed class AutorunsScanPanel : ScanPanel { public AutorunsScanPanel() : base(new RegistryPathScanner()) { } }
+public sealed class InternetExplorerScanPanel : ScanPanel { public InternetExplorerScanPanel() : base(new RegistryKeyScanner()) { } }
+public sealed class FileAssociationScanPanel : ScanPanel { public FileAssociationScanPanel() : base(new RegistryValueFixer()) { } }

@@ -170,11 +170,11 @@ public class MainWindowTests
 		MainWindow form = Start();
 		try
 		{
-			PageNavigator.Open(typeof(Page2Panel));
+			PageNavigator.Open(typeof(AutorunsScanPanel));
 			PageGroup group = ((GroupListControl)Field(form, "sidePanel")).GetItems().OfType<PageGroup>()
-				.Single(g => g.GetPages().Any(p => p.GetPageType() == typeof(Page2Panel)));
+				.Single(g => g.GetPages().Any(p => p.GetPageType() == typeof(AutorunsScanPanel)));
 			ScanPage page = group.GetSelectedPage();
-			Assert.Equal(typeof(Page2Panel), page.GetPageType());
+			Assert.Equal(typeof(AutorunsScanPanel), page.GetPageType());
 			Assert.Contains(page.GetContent(), ((Control)Field(form, "tableLayoutPanel")).Controls.Cast<Control>());
 
 			ListView rows = page.GetContent().GetItems().Single().Controls.OfType<ListView>().Single();
