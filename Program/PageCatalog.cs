@@ -10,23 +10,23 @@ internal static class PageCatalog
 		form.Status = "";
 
 		PageGroup first_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage1, typeof(RegistryScanPanel), "", ""),
-			new ScanPage(BuildPage2, typeof(AutorunsScanPanel), "", "", false),
-			new ScanPage(BuildPage3, typeof(InternetExplorerScanPanel), "", "", true),
-			new ScanPage(BuildPage4, typeof(FileAssociationScanPanel), "", "", true),
-			new ScanPage(BuildPage5, "", "", true)
+			new ScanPage(BuildRegistryScanPage, typeof(RegistryScanPanel), "", ""),
+			new ScanPage(BuildAutorunsScanPage, typeof(AutorunsScanPanel), "", "", false),
+			new ScanPage(BuildInternetExplorerScanPage, typeof(InternetExplorerScanPanel), "", "", true),
+			new ScanPage(BuildFileAssociationScanPage, typeof(FileAssociationScanPanel), "", "", true),
+			new ScanPage(BuildGeneralTweaksPage, "", "", true)
 		});
 		form.Progress = 30;
 		form.Status = "";
 
 		PageGroup second_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage8, "", "")
+			new ScanPage(BuildLaunchersPage, "", "")
 		});
 		form.Progress = 50;
 		form.Status = "";
 
 		PageGroup third_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage11, "", "", true),
+			new ScanPage(BuildVistaTweaksPage, "", "", true),
 			new ScanPage(BuildControlPanelPage, "", "", true)
 		});
 		form.Progress = 70;
@@ -34,7 +34,7 @@ internal static class PageCatalog
 		SystemHelper.ProcessEvents();
 
 		PageGroup fifth_group = new PageGroup("", "", new ScanPage[]{
-			new ScanPage(BuildPage19, "", "", true),
+			new ScanPage(BuildVistaUserTweakPage, "", "", true),
 			new ScanPage(BuildSecurityPage, "", "", true)
 		});
 		form.Progress = 95;
@@ -52,29 +52,29 @@ internal static class PageCatalog
 		return new PageGroup[]{ first_group, second_group, third_group, fifth_group, sixth_group };
 	}
 
-	private static GroupListControl BuildPage1()
+	private static GroupListControl BuildRegistryScanPage()
 	{
 		return new GroupListControl("", new StyledPanel[]{
 			new RegistryScanPanel()
 		});
 	}
 
-	private static GroupListControl BuildPage2()
+	private static GroupListControl BuildAutorunsScanPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{ new AutorunsScanPanel() });
 	}
 
-	private static GroupListControl BuildPage3()
+	private static GroupListControl BuildInternetExplorerScanPage()
 	{
 		return new GroupListControl("", false, new StyledPanel[]{ new InternetExplorerScanPanel() });
 	}
 
-	private static GroupListControl BuildPage4()
+	private static GroupListControl BuildFileAssociationScanPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{ new FileAssociationScanPanel() });
 	}
 
-	private static GroupListControl BuildPage5()
+	private static GroupListControl BuildGeneralTweaksPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
 			new TweakSection("", new Control[]{
@@ -161,7 +161,7 @@ internal static class PageCatalog
 		});
 	}
 
-	private static GroupListControl BuildPage8()
+	private static GroupListControl BuildLaunchersPage()
 	{
 		return new GroupListControl("", new StyledPanel[]{
 			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet1())),
@@ -171,7 +171,7 @@ internal static class PageCatalog
 		});
 	}
 
-	private static GroupListControl BuildPage11()
+	private static GroupListControl BuildVistaTweaksPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
 			new TweakSection("", ResourceImages.LoadIcon(""), Platform.IsVista(), new Control[]{
@@ -249,7 +249,7 @@ internal static class PageCatalog
 			});
 	}
 
-	private static GroupListControl BuildPage19()
+	private static GroupListControl BuildVistaUserTweakPage()
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
 			new TweakSection("", ResourceImages.LoadIcon(""), Platform.IsVista() || Platform.IsVistaOrLonger(), new Control[]{

@@ -64,7 +64,7 @@ public class PageTests
 		path.Text = "/tmp/today.htm";
 		Assert.Equal("/tmp/today.htm", Read(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Outlook\Today", "Url"));
 
-		// page 11's second select (RegistryChoiceTweak): its hidden key and value name are empty here
+		// the Vista tweaks page's second select (RegistryChoiceTweak): its hidden key and value name are empty here
 		var choices = All(Content(2, 0)).Where(c => c.Controls.OfType<RadioButton>().Count() == 3).Last().Controls.OfType<RadioButton>().ToArray();
 		try
 		{
