@@ -164,10 +164,10 @@ internal static class PageCatalog
 	private static GroupListControl BuildLaunchersPage()
 	{
 		return new GroupListControl("", new StyledPanel[]{
-			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet1())),
-			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet2())),
-			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet3())),
-			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSet4()))
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSystemTools())),
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetRecentCleaners())),
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetSecurityLaunchers())),
+			new TweakSection("", ResourceImages.LoadIcon(""), TweakControlFactory.CreateTweaker(LauncherSets.GetProgramLaunchers()))
 		});
 	}
 

@@ -137,7 +137,7 @@ public static class TweakControlFactory
 /// <summary>The launchers, one set per namespace, for the launcher page's sections.</summary>
 public static class LauncherSets
 {
-	public static IProgramsLauncher[] GetSet1() => new IProgramsLauncher[]{
+	public static IProgramsLauncher[] GetSystemTools() => new IProgramsLauncher[]{
 		new SystemTools.AutorizationManager(), new SystemTools.CertificationManager(), new SystemTools.ComputerManager(),
 		new SystemTools.DefaultsApplications(), new SystemTools.DeviceManager(), new SystemTools.DirectXDiagnostic(),
 		new SystemTools.DiskDefragmenter(), new SystemTools.DiskManagement(), new SystemTools.DriverVerificationManager(),
@@ -148,14 +148,14 @@ public static class LauncherSets
 		new SystemTools.SecurityCenter(), new SystemTools.SecurityManager(), new SystemTools.ServicesManager(),
 		new SystemTools.SharedFolders(), new SystemTools.SystemRestore(), new SystemTools.TaskManager() };
 
-	public static IProgramsLauncher[] GetSet2() => new IProgramsLauncher[]{
+	public static IProgramsLauncher[] GetRecentCleaners() => new IProgramsLauncher[]{
 		new RecentCleaner.CleanDAFileMenu(), new RecentCleaner.CleanIEWebAddresses(), new RecentCleaner.CleanMPFileMenu(),
 		new RecentCleaner.CleanRealPlayerFileMenu(), new RecentCleaner.CleanRecentDocumentList(), new RecentCleaner.CleanRecycleBin(),
 		new RecentCleaner.CleanRunMenuItems(), new RecentCleaner.CleanTempFileMenu(), new RecentCleaner.CleanWinZipFileMenu(),
 		new RecentCleaner.CleanWinZipSendTo(), new RecentCleaner.CleanWordPadFileMenu() };
 
-	public static IProgramsLauncher[] GetSet3() => new IProgramsLauncher[]{
+	public static IProgramsLauncher[] GetSecurityLaunchers() => new IProgramsLauncher[]{
 		new SecurityTweaks.FireWallPanell(), new SecurityTweaks.IEClearPasswordCash(), new SecurityTweaks.ResetWordSettings() };
 
-	public static IProgramsLauncher[] GetSet4() => new IProgramsLauncher[]{ new ProgramLauncher() };
+	public static IProgramsLauncher[] GetProgramLaunchers() => new IProgramsLauncher[]{ new ProgramLauncher() };
 }
