@@ -33,14 +33,14 @@ internal static class PageCatalog
 		form.Status = "";
 		SystemHelper.ProcessEvents();
 
-		PageGroup fifth_group = new PageGroup("", "", new ScanPage[]{
+		PageGroup fourth_group = new PageGroup("", "", new ScanPage[]{
 			new ScanPage(BuildVistaUserTweakPage, "", "", true),
 			new ScanPage(BuildSecurityPage, "", "", true)
 		});
 		form.Progress = 95;
 		form.Status = "";
 
-		PageGroup sixth_group = new PageGroup("", "", new ScanPage[]{
+		PageGroup fifth_group = new PageGroup("", "", new ScanPage[]{
 			new ScanPage(BuildStartMenuPage, "", "", true),
 			new ScanPage(BuildDesktopPage, "", ""),
 			new ScanPage(BuildMediaPlayerPage, "", ""),
@@ -49,7 +49,7 @@ internal static class PageCatalog
 		});
 		form.Progress = 100;
 
-		return new PageGroup[]{ first_group, second_group, third_group, fifth_group, sixth_group };
+		return new PageGroup[]{ first_group, second_group, third_group, fourth_group, fifth_group };
 	}
 
 	private static GroupListControl BuildRegistryScanPage()
