@@ -7,8 +7,6 @@ using System.Threading;
 
 using Microsoft.Win32;
 
-using Scaners.Base;
-
 public sealed partial class MainWindow : BaseForm
 {
     private readonly NotifyIcon notifyIcon = new NotifyIcon();

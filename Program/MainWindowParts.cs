@@ -2,8 +2,6 @@ using System;
 using System.Drawing;
 using System.Windows.Forms;
 
-namespace Scaners.Base { }
-
 /// <summary>
 /// Whether a tweak was changed in this session (TweakControlFactory marks each write).
 /// </summary>
