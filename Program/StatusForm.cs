@@ -52,7 +52,7 @@ public sealed class StatusForm : BaseForm
       if (bmTitle.Height != IconSize)
       {
         Bitmap bm = new Bitmap(IconSize, IconSize);
-        Graphics gr = Graphics.FromImage((Image)bm);
+        Graphics gr = Graphics.FromImage(bm);
 
         gr.SmoothingMode = SmoothingMode.AntiAlias;
         gr.InterpolationMode = InterpolationMode.HighQualityBicubic;
