@@ -166,11 +166,11 @@ public sealed class StatusForm : BaseForm
         e.Cancel = true;
   }
 
-  private void title_Paint(object sender, PaintEventArgs e)
+  private void titleLabel_Paint(object sender, PaintEventArgs e)
   {
     DrawIcon(e.Graphics, 0, 0);
   }
-  private void basePanel_Paint(object sender, PaintEventArgs e){ DrawIcon(e.Graphics, -1, -1); }
+  private void panel_Paint(object sender, PaintEventArgs e){ DrawIcon(e.Graphics, -1, -1); }
   private void DrawIcon(Graphics gr, int delta_X, int delta_Y)
   {
     gr.DrawImage(bmTitle, titleLabel.Width + delta_X - IconSize, delta_Y);
@@ -201,17 +201,17 @@ public sealed class StatusForm : BaseForm
     ((System.ComponentModel.ISupportInitialize)(this.titleIconBox)).BeginInit();
     this.SuspendLayout();
 
-    // title
+    // titleLabel
     this.titleLabel.Size = new System.Drawing.Size(640, 18);
     this.titleLabel.Text = Module.Decrypt("", 1);
-    this.titleLabel.Paint += new System.Windows.Forms.PaintEventHandler(this.title_Paint);
+    this.titleLabel.Paint += new System.Windows.Forms.PaintEventHandler(this.titleLabel_Paint);
 
-    // basePanel
+    // panel
     this.panel.Controls.Add(this.lbPercent);
     this.panel.Controls.Add(this.lbStatus);
     this.panel.Controls.Add(this.pbProgress);
     this.panel.Size = new System.Drawing.Size(414, 91);
-    this.panel.Paint += new System.Windows.Forms.PaintEventHandler(this.basePanel_Paint);
+    this.panel.Paint += new System.Windows.Forms.PaintEventHandler(this.panel_Paint);
 
     // minimizeBox
     this.minimizeBox.Location = new System.Drawing.Point(619, 0);
