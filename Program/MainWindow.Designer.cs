@@ -2,9 +2,9 @@ partial class MainWindow
 {
     private System.ComponentModel.IContainer components;
     private GroupListControl sidePanel;
-    private System.Windows.Forms.Panel tableLayoutPanel;
-    private LoadingProgressBar lineLabel;
-    private SidebarPanel statusLabel;
+    private System.Windows.Forms.Panel contentPanel;
+    private LoadingProgressBar loadingBar;
+    private SidebarPanel statusPanel;
     private System.Windows.Forms.PictureBox resizeBox;
 
     protected override void Dispose(bool disposing)
@@ -15,10 +15,10 @@ partial class MainWindow
 
     private void InitializeComponent()
     {
-        this.tableLayoutPanel = new System.Windows.Forms.Panel();
+        this.contentPanel = new System.Windows.Forms.Panel();
         this.resizeBox = new System.Windows.Forms.PictureBox();
-        this.statusLabel = new SidebarPanel();
-        this.lineLabel = new LoadingProgressBar();
+        this.statusPanel = new SidebarPanel();
+        this.loadingBar = new LoadingProgressBar();
         this.sidePanel = new GroupListControl();
         this.panel.SuspendLayout();
         ((System.ComponentModel.ISupportInitialize)(this.titleIconBox)).BeginInit();
@@ -36,22 +36,22 @@ partial class MainWindow
         // panel
         // 
         this.panel.Controls.Add(this.resizeBox);
-        this.panel.Controls.Add(this.statusLabel);
-        this.panel.Controls.Add(this.lineLabel);
+        this.panel.Controls.Add(this.statusPanel);
+        this.panel.Controls.Add(this.loadingBar);
         this.panel.Controls.Add(this.sidePanel);
-        this.panel.Controls.Add(this.tableLayoutPanel);
+        this.panel.Controls.Add(this.contentPanel);
         this.panel.Size = new System.Drawing.Size(746, 439);
         // 
-        // tableLayoutPanel
+        // contentPanel
         // 
-        this.tableLayoutPanel.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
+        this.contentPanel.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom) 
         | System.Windows.Forms.AnchorStyles.Left) 
         | System.Windows.Forms.AnchorStyles.Right)));
-        this.tableLayoutPanel.Location = new System.Drawing.Point(211, 20);
-        this.tableLayoutPanel.Name = "tableLayoutPanel";
-        this.tableLayoutPanel.Size = new System.Drawing.Size(531, 416);
-        this.tableLayoutPanel.TabIndex = 3;
-        this.tableLayoutPanel.Paint += new System.Windows.Forms.PaintEventHandler(this.tableLayoutPanel_Paint);
+        this.contentPanel.Location = new System.Drawing.Point(211, 20);
+        this.contentPanel.Name = "contentPanel";
+        this.contentPanel.Size = new System.Drawing.Size(531, 416);
+        this.contentPanel.TabIndex = 3;
+        this.contentPanel.Paint += new System.Windows.Forms.PaintEventHandler(this.contentPanel_Paint);
         // 
         // resizeBox
         // 
@@ -64,42 +64,42 @@ partial class MainWindow
         this.resizeBox.TabIndex = 0;
         this.resizeBox.TabStop = false;
         // 
-        // statusLabel
+        // statusPanel
         // 
-        this.statusLabel.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
-        this.statusLabel.Rounded = true;
-        this.statusLabel.BackColor = System.Drawing.Color.FromArgb(48, 60, 84);
-        this.statusLabel.BorderStyle = System.Windows.Forms.BorderStyle.None;
-        this.statusLabel.BorderColor = System.Drawing.Color.FromArgb(100, 111, 131);
-        this.statusLabel.BorderRadius = 18;
-        this.statusLabel.AccentColor = System.Drawing.Color.LightSteelBlue;
-        this.statusLabel.Caption = "";
-        this.statusLabel.CaptionColor = System.Drawing.Color.White;
-        this.statusLabel.ShadowColor = System.Drawing.Color.Black;
-        this.statusLabel.ForeColor = System.Drawing.Color.FromArgb(221, 221, 221);
-        this.statusLabel.ShowIcon = false;
-        this.statusLabel.ShowProgress = false;
-        this.statusLabel.ShowDetails = false;
-        this.statusLabel.ShowShadow = false;
-        this.statusLabel.ShowHeader = false;
-        this.statusLabel.Location = new System.Drawing.Point(2, 328);
-        this.statusLabel.Margin = new System.Windows.Forms.Padding(5);
-        this.statusLabel.Name = "statusLabel";
-        this.statusLabel.ShadowOpacity = 0.2D;
-        this.statusLabel.Size = new System.Drawing.Size(207, 106);
-        this.statusLabel.ShadowDepth = 15;
-        this.statusLabel.TabIndex = 5;
+        this.statusPanel.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+        this.statusPanel.Rounded = true;
+        this.statusPanel.BackColor = System.Drawing.Color.FromArgb(48, 60, 84);
+        this.statusPanel.BorderStyle = System.Windows.Forms.BorderStyle.None;
+        this.statusPanel.BorderColor = System.Drawing.Color.FromArgb(100, 111, 131);
+        this.statusPanel.BorderRadius = 18;
+        this.statusPanel.AccentColor = System.Drawing.Color.LightSteelBlue;
+        this.statusPanel.Caption = "";
+        this.statusPanel.CaptionColor = System.Drawing.Color.White;
+        this.statusPanel.ShadowColor = System.Drawing.Color.Black;
+        this.statusPanel.ForeColor = System.Drawing.Color.FromArgb(221, 221, 221);
+        this.statusPanel.ShowIcon = false;
+        this.statusPanel.ShowProgress = false;
+        this.statusPanel.ShowDetails = false;
+        this.statusPanel.ShowShadow = false;
+        this.statusPanel.ShowHeader = false;
+        this.statusPanel.Location = new System.Drawing.Point(2, 328);
+        this.statusPanel.Margin = new System.Windows.Forms.Padding(5);
+        this.statusPanel.Name = "statusPanel";
+        this.statusPanel.ShadowOpacity = 0.2D;
+        this.statusPanel.Size = new System.Drawing.Size(207, 106);
+        this.statusPanel.ShadowDepth = 15;
+        this.statusPanel.TabIndex = 5;
         // 
-        // lineLabel
+        // loadingBar
         // 
-        this.lineLabel.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
-        this.lineLabel.BackColor = System.Drawing.Color.Transparent;
-        this.lineLabel.ForeColor = System.Drawing.Color.White;
-        this.lineLabel.Location = new System.Drawing.Point(9, 306);
-        this.lineLabel.Margin = new System.Windows.Forms.Padding(4);
-        this.lineLabel.Name = "lineLabel";
-        this.lineLabel.Size = new System.Drawing.Size(191, 16);
-        this.lineLabel.TabIndex = 4;
+        this.loadingBar.Anchor = ((System.Windows.Forms.AnchorStyles)((System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left)));
+        this.loadingBar.BackColor = System.Drawing.Color.Transparent;
+        this.loadingBar.ForeColor = System.Drawing.Color.White;
+        this.loadingBar.Location = new System.Drawing.Point(9, 306);
+        this.loadingBar.Margin = new System.Windows.Forms.Padding(4);
+        this.loadingBar.Name = "loadingBar";
+        this.loadingBar.Size = new System.Drawing.Size(191, 16);
+        this.loadingBar.TabIndex = 4;
         // 
         // sidePanel
         // 

@@ -43,11 +43,11 @@ public sealed partial class MainWindow : BaseForm
             maximizeBox.Visible = false;
 
         SettingsStore.Load(ProductSettings.SettingsFileName);
-        statusLabel.LoadState(ProductSettings.GetStateKey());
-        statusLabel.CaptionColor = ProductSettings.TextColor;
-        statusLabel.BackColor = ProductSettings.PanelBackColor;
-        statusLabel.ForeColor = ProductSettings.TextColor;
-        ThemeManager.Register(statusLabel);
+        statusPanel.LoadState(ProductSettings.GetStateKey());
+        statusPanel.CaptionColor = ProductSettings.TextColor;
+        statusPanel.BackColor = ProductSettings.PanelBackColor;
+        statusPanel.ForeColor = ProductSettings.TextColor;
+        ThemeManager.Register(statusPanel);
 
         Closing += new CancelEventHandler(MainForm_Closing);
         Closed += new EventHandler(MainForm_Closed);
@@ -62,7 +62,7 @@ public sealed partial class MainWindow : BaseForm
         PageNavigator.NeedLoadPage += new EventHandler(OnAddEvent_NeedLoadPage);
         notifyIcon_Init();
 
-        statusLabel.ActionClick += new EventHandler(OnStatusPanelClick);
+        statusPanel.ActionClick += new EventHandler(OnStatusPanelClick);
 
         if (ProductSettings.IsDarkTheme)
             resizeBox.Image = ResourceImages.LoadBitmap("resize_dark");
@@ -98,12 +98,12 @@ public sealed partial class MainWindow : BaseForm
     {
         notifyIcon.Visible = true;
 
-        statusLabel.BeginMinimize();
+        statusPanel.BeginMinimize();
 
         WindowState = FormWindowState.Minimized;
         Hide();
 
-        statusLabel.EndMinimize();
+        statusPanel.EndMinimize();
     }
     #endregion
 
@@ -130,7 +130,7 @@ public sealed partial class MainWindow : BaseForm
         WindowState = FormWindowState.Normal;
         Activate();
 
-        statusLabel.RestoreState();
+        statusPanel.RestoreState();
     }
     #endregion
 
@@ -141,7 +141,7 @@ public sealed partial class MainWindow : BaseForm
 
         PageNavigator.Initialize();
 
-        lineLabel.StartAnimation();
+        loadingBar.StartAnimation();
         Refresh();
     }
 
@@ -161,11 +161,11 @@ public sealed partial class MainWindow : BaseForm
                 return;
 
             GroupListControl content = page.GetContent();
-            tableLayoutPanel.Controls.Clear();
-            content.Size = tableLayoutPanel.Size;
+            contentPanel.Controls.Clear();
+            content.Size = contentPanel.Size;
             content.Location = new Point(0, 0);
             content.Dock = DockStyle.Fill;
-            tableLayoutPanel.Controls.Add(content);
+            contentPanel.Controls.Add(content);
 
             currentPage = page;
             content.Initialize();
@@ -238,7 +238,7 @@ public sealed partial class MainWindow : BaseForm
         Registry.CurrentConfig.Close();
 
         UnselectedItems.AddNew(ProductSettings.SettingsFileName).Export();
-        statusLabel.SaveState(ProductSettings.GetStateKey());
+        statusPanel.SaveState(ProductSettings.GetStateKey());
         notifyIcon.Visible = false;
         SettingsStore.Save(ProductSettings.SettingsFileName);
 
@@ -335,7 +335,7 @@ public sealed partial class MainWindow : BaseForm
     private void MainForm_Load(object sender, EventArgs e) => Activate();
     #endregion
 
-    #region Panel1_Paint
-    private void tableLayoutPanel_Paint(object sender, PaintEventArgs e) { }
+    #region contentPanel_Paint
+    private void contentPanel_Paint(object sender, PaintEventArgs e) { }
     #endregion
 }

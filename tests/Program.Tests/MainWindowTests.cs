@@ -62,7 +62,7 @@ public class MainWindowTests
 		Pending(false);
 		MainWindow form = Start();
 		var icon = (NotifyIcon)Field(form, "notifyIcon");
-		var status = (SidebarPanel)Field(form, "statusLabel");
+		var status = (SidebarPanel)Field(form, "statusPanel");
 		ToolStripItem restore = icon.ContextMenuStrip.Items[0], exit = icon.ContextMenuStrip.Items[1];
 
 		Call(form, "OnMinimizeBoxClick", form, EventArgs.Empty);
@@ -123,7 +123,7 @@ public class MainWindowTests
 	{
 		Pending(false);
 		MainWindow form = Start();
-		var status = (SidebarPanel)Field(form, "statusLabel");
+		var status = (SidebarPanel)Field(form, "statusPanel");
 		try
 		{
 			form.Size = new Size(900, 600);
@@ -133,7 +133,7 @@ public class MainWindowTests
 
 			MainWindow next = Start();
 			Assert.Equal(new Size(900, 600), next.Size);
-			Assert.Equal(folded, ((SidebarPanel)Field(next, "statusLabel")).Height);
+			Assert.Equal(folded, ((SidebarPanel)Field(next, "statusPanel")).Height);
 			Call(next, "RunStartupCheck", next, EventArgs.Empty);
 		}
 		finally
@@ -175,7 +175,7 @@ public class MainWindowTests
 				.Single(g => g.GetPages().Any(p => p.GetPageType() == typeof(AutorunsScanPanel)));
 			ScanPage page = group.GetSelectedPage();
 			Assert.Equal(typeof(AutorunsScanPanel), page.GetPageType());
-			Assert.Contains(page.GetContent(), ((Control)Field(form, "tableLayoutPanel")).Controls.Cast<Control>());
+			Assert.Contains(page.GetContent(), ((Control)Field(form, "contentPanel")).Controls.Cast<Control>());
 
 			ListView rows = page.GetContent().GetItems().Single().Controls.OfType<ListView>().Single();
 			for (int i = 0; i < 100 && rows.Items.Count == 0; i++)
