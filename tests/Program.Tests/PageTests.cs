@@ -53,14 +53,14 @@ public class PageTests
 	public void IntervalFolderAndSelectControlsWriteTheirTweaks()
 	{
 		Registry.CurrentUser.CreateSubKey(@"Control Panel\Desktop").SetValue("MenuShowDelay", "400");
-		GroupListControl page5 = Content(0, 4);
-		var number = Labelled(page5, new StartMenuTweaks.StartMenuSpeed().Name).Controls.OfType<NumericUpDown>().Single();
+		GroupListControl generalTweaks = Content(0, 4);
+		var number = Labelled(generalTweaks, new StartMenuTweaks.StartMenuSpeed().Name).Controls.OfType<NumericUpDown>().Single();
 		Assert.Equal(400, number.Value);
 		Assert.Equal(100, number.Increment);
 		number.Value = 300;
 		Assert.Equal("300", Read(Registry.CurrentUser, @"Control Panel\Desktop", "MenuShowDelay"));
 
-		var path = Labelled(page5, new MailTweakers.OutlookTodayPageLocation().Name).Controls.OfType<TextBox>().Single();
+		var path = Labelled(generalTweaks, new MailTweakers.OutlookTodayPageLocation().Name).Controls.OfType<TextBox>().Single();
 		path.Text = "/tmp/today.htm";
 		Assert.Equal("/tmp/today.htm", Read(Registry.CurrentUser, @"Software\Microsoft\Office\12.0\Outlook\Today", "Url"));
 
