@@ -46,7 +46,7 @@ public class BaseForm : Form
             buttons[i].Image = DrawGlyph(glyphs[i]);
         }
 
-        closeBox.Click += (s, e) => RunStartupCheck(s, e);
+        closeBox.Click += (s, e) => CheckAndClose(s, e);
         minimizeBox.Click += (s, e) => WindowState = FormWindowState.Minimized;
         maximizeBox.Click += (s, e) => WindowState = WindowState == FormWindowState.Maximized ? FormWindowState.Normal : FormWindowState.Maximized;
         helpBox.Click += (s, e) => ConfigClick?.Invoke(this, e);
@@ -78,7 +78,7 @@ public class BaseForm : Form
     /// <summary>
     /// The close box's check before the window closes.
     /// </summary>
-    protected virtual void RunStartupCheck(object sender, EventArgs e)
+    protected virtual void CheckAndClose(object sender, EventArgs e)
     {
         Close();
     }

@@ -113,7 +113,7 @@ public sealed partial class MainWindow : BaseForm
         if (ChangeTracker.HasPendingChanges())
         {
             Show();
-            RunStartupCheck(sender, e);
+            CheckAndClose(sender, e);
             return;
         }
 
@@ -245,7 +245,7 @@ public sealed partial class MainWindow : BaseForm
         ShellNotifier.NotifyAssociationChanged();
     }
 
-    protected override void RunStartupCheck(object sender, EventArgs e)
+    protected override void CheckAndClose(object sender, EventArgs e)
     {
         if (ChangeTracker.HasPendingChanges())
         {

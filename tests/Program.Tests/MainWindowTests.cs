@@ -103,7 +103,7 @@ public class MainWindowTests
 			Assert.True(form.Visible);
 			Assert.False(form.IsDisposed);
 
-			Assert.Equal(1, Answering<ConfirmExitForm>(DialogResult.OK, () => Call(form, "RunStartupCheck", form, EventArgs.Empty)));
+			Assert.Equal(1, Answering<ConfirmExitForm>(DialogResult.OK, () => Call(form, "CheckAndClose", form, EventArgs.Empty)));
 			Assert.True(form.IsDisposed);
 		}
 		finally { Pending(false); }
@@ -114,7 +114,7 @@ public class MainWindowTests
 	{
 		Pending(false);
 		MainWindow form = Start();
-		Assert.Equal(0, Answering<ConfirmExitForm>(DialogResult.Cancel, () => Call(form, "RunStartupCheck", form, EventArgs.Empty)));
+		Assert.Equal(0, Answering<ConfirmExitForm>(DialogResult.Cancel, () => Call(form, "CheckAndClose", form, EventArgs.Empty)));
 		Assert.True(form.IsDisposed);
 	}
 
@@ -129,12 +129,12 @@ public class MainWindowTests
 			form.Size = new Size(900, 600);
 			Call(status.Controls.OfType<Label>().Single(l => !(l is LinkLabel)), "OnClick", EventArgs.Empty);
 			int folded = status.Height;
-			Call(form, "RunStartupCheck", form, EventArgs.Empty);
+			Call(form, "CheckAndClose", form, EventArgs.Empty);
 
 			MainWindow next = Start();
 			Assert.Equal(new Size(900, 600), next.Size);
 			Assert.Equal(folded, ((SidebarPanel)Field(next, "statusPanel")).Height);
-			Call(next, "RunStartupCheck", next, EventArgs.Empty);
+			Call(next, "CheckAndClose", next, EventArgs.Empty);
 		}
 		finally
 		{
