@@ -18,7 +18,7 @@ public class HoverImageLabel : Label, ISupportInitialize
     {
         InitializeComponent();
         this.MouseEnter += new EventHandler(mouseenter);
-        this.MouseLeave += new EventHandler(expandlines);
+        this.MouseLeave += new EventHandler(mouseleave);
         this.BackgroundImageLayout = ImageLayout.None;
     }
 
@@ -70,7 +70,7 @@ public class HoverImageLabel : Label, ISupportInitialize
         }
     }
 
-    private void shrinklines()
+    private void shownormalimage()
     {
 
         try
@@ -104,7 +104,7 @@ public class HoverImageLabel : Label, ISupportInitialize
         
     }
 
-    private void expandlines()
+    private void showhoverimage()
     {
         try
         {
@@ -146,7 +146,7 @@ public class HoverImageLabel : Label, ISupportInitialize
                 if (normalsource == null)
                 {
                     normalworking = normalimage;
-                    shrinklines();
+                    shownormalimage();
                     return;
                 }
 
@@ -166,7 +166,7 @@ public class HoverImageLabel : Label, ISupportInitialize
                     }
                 }
 
-                shrinklines();
+                shownormalimage();
             }
         }
         catch (Exception ex)
@@ -212,12 +212,12 @@ public class HoverImageLabel : Label, ISupportInitialize
 
     private void mouseenter(object sender, EventArgs e)
     {
-        expandlines();
+        showhoverimage();
     }
 
-    private void expandlines(object sender, EventArgs e)
+    private void mouseleave(object sender, EventArgs e)
     {
-        shrinklines();
+        shownormalimage();
     }
 
     public void BeginInit()
