@@ -13,47 +13,47 @@ public class FlatCheckBox : CheckBox
     private bool isHovered;
     private System.Drawing.Color savedForeColor;
 
-    private static System.Drawing.Image uncheckedImage;
-    private static System.Drawing.Image indeterminateImage;
     private static System.Drawing.Image checkedImage;
-    private static System.Drawing.Image hoverImage;
-    private static System.Drawing.Image disabledImage;
-    private static System.Drawing.Image pressedImage;
-
-    public static System.Drawing.Image UncheckedImage
-    {
-        get { return uncheckedImage ?? (uncheckedImage = LoadBitmap(Module.Decrypt(string.Empty, 0))); }
-        set { uncheckedImage = value; }
-    }
+    private static System.Drawing.Image uncheckedImage;
+    private static System.Drawing.Image checkedHoverImage;
+    private static System.Drawing.Image uncheckedHoverImage;
+    private static System.Drawing.Image disabledCheckedImage;
+    private static System.Drawing.Image disabledUncheckedImage;
 
     public static System.Drawing.Image CheckedImage
     {
-        get { return checkedImage ?? (checkedImage = LoadBitmap(Module.Decrypt(string.Empty, 14))); }
+        get { return checkedImage ?? (checkedImage = LoadBitmap(Module.Decrypt(string.Empty, 0))); }
         set { checkedImage = value; }
     }
 
-    public static System.Drawing.Image DisabledImage
+    public static System.Drawing.Image CheckedHoverImage
     {
-        get { return disabledImage ?? (disabledImage = LoadBitmap(Module.Decrypt(string.Empty, 5))); }
-        set { disabledImage = value; }
+        get { return checkedHoverImage ?? (checkedHoverImage = LoadBitmap(Module.Decrypt(string.Empty, 14))); }
+        set { checkedHoverImage = value; }
     }
 
-    public static System.Drawing.Image IndeterminateImage
+    public static System.Drawing.Image DisabledCheckedImage
     {
-        get { return indeterminateImage ?? (indeterminateImage = LoadBitmap(Module.Decrypt(string.Empty, 1))); }
-        set { indeterminateImage = value; }
+        get { return disabledCheckedImage ?? (disabledCheckedImage = LoadBitmap(Module.Decrypt(string.Empty, 5))); }
+        set { disabledCheckedImage = value; }
     }
 
-    public static System.Drawing.Image HoverImage
+    public static System.Drawing.Image UncheckedImage
     {
-        get { return hoverImage ?? (hoverImage = LoadBitmap(Module.Decrypt(string.Empty, 15))); }
-        set { hoverImage = value; }
+        get { return uncheckedImage ?? (uncheckedImage = LoadBitmap(Module.Decrypt(string.Empty, 1))); }
+        set { uncheckedImage = value; }
     }
 
-    public static System.Drawing.Image PressedImage
+    public static System.Drawing.Image UncheckedHoverImage
     {
-        get { return pressedImage ?? (pressedImage = LoadBitmap(Module.Decrypt(string.Empty, 11))); }
-        set { pressedImage = value; }
+        get { return uncheckedHoverImage ?? (uncheckedHoverImage = LoadBitmap(Module.Decrypt(string.Empty, 15))); }
+        set { uncheckedHoverImage = value; }
+    }
+
+    public static System.Drawing.Image DisabledUncheckedImage
+    {
+        get { return disabledUncheckedImage ?? (disabledUncheckedImage = LoadBitmap(Module.Decrypt(string.Empty, 11))); }
+        set { disabledUncheckedImage = value; }
     }
     
     private static Bitmap LoadBitmap(string resourceName)
@@ -114,11 +114,11 @@ public class FlatCheckBox : CheckBox
         if (this.Enabled)
         {
             if (Checked)
-                return this.isHovered ? CheckedImage : UncheckedImage;
+                return this.isHovered ? CheckedHoverImage : CheckedImage;
 
-            return this.isHovered ? HoverImage : IndeterminateImage;
+            return this.isHovered ? UncheckedHoverImage : UncheckedImage;
         }
 
-        return Checked ? DisabledImage : PressedImage;
+        return Checked ? DisabledCheckedImage : DisabledUncheckedImage;
     }
 }
