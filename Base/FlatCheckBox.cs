@@ -95,17 +95,17 @@ public class FlatCheckBox : CheckBox
 
     private void HandlePaint(object sender, PaintEventArgs e)
     {
-        int N = this.Height/2;
+        int middle = this.Height/2;
         int SquareSize = 14;
         Graphics g = e.Graphics;
-        g.FillRectangle(new Pen(ProductSettings.PanelBackColor).Brush, 0, N - SquareSize/2, SquareSize, SquareSize);
+        g.FillRectangle(new Pen(ProductSettings.PanelBackColor).Brush, 0, middle - SquareSize/2, SquareSize, SquareSize);
 
         Image img = GetCurrentImage();
-        g.DrawImage(img, 0, N - img.Height/2);
+        g.DrawImage(img, 0, middle - img.Height/2);
 
         if (ProductSettings.UseCachedImages && !this.Enabled)
         {
-            g.DrawString(this.Text, (this).Font, new Pen(Color.Gray).Brush, Font.Height, 2);
+            g.DrawString(this.Text, this.Font, new Pen(Color.Gray).Brush, Font.Height, 2);
         }
     }
 
