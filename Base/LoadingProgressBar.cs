@@ -9,7 +9,7 @@ public class LoadingProgressBar : UserControl
     private int m_nBarOffset;
     private Thread m_animationThread;
     private volatile bool Active;
-    private bool m_statusActive = true;
+    private bool m_movingRight = true;
     private int m_nValue;
     private readonly Image m_carImage;
     private readonly bool m_bGradiantSet;
@@ -41,8 +41,8 @@ public class LoadingProgressBar : UserControl
         {
             Graphics g = e.Graphics;
             base.OnPaint(e);
-            Pen blackPen = new Pen(ProductSettings.SeparatorColor);
-            Brush brush = blackPen.Brush;
+            Pen textPen = new Pen(ProductSettings.SeparatorColor);
+            Brush brush = textPen.Brush;
 
             int carLocation = (Width * m_nBarOffset / Width);
 
@@ -55,7 +55,7 @@ public class LoadingProgressBar : UserControl
             if (m_nValue > 0)
                 g.DrawString((m_nValue * 100 / Width) + "%", Font, brush, (Width / 2) - 10, 1);
 
-            blackPen.Dispose();
+            textPen.Dispose();
             borderPen.Dispose();
         }
     }
@@ -78,7 +78,7 @@ public class LoadingProgressBar : UserControl
             }
             else
             {
-                if (m_statusActive)
+                if (m_movingRight)
                     m_nBarOffset += BarWidth;
                 else
                     m_nBarOffset -= BarWidth;
@@ -86,12 +86,12 @@ public class LoadingProgressBar : UserControl
                 if (m_nBarOffset >= Width)
                 {
                     m_nBarOffset = Width;
-                    m_statusActive = false;
+                    m_movingRight = false;
                 }
                 else if (m_nBarOffset <= 0)
                 {
                     m_nBarOffset = 0;
-                    m_statusActive = true;
+                    m_movingRight = true;
                 }
             }
 
