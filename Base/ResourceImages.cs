@@ -328,9 +328,7 @@ public static class ResourceImages
 
         try
         {
-            var filePath = Module.Decrypt(string.Empty, t) + resourceName;
-
-            using (var stream = OpenResource(filePath))
+            using (var stream = OpenResource(Module.Decrypt(string.Empty, t) + resourceName))
             using (var icon = stream == null ? null : new Icon(stream))
             using (var iconBitmap = icon == null ? new Bitmap(size.Width, size.Height) : icon.ToBitmap())
             {
