@@ -13,7 +13,7 @@ public class ControlsTests
     }
 
     [Fact]
-    public void FlatCheckBoxPaintsEveryStateWithPlaceholderImages()
+    public void FlatCheckBoxPaintsEveryStateWithBlankImages()
     {
         var box = new FlatCheckBox { Text = "tweak", Size = new Size(120, 17) };
         foreach (bool enabled in new[] { true, false })
@@ -42,7 +42,7 @@ public class ControlsTests
                     bar.StartAnimation();
                     bar.Progress = 40;
                     for (int i = 0; i < 10; i++) { Application.DoEvents(); Thread.Sleep(10); }
-                    Thread.Sleep(50); // the animation thread now waits on this thread to repaint the bar
+                    Thread.Sleep(50); // the animation thread now asks this thread, which pumps no messages, to repaint the bar
                     bar.StopAnimation();
                     progress = bar.Progress;
                     Paint(bar);
