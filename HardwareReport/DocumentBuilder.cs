@@ -1,36 +1,9 @@
 using System;
 using System.Collections.Generic;
-using System.Threading;
 
 public class DocumentBuilder
 {
-	public event EventHandler Refreshed
-	{
-		add
-		{
-			EventHandler eventHandler = this.refreshed;
-			EventHandler eventHandler2;
-			do
-			{
-				eventHandler2 = eventHandler;
-				EventHandler value2 = (EventHandler)Delegate.Combine(eventHandler2, value);
-				eventHandler = Interlocked.CompareExchange<EventHandler>(ref this.refreshed, value2, eventHandler2);
-			}
-			while (eventHandler != eventHandler2);
-		}
-		remove
-		{
-			EventHandler eventHandler = this.refreshed;
-			EventHandler eventHandler2;
-			do
-			{
-				eventHandler2 = eventHandler;
-				EventHandler value2 = (EventHandler)Delegate.Remove(eventHandler2, value);
-				eventHandler = Interlocked.CompareExchange<EventHandler>(ref this.refreshed, value2, eventHandler2);
-			}
-			while (eventHandler != eventHandler2);
-		}
-	}
+	public event EventHandler Refreshed;
 
 	public DocumentBuilder()
 	{
@@ -69,7 +42,7 @@ public class DocumentBuilder
 			this.BuildLines();
 			this.BuildCells();
 		}
-		EventHandler eventHandler = this.refreshed;
+		EventHandler eventHandler = this.Refreshed;
 		if (eventHandler != null)
 		{
 			eventHandler(this, EventArgs.Empty);
@@ -741,8 +714,6 @@ public class DocumentBuilder
 	public Page[] Pages;
 
 	public int PageNumber;
-
-	private EventHandler refreshed;
 
 	private readonly ReportSource source;
 
