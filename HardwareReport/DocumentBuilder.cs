@@ -19,8 +19,7 @@ public class DocumentBuilder
 
 	public void Build()
 	{
-		object obj = this.syncRoot;
-		lock (obj)
+		lock (this.syncRoot)
 		{
 			this.source.aq();
 			this.source.a(string.Empty, Module.Decrypt("PzelPzel4zYzl", 18), 65535);
@@ -31,8 +30,7 @@ public class DocumentBuilder
 
 	public void Refresh()
 	{
-		object obj = this.syncRoot;
-		lock (obj)
+		lock (this.syncRoot)
 		{
 			this.source.n();
 			this.UpdateElements();
@@ -51,8 +49,7 @@ public class DocumentBuilder
 
 	public void Reset()
 	{
-		object obj = this.syncRoot;
-		lock (obj)
+		lock (this.syncRoot)
 		{
 			if (this.source != null)
 			{
@@ -68,10 +65,8 @@ public class DocumentBuilder
 		if (page != null)
 		{
 			int count = 0;
-			Element[] array = page.d();
-			for (int j = 0; j < array.Length; j++)
+			foreach (Element element in page.d())
 			{
-				Element element = array[j];
 				if (element.e() == type)
 				{
 					if (count == number)
@@ -118,8 +113,7 @@ public class DocumentBuilder
 			{
 				if (num2 < 0.1f)
 				{
-					float num3 = num2 * 1000f;
-					block.d(num3 + 0.5f);
+					block.d(num2 * 1000f + 0.5f);
 					block.f(Module.Decrypt("PzelPzel4zYzl", 15));
 				}
 				else
@@ -432,10 +426,10 @@ public class DocumentBuilder
 				Line.Box box = new Line.Box();
 				box.d((int)num);
 				box.c((int)num2);
-				box.a((int)Math.Ceiling((double)(r * num / 1000f)));
-				box.b((int)Math.Ceiling((double)(e * num / 1000f)));
-				box.g((int)Math.Ceiling((double)(p * num / 1000f)));
-				box.e((int)Math.Ceiling((double)(ad * num / 1000f)));
+				box.a((int)Math.Ceiling(r * num / 1000f));
+				box.b((int)Math.Ceiling(e * num / 1000f));
+				box.g((int)Math.Ceiling(p * num / 1000f));
+				box.e((int)Math.Ceiling(ad * num / 1000f));
 				box.a(num3);
 				list.Add(box);
 			}
@@ -463,10 +457,10 @@ public class DocumentBuilder
 				Line.Box box = new Line.Box();
 				box.d((int)num3);
 				box.c((int)num4);
-				box.a((int)Math.Ceiling((double)(num5 * num3 / 1000f)));
-				box.b((int)Math.Ceiling((double)(num7 * num3 / 1000f)));
-				box.g((int)Math.Ceiling((double)(num6 * num3 / 1000f)));
-				box.e((int)Math.Ceiling((double)(num8 * num3 / 1000f)));
+				box.a((int)Math.Ceiling(num5 * num3 / 1000f));
+				box.b((int)Math.Ceiling(num7 * num3 / 1000f));
+				box.g((int)Math.Ceiling(num6 * num3 / 1000f));
+				box.e((int)Math.Ceiling(num8 * num3 / 1000f));
 				list.Add(box);
 			}
 		}
@@ -478,7 +472,6 @@ public class DocumentBuilder
 		int num = 0;
 		int num2 = this.source.c(index, ref num);
 		List<Line.Box> list = new List<Line.Box>();
-		int num3 = ReportSource.f3;
 		int num4 = ReportSource.f3;
 		float num5 = ReportSource.f4;
 		float num6 = ReportSource.f4;
@@ -498,10 +491,10 @@ public class DocumentBuilder
 					Line.Box box = new Line.Box();
 					box.d((int)num10);
 					box.c(k);
-					box.a((int)Math.Ceiling((double)(num5 * num10 / 1000f)));
-					box.b((int)Math.Ceiling((double)(num7 * num10 / 1000f)));
-					box.e((int)Math.Ceiling((double)(num8 * num10 / 1000f)));
-					box.g((int)Math.Ceiling((double)(num6 * num10 / 1000f)));
+					box.a((int)Math.Ceiling(num5 * num10 / 1000f));
+					box.b((int)Math.Ceiling(num7 * num10 / 1000f));
+					box.e((int)Math.Ceiling(num8 * num10 / 1000f));
+					box.g((int)Math.Ceiling(num6 * num10 / 1000f));
 					box.a(num9);
 					list.Add(box);
 				}
@@ -522,8 +515,7 @@ public class DocumentBuilder
 			float num2 = this.source.a(i);
 			if (num2 < 0.1f)
 			{
-				float num3 = num2 * 1000f;
-				cell.a(Convert.ToString((int)(num3 + 0.5f)) + Module.Decrypt("PzelPzel4zYzl", 6));
+				cell.a(Convert.ToString((int)(num2 * 1000f + 0.5f)) + Module.Decrypt("PzelPzel4zYzl", 6));
 			}
 			else
 			{
@@ -589,21 +581,20 @@ public class DocumentBuilder
 		{
 			return string.Empty;
 		}
-		int num2 = num;
-		if (num2 > 48)
+		if (num > 48)
 		{
-			if (num2 == 64)
+			if (num == 64)
 			{
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
-			if (num2 == 80)
+			if (num == 80)
 			{
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 		}
 		else
 		{
-			switch (num2)
+			switch (num)
 			{
 			case 1:
 				return Module.Decrypt("PzelPzel4zYzl", 1);
@@ -612,7 +603,7 @@ public class DocumentBuilder
 			case 3:
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
-			if (num2 == 48)
+			if (num == 48)
 			{
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
@@ -624,10 +615,8 @@ public class DocumentBuilder
 	{
 		foreach (Page page in this.Pages)
 		{
-			Element[] array = page.d();
-			for (int i = 0; i < array.Length; i++)
+			foreach (Element element in page.d())
 			{
-				Element element = array[i];
 				string text = string.Empty;
 				int num = 0;
 				float num2 = 0f;
@@ -647,10 +636,8 @@ public class DocumentBuilder
 	private Element[] BuildElements(int pageIndex)
 	{
 		List<Element> list = new List<Element>();
-		Array values = Enum.GetValues(typeof(ElementType));
-		foreach (object obj in values)
+		foreach (ElementType type in Enum.GetValues(typeof(ElementType)))
 		{
-			ElementType type = (ElementType)obj;
 			int num = this.source.k(pageIndex, (int)type);
 			for (int i = 0; i < num; i++)
 			{
