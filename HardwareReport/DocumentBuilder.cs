@@ -65,9 +65,9 @@ public class DocumentBuilder
 		if (page != null)
 		{
 			int count = 0;
-			foreach (Element element in page.d())
+			foreach (Element element in page.GetElements())
 			{
-				if (element.e() == type)
+				if (element.GetElementType() == type)
 				{
 					if (count == number)
 					{
@@ -85,7 +85,7 @@ public class DocumentBuilder
 		int count = 0;
 		foreach (Page page in this.Pages)
 		{
-			if (page.c() == orientation)
+			if (page.GetOrientation() == orientation)
 			{
 				if (count == index)
 				{
@@ -106,7 +106,7 @@ public class DocumentBuilder
 			Block block = new Block();
 			block.d(this.source.aa(i));
 			block.c(this.source.l(i));
-			block.a(this.source.i(i));
+			block.SetName(this.source.i(i));
 			block.e(this.source.al(i));
 			float num2 = this.source.ag(i);
 			if (this.source.a(num2))
@@ -131,22 +131,22 @@ public class DocumentBuilder
 			block.c(this.source.ah(i));
 			block.a(this.source.s(i));
 			block.b(this.source.k(i));
-			block.a(this.GetFeatures(i));
+			block.SetFeatures(this.GetFeatures(i));
 			int num4 = this.source.aj(i);
-			block.a(new Segment[num4]);
+			block.SetSegments(new Segment[num4]);
 			for (int j = 0; j < num4; j++)
 			{
-				block.b()[j] = new Segment();
-				block.b()[j].a((float)((int)(this.source.e(i, j) * 10.0 + 0.5) / 10.0));
-				block.b()[j].b(this.source.f(i, j));
+				block.GetSegments()[j] = new Segment();
+				block.GetSegments()[j].SetClock((float)((int)(this.source.e(i, j) * 10.0 + 0.5) / 10.0));
+				block.GetSegments()[j].b(this.source.f(i, j));
 				Element element = this.FindElement(Orientation.b, i, ElementType.b, j);
 				if (element != null)
 				{
-					block.b()[j].a(element);
+					block.GetSegments()[j].SetElement(element);
 				}
 			}
 			block.a((float)((int)(this.source.a() * 10.0 + 0.5)) / 10f);
-			block.c((float)((int)(this.source.f(i) * 10.0 + 0.5)) / 10f);
+			block.SetClock((float)((int)(this.source.f(i) * 10.0 + 0.5)) / 10f);
 			this.BuildLineItems(block, i);
 			block.e(this.source.u(i));
 			bool first;
@@ -167,7 +167,7 @@ public class DocumentBuilder
 	{
 		List<LineItem> list = new List<LineItem>();
 		int num = this.source.c(index);
-		block.h(num);
+		block.SetLevelCount(num);
 		int num2 = 0;
 		int num3 = 0;
 		int num4 = 0;
@@ -179,12 +179,12 @@ public class DocumentBuilder
 			{
 				this.source.b(index, i, 1, ref num4, ref num5);
 				LineItem item = new LineItem();
-				item.e(num2);
-				item.d(num3);
-				item.a(i);
-				item.b(num4);
-				item.c(num5);
-				item.a(LineKind.a);
+				item.SetSize(num2);
+				item.SetCount(num3);
+				item.SetLevel(i);
+				item.SetWays(num4);
+				item.SetLineSize(num5);
+				item.SetKind(LineKind.a);
 				list.Add(item);
 			}
 			this.source.a(index, i, 2, ref num2, ref num3);
@@ -192,12 +192,12 @@ public class DocumentBuilder
 			{
 				this.source.b(index, i, 2, ref num4, ref num5);
 				LineItem item2 = new LineItem();
-				item2.e(num2);
-				item2.d(num3);
-				item2.a(i);
-				item2.b(num4);
-				item2.c(num5);
-				item2.a(LineKind.b);
+				item2.SetSize(num2);
+				item2.SetCount(num3);
+				item2.SetLevel(i);
+				item2.SetWays(num4);
+				item2.SetLineSize(num5);
+				item2.SetKind(LineKind.b);
 				list.Add(item2);
 			}
 			this.source.a(index, i, 4, ref num2, ref num3);
@@ -205,12 +205,12 @@ public class DocumentBuilder
 			{
 				this.source.b(index, i, 4, ref num4, ref num5);
 				LineItem item3 = new LineItem();
-				item3.e(num2);
-				item3.d(num3);
-				item3.a(i);
-				item3.b(num4);
-				item3.c(num5);
-				item3.a(LineKind.c);
+				item3.SetSize(num2);
+				item3.SetCount(num3);
+				item3.SetLevel(i);
+				item3.SetWays(num4);
+				item3.SetLineSize(num5);
+				item3.SetKind(LineKind.c);
 				list.Add(item3);
 			}
 			this.source.a(index, i, 3, ref num2, ref num3);
@@ -218,16 +218,16 @@ public class DocumentBuilder
 			{
 				this.source.b(index, i, 3, ref num4, ref num5);
 				LineItem item4 = new LineItem();
-				item4.e(num2);
-				item4.d(num3);
-				item4.a(i);
-				item4.b(num4);
-				item4.c(num5);
-				item4.a(LineKind.d);
+				item4.SetSize(num2);
+				item4.SetCount(num3);
+				item4.SetLevel(i);
+				item4.SetWays(num4);
+				item4.SetLineSize(num5);
+				item4.SetKind(LineKind.d);
 				list.Add(item4);
 			}
 		}
-		block.a(list.ToArray());
+		block.SetLineItems(list.ToArray());
 	}
 
 	private string[] GetFeatures(int index)
@@ -317,28 +317,28 @@ public class DocumentBuilder
 			this.source.a(ref num, ref num2);
 			if (num == 4)
 			{
-				this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4));
+				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4));
 			}
 			else if (num == 3)
 			{
-				this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4));
+				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4));
 			}
 			else
 			{
-				this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4) + num);
+				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4) + num);
 			}
-			this.Header.a(num2);
+			this.Header.SetWidth(num2);
 		}
 		catch
 		{
-			this.Header.b(Module.Decrypt("PzelPzel4zYzl", 4));
+			this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4));
 		}
 	}
 
 	private void BuildFooter()
 	{
-		this.Footer.a(DocumentBuilder.GetStatusText(this.source.v()));
-		this.Footer.a(this.source.w());
+		this.Footer.SetStatus(DocumentBuilder.GetStatusText(this.source.v()));
+		this.Footer.SetMemorySize(this.source.w());
 		this.Footer.g(this.source.l());
 		this.Footer.b((float)((int)(this.source.m() * 10.0 + 0.5)) / 10f);
 		this.Footer.a((float)((int)(this.source.ab() * 10.0 + 0.5)) / 10f);
@@ -381,7 +381,7 @@ public class DocumentBuilder
 		for (int i = 0; i < this.Lines.Length; i++)
 		{
 			Line line = new Line();
-			line.b(DocumentBuilder.GetStatusText(this.source.am(i)));
+			line.SetStatus(DocumentBuilder.GetStatusText(this.source.am(i)));
 			line.a(this.source.ae(i));
 			line.ln(string.Format(Module.Decrypt("PzelPzel4zYzl", 2), this.source.ab(i), this.source.an(i)));
 			line.a(this.source.n(i));
@@ -392,16 +392,16 @@ public class DocumentBuilder
 			this.source.c(i, ref num2, ref num3);
 			line.b(num3);
 			line.ln(num2);
-			line.a(this.BuildBoxes(i));
+			line.SetBoxes(this.BuildBoxes(i));
 			Line.Box[] boxes = this.BuildRangeBoxes(i);
 			if (boxes.Length > 0)
 			{
-				line.a(boxes);
+				line.SetBoxes(boxes);
 			}
 			boxes = this.BuildGroupBoxes(i);
 			if (boxes.Length > 0)
 			{
-				line.a(boxes);
+				line.SetBoxes(boxes);
 			}
 			this.Lines[i] = line;
 		}
@@ -424,7 +424,7 @@ public class DocumentBuilder
 			if (this.source.a(num))
 			{
 				Line.Box box = new Line.Box();
-				box.d((int)num);
+				box.SetClock((int)num);
 				box.c((int)num2);
 				box.a((int)Math.Ceiling(r * num / 1000f));
 				box.b((int)Math.Ceiling(e * num / 1000f));
@@ -455,7 +455,7 @@ public class DocumentBuilder
 			if (this.source.a(num3))
 			{
 				Line.Box box = new Line.Box();
-				box.d((int)num3);
+				box.SetClock((int)num3);
 				box.c((int)num4);
 				box.a((int)Math.Ceiling(num5 * num3 / 1000f));
 				box.b((int)Math.Ceiling(num7 * num3 / 1000f));
@@ -489,7 +489,7 @@ public class DocumentBuilder
 				if (this.source.a(num10))
 				{
 					Line.Box box = new Line.Box();
-					box.d((int)num10);
+					box.SetClock((int)num10);
 					box.c(k);
 					box.a((int)Math.Ceiling(num5 * num10 / 1000f));
 					box.b((int)Math.Ceiling(num7 * num10 / 1000f));
@@ -526,7 +526,7 @@ public class DocumentBuilder
 			{
 				cell.a(num4);
 			}
-			cell.c(this.GetModeText(i));
+			cell.SetMode(this.GetModeText(i));
 			int num5 = ReportSource.f3;
 			if (this.source.a(i, ref num5))
 			{
@@ -535,7 +535,7 @@ public class DocumentBuilder
 					cell.b(num5);
 				}
 			}
-			cell.a(this.BuildFragments(i));
+			cell.SetFragments(this.BuildFragments(i));
 			cell.d(this.source.g(i));
 			cell.c(this.source.d(i, 0));
 			cell.b(this.source.d(i, 7));
@@ -615,19 +615,19 @@ public class DocumentBuilder
 	{
 		foreach (Page page in this.Pages)
 		{
-			foreach (Element element in page.d())
+			foreach (Element element in page.GetElements())
 			{
 				string text = string.Empty;
 				int num = 0;
 				float num2 = 0f;
 				float num3 = 0f;
 				float num4 = 0f;
-				if (this.source.a(page.a(), element.a(), (int)element.e(), ref text, ref num, ref num2, ref num3, ref num4))
+				if (this.source.a(page.GetIndex(), element.GetIndex(), (int)element.GetElementType(), ref text, ref num, ref num2, ref num3, ref num4))
 				{
-					element.a(num);
-					element.c(num2);
-					element.b(num3);
-					element.a(num4);
+					element.SetId(num);
+					element.SetValue(num2);
+					element.SetMin(num3);
+					element.SetMax(num4);
 				}
 			}
 		}
@@ -649,14 +649,14 @@ public class DocumentBuilder
 				if (this.source.a(pageIndex, i, (int)type, ref text, ref num2, ref num3, ref num4, ref num5))
 				{
 					Element element = new Element();
-					element.a(text);
-					element.b(i);
-					element.c(pageIndex);
-					element.a(num2);
-					element.c(num3);
-					element.b(num4);
-					element.a(num5);
-					element.a(type);
+					element.SetName(text);
+					element.SetIndex(i);
+					element.SetPageIndex(pageIndex);
+					element.SetId(num2);
+					element.SetValue(num3);
+					element.SetMin(num4);
+					element.SetMax(num5);
+					element.SetType(type);
 					list.Add(element);
 				}
 			}
@@ -677,11 +677,11 @@ public class DocumentBuilder
 			if (array.Length > 0)
 			{
 				Page page = new Page();
-				page.a(text);
-				page.a((Orientation)num2);
-				page.b(i);
+				page.SetName(text);
+				page.SetOrientation((Orientation)num2);
+				page.SetIndex(i);
 				page.a(num3);
-				page.a(array);
+				page.SetElements(array);
 				list.Add(page);
 			}
 		}

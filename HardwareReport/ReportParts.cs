@@ -1,6 +1,6 @@
-// The parts of the report DocumentBuilder fills: each setter stores its value in a field named after it
-// (the letter, plus the type where one letter takes several; arrays and enums after what they hold),
-// so the report can be read back.
+// The parts of the report DocumentBuilder fills: each setter stores its value in a public field, so the
+// report can be read back. A field set by a one-letter setter is named after that letter (plus the type
+// where one letter takes several).
 public enum Orientation { a, b }
 
 public enum ElementType { a, b }
@@ -9,30 +9,30 @@ public enum LineKind { a, b, c, d }
 
 public class Block
 {
-	public string AString, BString, CString, DString, EString, FString, G, I;
-	public int AInt, BInt, CInt, DInt, EInt, FInt, H;
+	public string Name, BString, CString, DString, EString, FString, G, I;
+	public int AInt, BInt, CInt, DInt, EInt, FInt, LevelCount;
 	public long ALong, BLong;
-	public float AFloat, CFloat, DFloat;
+	public float AFloat, Clock, DFloat;
 	public bool ABool, BBool, CBool, DBool;
 	public string[] Features;
 	public Segment[] Segments;
 	public LineItem[] LineItems;
-	public void a(string v) { this.AString = v; }
+	public void SetName(string v) { this.Name = v; }
 	public void a(int v) { this.AInt = v; }
 	public void a(long v) { this.ALong = v; }
 	public void a(float v) { this.AFloat = v; }
 	public void a(bool v) { this.ABool = v; }
-	public void a(string[] v) { this.Features = v; }
-	public void a(Segment[] v) { this.Segments = v; }
-	public void a(LineItem[] v) { this.LineItems = v; }
-	public Segment[] b() { return this.Segments; }
+	public void SetFeatures(string[] v) { this.Features = v; }
+	public void SetSegments(Segment[] v) { this.Segments = v; }
+	public void SetLineItems(LineItem[] v) { this.LineItems = v; }
+	public Segment[] GetSegments() { return this.Segments; }
 	public void b(string v) { this.BString = v; }
 	public void b(int v) { this.BInt = v; }
 	public void b(long v) { this.BLong = v; }
 	public void b(bool v) { this.BBool = v; }
 	public void c(string v) { this.CString = v; }
 	public void c(int v) { this.CInt = v; }
-	public void c(float v) { this.CFloat = v; }
+	public void SetClock(float v) { this.Clock = v; }
 	public void c(bool v) { this.CBool = v; }
 	public void d(string v) { this.DString = v; }
 	public void d(int v) { this.DInt = v; }
@@ -43,39 +43,39 @@ public class Block
 	public void f(string v) { this.FString = v; }
 	public void f(int v) { this.FInt = v; }
 	public void g(string v) { this.G = v; }
-	public void h(int v) { this.H = v; }
+	public void SetLevelCount(int v) { this.LevelCount = v; }
 	public void i(string v) { this.I = v; }
 }
 
 public class Segment
 {
-	public float A;
+	public float Clock;
 	public int B;
 	public Element Element;
-	public void a(float v) { this.A = v; }
-	public void a(Element v) { this.Element = v; }
+	public void SetClock(float v) { this.Clock = v; }
+	public void SetElement(Element v) { this.Element = v; }
 	public void b(int v) { this.B = v; }
 }
 
 public class LineItem
 {
-	public int A, B, C, D, E;
+	public int Level, Ways, LineSize, Count, Size;
 	public LineKind Kind;
-	public void a(int v) { this.A = v; }
-	public void a(LineKind v) { this.Kind = v; }
-	public void b(int v) { this.B = v; }
-	public void c(int v) { this.C = v; }
-	public void d(int v) { this.D = v; }
-	public void e(int v) { this.E = v; }
+	public void SetLevel(int v) { this.Level = v; }
+	public void SetKind(LineKind v) { this.Kind = v; }
+	public void SetWays(int v) { this.Ways = v; }
+	public void SetLineSize(int v) { this.LineSize = v; }
+	public void SetCount(int v) { this.Count = v; }
+	public void SetSize(int v) { this.Size = v; }
 }
 
 public class Heading
 {
-	public string AString, B, C, D, E, F, G, H, I, J, K, L;
-	public int AInt, M;
+	public string AString, Version, C, D, E, F, G, H, I, J, K, L;
+	public int Width, M;
 	public void a(string v) { this.AString = v; }
-	public void a(int v) { this.AInt = v; }
-	public void b(string v) { this.B = v; }
+	public void SetWidth(int v) { this.Width = v; }
+	public void SetVersion(string v) { this.Version = v; }
 	public void c(string v) { this.C = v; }
 	public void d(string v) { this.D = v; }
 	public void e(string v) { this.E = v; }
@@ -91,11 +91,11 @@ public class Heading
 
 public class Footer
 {
-	public string AString;
-	public int AInt, BInt, C, D, E, F, G;
+	public string Status;
+	public int MemorySize, BInt, C, D, E, F, G;
 	public float AFloat, BFloat;
-	public void a(string v) { this.AString = v; }
-	public void a(int v) { this.AInt = v; }
+	public void SetStatus(string v) { this.Status = v; }
+	public void SetMemorySize(int v) { this.MemorySize = v; }
 	public void a(float v) { this.AFloat = v; }
 	public void b(int v) { this.BInt = v; }
 	public void b(float v) { this.BFloat = v; }
@@ -108,13 +108,13 @@ public class Footer
 
 public class Line
 {
-	public string AString, BString, D, E, LnString;
+	public string AString, Status, D, E, LnString;
 	public int AInt, BInt, LnInt;
 	public Box[] Boxes;
 	public void a(string v) { this.AString = v; }
 	public void a(int v) { this.AInt = v; }
-	public void a(Box[] v) { this.Boxes = v; }
-	public void b(string v) { this.BString = v; }
+	public void SetBoxes(Box[] v) { this.Boxes = v; }
+	public void SetStatus(string v) { this.Status = v; }
 	public void b(int v) { this.BInt = v; }
 	public void d(string v) { this.D = v; }
 	public void e(string v) { this.E = v; }
@@ -123,13 +123,13 @@ public class Line
 
 	public class Box
 	{
-		public int AInt, B, C, D, E, G;
+		public int AInt, B, C, Clock, E, G;
 		public float AFloat;
 		public void a(int v) { this.AInt = v; }
 		public void a(float v) { this.AFloat = v; }
 		public void b(int v) { this.B = v; }
 		public void c(int v) { this.C = v; }
-		public void d(int v) { this.D = v; }
+		public void SetClock(int v) { this.Clock = v; }
 		public void e(int v) { this.E = v; }
 		public void g(int v) { this.G = v; }
 	}
@@ -137,18 +137,18 @@ public class Line
 
 public class Cell
 {
-	public string AString, BString, CString, DString, EString, FString;
+	public string AString, BString, Mode, DString, EString, FString;
 	public int AInt, BInt, CInt, DInt, EInt, FInt, G;
 	public float AFloat, BFloat, CFloat;
 	public Fragment[] Fragments;
 	public void a(string v) { this.AString = v; }
 	public void a(int v) { this.AInt = v; }
 	public void a(float v) { this.AFloat = v; }
-	public void a(Fragment[] v) { this.Fragments = v; }
+	public void SetFragments(Fragment[] v) { this.Fragments = v; }
 	public void b(string v) { this.BString = v; }
 	public void b(int v) { this.BInt = v; }
 	public void b(float v) { this.BFloat = v; }
-	public void c(string v) { this.CString = v; }
+	public void SetMode(string v) { this.Mode = v; }
 	public void c(int v) { this.CInt = v; }
 	public void c(float v) { this.CFloat = v; }
 	public void d(string v) { this.DString = v; }
@@ -175,34 +175,34 @@ public class Cell
 
 public class Page
 {
-	public string AString;
-	public int AInt, B;
+	public string Name;
+	public int AInt, Index;
 	public Orientation Orientation;
 	public Element[] Elements;
-	public void a(string v) { this.AString = v; }
+	public void SetName(string v) { this.Name = v; }
 	public void a(int v) { this.AInt = v; }
-	public void a(Orientation v) { this.Orientation = v; }
-	public void a(Element[] v) { this.Elements = v; }
-	public void b(int v) { this.B = v; }
-	public int a() { return this.B; }
-	public Orientation c() { return this.Orientation; }
-	public Element[] d() { return this.Elements; }
+	public void SetOrientation(Orientation v) { this.Orientation = v; }
+	public void SetElements(Element[] v) { this.Elements = v; }
+	public void SetIndex(int v) { this.Index = v; }
+	public int GetIndex() { return this.Index; }
+	public Orientation GetOrientation() { return this.Orientation; }
+	public Element[] GetElements() { return this.Elements; }
 }
 
 public class Element
 {
-	public string AString;
-	public int AInt, BInt, CInt;
-	public float AFloat, BFloat, CFloat;
+	public string Name;
+	public int Id, Index, PageIndex;
+	public float Max, Min, Value;
 	public ElementType Type;
-	public void a(string v) { this.AString = v; }
-	public void a(int v) { this.AInt = v; }
-	public void a(float v) { this.AFloat = v; }
-	public void a(ElementType v) { this.Type = v; }
-	public void b(int v) { this.BInt = v; }
-	public void b(float v) { this.BFloat = v; }
-	public void c(int v) { this.CInt = v; }
-	public void c(float v) { this.CFloat = v; }
-	public int a() { return this.BInt; }
-	public ElementType e() { return this.Type; }
+	public void SetName(string v) { this.Name = v; }
+	public void SetId(int v) { this.Id = v; }
+	public void SetMax(float v) { this.Max = v; }
+	public void SetType(ElementType v) { this.Type = v; }
+	public void SetIndex(int v) { this.Index = v; }
+	public void SetMin(float v) { this.Min = v; }
+	public void SetPageIndex(int v) { this.PageIndex = v; }
+	public void SetValue(float v) { this.Value = v; }
+	public int GetIndex() { return this.Index; }
+	public ElementType GetElementType() { return this.Type; }
 }

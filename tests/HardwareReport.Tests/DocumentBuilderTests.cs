@@ -25,11 +25,11 @@ public class DocumentBuilderTests
 		Block block = Assert.Single(report.Blocks);
 		Assert.Equal(Environment.ProcessorCount, block.Segments.Length);
 		string total = File.ReadAllLines("/proc/meminfo").First(l => l.StartsWith("MemTotal:"));
-		Assert.Equal(long.Parse(total.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)[1]) / 1024, report.Footer.AInt);
+		Assert.Equal(long.Parse(total.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)[1]) / 1024, report.Footer.MemorySize);
 		Page page = Assert.Single(report.Pages);
-		Assert.Equal(Orientation.b, page.c());
+		Assert.Equal(Orientation.b, page.GetOrientation());
 		Assert.Equal(report.Pages.Length, report.PageNumber);
-		Assert.Equal(Environment.ProcessorCount, page.d().Length);
+		Assert.Equal(Environment.ProcessorCount, page.GetElements().Length);
 	}
 
 	[Fact]
@@ -37,13 +37,13 @@ public class DocumentBuilderTests
 	{
 		int fired;
 		DocumentBuilder report = Built(out fired);
-		Segment[] segments = report.Blocks[0].b();
+		Segment[] segments = report.Blocks[0].GetSegments();
 		for (int j = 0; j < segments.Length; j++)
 		{
 			Element element = report.FindElement(Orientation.b, 0, ElementType.b, j);
 			Assert.Same(element, segments[j].Element);
-			Assert.Equal(j, element.a());
-			Assert.Equal((float)((int)(element.CFloat * 10.0 + 0.5) / 10.0), segments[j].A);
+			Assert.Equal(j, element.GetIndex());
+			Assert.Equal((float)((int)(element.Value * 10.0 + 0.5) / 10.0), segments[j].Clock);
 		}
 	}
 
@@ -53,7 +53,7 @@ public class DocumentBuilderTests
 		int fired;
 		DocumentBuilder report = Built(out fired);
 		int last = Environment.ProcessorCount - 1;
-		Assert.Equal("cpu" + last, report.FindElement(Orientation.b, 0, ElementType.b, last).AString);
+		Assert.Equal("cpu" + last, report.FindElement(Orientation.b, 0, ElementType.b, last).Name);
 		Assert.Null(report.FindElement(Orientation.b, 0, ElementType.b, last + 1));
 		Assert.Null(report.FindElement(Orientation.a, 0, ElementType.b, 0));
 		Assert.Null(report.FindElement(Orientation.b, 1, ElementType.b, 0));
@@ -91,9 +91,9 @@ public class DocumentBuilderTests
 		Block block = report.Blocks[0];
 		Assert.Empty(block.Features);
 		Assert.Empty(block.LineItems);
-		Assert.Equal(0, block.H);
+		Assert.Equal(0, block.LevelCount);
 		Assert.Equal(0f, block.DFloat);
-		Assert.Equal(string.Empty, report.Footer.AString);
+		Assert.Equal(string.Empty, report.Footer.Status);
 		Assert.Empty(report.Lines);
 		Assert.Empty(report.Cells);
 	}
