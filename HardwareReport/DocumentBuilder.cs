@@ -99,31 +99,31 @@ public class DocumentBuilder
 
 	private void BuildBlocks()
 	{
-		int num = this.source.o();
-		this.Blocks = new Block[num];
-		for (int i = 0; i < num; i++)
+		int count = this.source.o();
+		this.Blocks = new Block[count];
+		for (int i = 0; i < count; i++)
 		{
 			Block block = new Block();
 			block.d(this.source.aa(i));
 			block.c(this.source.l(i));
 			block.SetName(this.source.i(i));
 			block.e(this.source.al(i));
-			float num2 = this.source.ag(i);
-			if (this.source.a(num2))
+			float value = this.source.ag(i);
+			if (this.source.a(value))
 			{
-				if (num2 < 0.1f)
+				if (value < 0.1f)
 				{
-					block.d(num2 * 1000f + 0.5f);
+					block.d(value * 1000f + 0.5f);
 					block.f(Module.Decrypt("PzelPzel4zYzl", 15));
 				}
 				else
 				{
-					block.d(num2);
+					block.d(value);
 					block.f(Module.Decrypt("PzelPzel4zYzl", 15));
 				}
 			}
-			int z = 0;
-			block.b(this.source.b(16777472, ref z, ref z));
+			int ignored = 0;
+			block.b(this.source.b(16777472, ref ignored, ref ignored));
 			block.a(this.source.t(i));
 			block.b(this.source.x(i));
 			block.g(this.source.ak(i));
@@ -132,9 +132,9 @@ public class DocumentBuilder
 			block.a(this.source.s(i));
 			block.b(this.source.k(i));
 			block.SetFeatures(this.GetFeatures(i));
-			int num4 = this.source.aj(i);
-			block.SetSegments(new Segment[num4]);
-			for (int j = 0; j < num4; j++)
+			int segmentCount = this.source.aj(i);
+			block.SetSegments(new Segment[segmentCount]);
+			for (int j = 0; j < segmentCount; j++)
 			{
 				block.GetSegments()[j] = new Segment();
 				block.GetSegments()[j].SetClock((float)((int)(this.source.e(i, j) * 10.0 + 0.5) / 10.0));
@@ -166,63 +166,63 @@ public class DocumentBuilder
 	private void BuildLineItems(Block block, int index)
 	{
 		List<LineItem> list = new List<LineItem>();
-		int num = this.source.c(index);
-		block.SetLevelCount(num);
-		int num2 = 0;
-		int num3 = 0;
-		int num4 = 0;
-		int num5 = 0;
-		for (int i = 1; i <= num; i++)
+		int levels = this.source.c(index);
+		block.SetLevelCount(levels);
+		int size = 0;
+		int count = 0;
+		int ways = 0;
+		int lineSize = 0;
+		for (int level = 1; level <= levels; level++)
 		{
-			this.source.a(index, i, 1, ref num2, ref num3);
-			if (num3 > 0)
+			this.source.a(index, level, 1, ref size, ref count);
+			if (count > 0)
 			{
-				this.source.b(index, i, 1, ref num4, ref num5);
+				this.source.b(index, level, 1, ref ways, ref lineSize);
 				LineItem item = new LineItem();
-				item.SetSize(num2);
-				item.SetCount(num3);
-				item.SetLevel(i);
-				item.SetWays(num4);
-				item.SetLineSize(num5);
+				item.SetSize(size);
+				item.SetCount(count);
+				item.SetLevel(level);
+				item.SetWays(ways);
+				item.SetLineSize(lineSize);
 				item.SetKind(LineKind.a);
 				list.Add(item);
 			}
-			this.source.a(index, i, 2, ref num2, ref num3);
-			if (num3 > 0)
+			this.source.a(index, level, 2, ref size, ref count);
+			if (count > 0)
 			{
-				this.source.b(index, i, 2, ref num4, ref num5);
+				this.source.b(index, level, 2, ref ways, ref lineSize);
 				LineItem item2 = new LineItem();
-				item2.SetSize(num2);
-				item2.SetCount(num3);
-				item2.SetLevel(i);
-				item2.SetWays(num4);
-				item2.SetLineSize(num5);
+				item2.SetSize(size);
+				item2.SetCount(count);
+				item2.SetLevel(level);
+				item2.SetWays(ways);
+				item2.SetLineSize(lineSize);
 				item2.SetKind(LineKind.b);
 				list.Add(item2);
 			}
-			this.source.a(index, i, 4, ref num2, ref num3);
-			if (num3 > 0)
+			this.source.a(index, level, 4, ref size, ref count);
+			if (count > 0)
 			{
-				this.source.b(index, i, 4, ref num4, ref num5);
+				this.source.b(index, level, 4, ref ways, ref lineSize);
 				LineItem item3 = new LineItem();
-				item3.SetSize(num2);
-				item3.SetCount(num3);
-				item3.SetLevel(i);
-				item3.SetWays(num4);
-				item3.SetLineSize(num5);
+				item3.SetSize(size);
+				item3.SetCount(count);
+				item3.SetLevel(level);
+				item3.SetWays(ways);
+				item3.SetLineSize(lineSize);
 				item3.SetKind(LineKind.c);
 				list.Add(item3);
 			}
-			this.source.a(index, i, 3, ref num2, ref num3);
-			if (num3 > 0)
+			this.source.a(index, level, 3, ref size, ref count);
+			if (count > 0)
 			{
-				this.source.b(index, i, 3, ref num4, ref num5);
+				this.source.b(index, level, 3, ref ways, ref lineSize);
 				LineItem item4 = new LineItem();
-				item4.SetSize(num2);
-				item4.SetCount(num3);
-				item4.SetLevel(i);
-				item4.SetWays(num4);
-				item4.SetLineSize(num5);
+				item4.SetSize(size);
+				item4.SetCount(count);
+				item4.SetLevel(level);
+				item4.SetWays(ways);
+				item4.SetLineSize(lineSize);
 				item4.SetKind(LineKind.d);
 				list.Add(item4);
 			}
@@ -312,22 +312,22 @@ public class DocumentBuilder
 		this.Header.l(this.source.ag());
 		try
 		{
-			int num = 0;
-			int num2 = 0;
-			this.source.a(ref num, ref num2);
-			if (num == 4)
+			int version = 0;
+			int width = 0;
+			this.source.a(ref version, ref width);
+			if (version == 4)
 			{
 				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4));
 			}
-			else if (num == 3)
+			else if (version == 3)
 			{
 				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4));
 			}
 			else
 			{
-				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4) + num);
+				this.Header.SetVersion(Module.Decrypt("PzelPzel4zYzl", 4) + version);
 			}
-			this.Header.SetWidth(num2);
+			this.Header.SetWidth(width);
 		}
 		catch
 		{
@@ -387,11 +387,11 @@ public class DocumentBuilder
 			line.a(this.source.n(i));
 			line.d(this.source.@as(i));
 			line.e(this.source.h(i));
-			int num2 = 0;
-			int num3 = 0;
-			this.source.c(i, ref num2, ref num3);
-			line.b(num3);
-			line.ln(num2);
+			int first = 0;
+			int second = 0;
+			this.source.c(i, ref first, ref second);
+			line.b(second);
+			line.ln(first);
 			line.SetBoxes(this.BuildBoxes(i));
 			Line.Box[] boxes = this.BuildRangeBoxes(i);
 			if (boxes.Length > 0)
@@ -417,20 +417,20 @@ public class DocumentBuilder
 		List<Line.Box> list = new List<Line.Box>();
 		for (int n = 0; n < y; n++)
 		{
-			float num = ReportSource.f4;
-			float num2 = ReportSource.f4;
-			float num3 = ReportSource.f4;
-			this.source.a(index, n, ref num, ref num2, ref num3);
-			if (this.source.a(num))
+			float clock = ReportSource.f4;
+			float count = ReportSource.f4;
+			float value = ReportSource.f4;
+			this.source.a(index, n, ref clock, ref count, ref value);
+			if (this.source.a(clock))
 			{
 				Line.Box box = new Line.Box();
-				box.SetClock((int)num);
-				box.c((int)num2);
-				box.a((int)Math.Ceiling(r * num / 1000f));
-				box.b((int)Math.Ceiling(e * num / 1000f));
-				box.g((int)Math.Ceiling(p * num / 1000f));
-				box.e((int)Math.Ceiling(ad * num / 1000f));
-				box.a(num3);
+				box.SetClock((int)clock);
+				box.c((int)count);
+				box.a((int)Math.Ceiling(r * clock / 1000f));
+				box.b((int)Math.Ceiling(e * clock / 1000f));
+				box.g((int)Math.Ceiling(p * clock / 1000f));
+				box.e((int)Math.Ceiling(ad * clock / 1000f));
+				box.a(value);
 				list.Add(box);
 			}
 		}
@@ -439,28 +439,28 @@ public class DocumentBuilder
 
 	private Line.Box[] BuildRangeBoxes(int index)
 	{
-		int num = 0;
-		int num2 = this.source.e(index, ref num);
+		int kind = 0;
+		int count = this.source.e(index, ref kind);
 		List<Line.Box> list = new List<Line.Box>();
-		for (int j = 0; j < num2; j++)
+		for (int j = 0; j < count; j++)
 		{
-			float num3 = ReportSource.f4;
+			float clock = ReportSource.f4;
 			float num4 = ReportSource.f4;
 			float num5 = ReportSource.f4;
 			float num6 = ReportSource.f4;
 			float num7 = ReportSource.f4;
 			float num8 = ReportSource.f4;
 			float num9 = ReportSource.f4;
-			this.source.a(index, j, ref num3, ref num4, ref num5, ref num6, ref num7, ref num8, ref num9);
-			if (this.source.a(num3))
+			this.source.a(index, j, ref clock, ref num4, ref num5, ref num6, ref num7, ref num8, ref num9);
+			if (this.source.a(clock))
 			{
 				Line.Box box = new Line.Box();
-				box.SetClock((int)num3);
+				box.SetClock((int)clock);
 				box.c((int)num4);
-				box.a((int)Math.Ceiling(num5 * num3 / 1000f));
-				box.b((int)Math.Ceiling(num7 * num3 / 1000f));
-				box.g((int)Math.Ceiling(num6 * num3 / 1000f));
-				box.e((int)Math.Ceiling(num8 * num3 / 1000f));
+				box.a((int)Math.Ceiling(num5 * clock / 1000f));
+				box.b((int)Math.Ceiling(num7 * clock / 1000f));
+				box.g((int)Math.Ceiling(num6 * clock / 1000f));
+				box.e((int)Math.Ceiling(num8 * clock / 1000f));
 				list.Add(box);
 			}
 		}
@@ -469,8 +469,8 @@ public class DocumentBuilder
 
 	private Line.Box[] BuildGroupBoxes(int index)
 	{
-		int num = 0;
-		int num2 = this.source.c(index, ref num);
+		int kind = 0;
+		int count = this.source.c(index, ref kind);
 		List<Line.Box> list = new List<Line.Box>();
 		int num4 = ReportSource.f3;
 		float num5 = ReportSource.f4;
@@ -478,23 +478,23 @@ public class DocumentBuilder
 		float num7 = ReportSource.f4;
 		float num8 = ReportSource.f4;
 		float num9 = ReportSource.f4;
-		for (int j = 0; j < num2; j++)
+		for (int j = 0; j < count; j++)
 		{
 			this.source.a(index, j, ref num5, ref num7, ref num6, ref num9, ref num4, ref num8);
 			for (int k = 0; k < this.source.j(index, j); k++)
 			{
-				float num10 = 0f;
-				float num11 = ReportSource.f4;
-				this.source.a(index, j, k, ref num10, ref num11);
-				if (this.source.a(num10))
+				float clock = 0f;
+				float value = ReportSource.f4;
+				this.source.a(index, j, k, ref clock, ref value);
+				if (this.source.a(clock))
 				{
 					Line.Box box = new Line.Box();
-					box.SetClock((int)num10);
+					box.SetClock((int)clock);
 					box.c(k);
-					box.a((int)Math.Ceiling(num5 * num10 / 1000f));
-					box.b((int)Math.Ceiling(num7 * num10 / 1000f));
-					box.e((int)Math.Ceiling(num8 * num10 / 1000f));
-					box.g((int)Math.Ceiling(num6 * num10 / 1000f));
+					box.a((int)Math.Ceiling(num5 * clock / 1000f));
+					box.b((int)Math.Ceiling(num7 * clock / 1000f));
+					box.e((int)Math.Ceiling(num8 * clock / 1000f));
+					box.g((int)Math.Ceiling(num6 * clock / 1000f));
 					box.a(num9);
 					list.Add(box);
 				}
@@ -505,21 +505,21 @@ public class DocumentBuilder
 
 	private void BuildCells()
 	{
-		int num = this.source.f();
-		this.Cells = new Cell[num];
-		for (int i = 0; i < num; i++)
+		int count = this.source.f();
+		this.Cells = new Cell[count];
+		for (int i = 0; i < count; i++)
 		{
 			Cell cell = new Cell();
 			cell.d(this.source.ac(i));
 			cell.b(this.source.o(i));
-			float num2 = this.source.a(i);
-			if (num2 < 0.1f)
+			float value = this.source.a(i);
+			if (value < 0.1f)
 			{
-				cell.a(Convert.ToString((int)(num2 * 1000f + 0.5f)) + Module.Decrypt("PzelPzel4zYzl", 6));
+				cell.a(Convert.ToString((int)(value * 1000f + 0.5f)) + Module.Decrypt("PzelPzel4zYzl", 6));
 			}
 			else
 			{
-				cell.a(Convert.ToString(num2) + Module.Decrypt("PzelPzel4zYzl", 6));
+				cell.a(Convert.ToString(value) + Module.Decrypt("PzelPzel4zYzl", 6));
 			}
 			int num4 = 0;
 			if (this.source.d(i, ref num4))
@@ -544,12 +544,12 @@ public class DocumentBuilder
 			cell.e(this.source.aq(i));
 			cell.e(this.source.k());
 			cell.f(this.source.ap());
-			int num6 = -1;
-			int num7 = -1;
-			if (this.source.a(i, ref num6, ref num7))
+			int first = -1;
+			int second = -1;
+			if (this.source.a(i, ref first, ref second))
 			{
-				cell.c(num6);
-				cell.g(num7);
+				cell.c(first);
+				cell.g(second);
 			}
 			this.Cells[i] = cell;
 		}
@@ -557,9 +557,9 @@ public class DocumentBuilder
 
 	private Cell.Fragment[] BuildFragments(int index)
 	{
-		int num = this.source.m(index);
-		Cell.Fragment[] array = new Cell.Fragment[num];
-		for (int j = 0; j < num; j++)
+		int count = this.source.m(index);
+		Cell.Fragment[] fragments = new Cell.Fragment[count];
+		for (int j = 0; j < count; j++)
 		{
 			Cell.Fragment fragment = new Cell.Fragment();
 			fragment.a(this.source.h(index, j));
@@ -569,32 +569,32 @@ public class DocumentBuilder
 			fragment.c(this.source.c(index, j, 0));
 			fragment.b(this.source.c(index, j, 7));
 			fragment.e(this.source.c(index, j, 4));
-			array[j] = fragment;
+			fragments[j] = fragment;
 		}
-		return array;
+		return fragments;
 	}
 
 	private string GetModeText(int index)
 	{
-		int num = ReportSource.f3;
-		if (!this.source.b(index, ref num))
+		int mode = ReportSource.f3;
+		if (!this.source.b(index, ref mode))
 		{
 			return string.Empty;
 		}
-		if (num > 48)
+		if (mode > 48)
 		{
-			if (num == 64)
+			if (mode == 64)
 			{
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
-			if (num == 80)
+			if (mode == 80)
 			{
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 		}
 		else
 		{
-			switch (num)
+			switch (mode)
 			{
 			case 1:
 				return Module.Decrypt("PzelPzel4zYzl", 1);
@@ -603,12 +603,12 @@ public class DocumentBuilder
 			case 3:
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
-			if (num == 48)
+			if (mode == 48)
 			{
 				return Module.Decrypt("PzelPzel4zYzl", 1);
 			}
 		}
-		return string.Format(Module.Decrypt("PzelPzel4zYzl0%pzl", 1), num);
+		return string.Format(Module.Decrypt("PzelPzel4zYzl0%pzl", 1), mode);
 	}
 
 	private void UpdateElements()
@@ -617,17 +617,17 @@ public class DocumentBuilder
 		{
 			foreach (Element element in page.GetElements())
 			{
-				string text = string.Empty;
-				int num = 0;
-				float num2 = 0f;
-				float num3 = 0f;
-				float num4 = 0f;
-				if (this.source.a(page.GetIndex(), element.GetIndex(), (int)element.GetElementType(), ref text, ref num, ref num2, ref num3, ref num4))
+				string name = string.Empty;
+				int id = 0;
+				float value = 0f;
+				float min = 0f;
+				float max = 0f;
+				if (this.source.a(page.GetIndex(), element.GetIndex(), (int)element.GetElementType(), ref name, ref id, ref value, ref min, ref max))
 				{
-					element.SetId(num);
-					element.SetValue(num2);
-					element.SetMin(num3);
-					element.SetMax(num4);
+					element.SetId(id);
+					element.SetValue(value);
+					element.SetMin(min);
+					element.SetMax(max);
 				}
 			}
 		}
@@ -638,24 +638,24 @@ public class DocumentBuilder
 		List<Element> list = new List<Element>();
 		foreach (ElementType type in Enum.GetValues(typeof(ElementType)))
 		{
-			int num = this.source.k(pageIndex, (int)type);
-			for (int i = 0; i < num; i++)
+			int count = this.source.k(pageIndex, (int)type);
+			for (int i = 0; i < count; i++)
 			{
-				string text = string.Empty;
-				int num2 = 0;
-				float num3 = 0f;
-				float num4 = 0f;
-				float num5 = 0f;
-				if (this.source.a(pageIndex, i, (int)type, ref text, ref num2, ref num3, ref num4, ref num5))
+				string name = string.Empty;
+				int id = 0;
+				float value = 0f;
+				float min = 0f;
+				float max = 0f;
+				if (this.source.a(pageIndex, i, (int)type, ref name, ref id, ref value, ref min, ref max))
 				{
 					Element element = new Element();
-					element.SetName(text);
+					element.SetName(name);
 					element.SetIndex(i);
 					element.SetPageIndex(pageIndex);
-					element.SetId(num2);
-					element.SetValue(num3);
-					element.SetMin(num4);
-					element.SetMax(num5);
+					element.SetId(id);
+					element.SetValue(value);
+					element.SetMin(min);
+					element.SetMax(max);
 					element.SetType(type);
 					list.Add(element);
 				}
@@ -667,21 +667,21 @@ public class DocumentBuilder
 	private void BuildPages()
 	{
 		List<Page> list = new List<Page>();
-		int num = this.source.c();
-		for (int i = 0; i < num; i++)
+		int count = this.source.c();
+		for (int i = 0; i < count; i++)
 		{
-			string text = this.source.d(i);
-			int num2 = this.source.ap(i);
+			string name = this.source.d(i);
+			int orientation = this.source.ap(i);
 			int num3 = this.source.ar(i);
-			Element[] array = this.BuildElements(i);
-			if (array.Length > 0)
+			Element[] elements = this.BuildElements(i);
+			if (elements.Length > 0)
 			{
 				Page page = new Page();
-				page.SetName(text);
-				page.SetOrientation((Orientation)num2);
+				page.SetName(name);
+				page.SetOrientation((Orientation)orientation);
 				page.SetIndex(i);
 				page.a(num3);
-				page.SetElements(array);
+				page.SetElements(elements);
 				list.Add(page);
 			}
 		}
