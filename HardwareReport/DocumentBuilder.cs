@@ -109,7 +109,7 @@ public class DocumentBuilder
 			block.SetName(this.source.i(i));
 			block.e(this.source.al(i));
 			float value = this.source.ag(i);
-			if (this.source.a(value))
+			if (this.source.IsDefined(value))
 			{
 				if (value < 0.1f)
 				{
@@ -417,11 +417,11 @@ public class DocumentBuilder
 		List<Line.Box> list = new List<Line.Box>();
 		for (int n = 0; n < y; n++)
 		{
-			float clock = ReportSource.f4;
-			float count = ReportSource.f4;
-			float value = ReportSource.f4;
+			float clock = ReportSource.UndefinedFloat;
+			float count = ReportSource.UndefinedFloat;
+			float value = ReportSource.UndefinedFloat;
 			this.source.a(index, n, ref clock, ref count, ref value);
-			if (this.source.a(clock))
+			if (this.source.IsDefined(clock))
 			{
 				Line.Box box = new Line.Box();
 				box.SetClock((int)clock);
@@ -444,15 +444,15 @@ public class DocumentBuilder
 		List<Line.Box> list = new List<Line.Box>();
 		for (int j = 0; j < count; j++)
 		{
-			float clock = ReportSource.f4;
-			float num4 = ReportSource.f4;
-			float num5 = ReportSource.f4;
-			float num6 = ReportSource.f4;
-			float num7 = ReportSource.f4;
-			float num8 = ReportSource.f4;
-			float num9 = ReportSource.f4;
+			float clock = ReportSource.UndefinedFloat;
+			float num4 = ReportSource.UndefinedFloat;
+			float num5 = ReportSource.UndefinedFloat;
+			float num6 = ReportSource.UndefinedFloat;
+			float num7 = ReportSource.UndefinedFloat;
+			float num8 = ReportSource.UndefinedFloat;
+			float num9 = ReportSource.UndefinedFloat;
 			this.source.a(index, j, ref clock, ref num4, ref num5, ref num6, ref num7, ref num8, ref num9);
-			if (this.source.a(clock))
+			if (this.source.IsDefined(clock))
 			{
 				Line.Box box = new Line.Box();
 				box.SetClock((int)clock);
@@ -472,21 +472,21 @@ public class DocumentBuilder
 		int kind = 0;
 		int count = this.source.c(index, ref kind);
 		List<Line.Box> list = new List<Line.Box>();
-		int num4 = ReportSource.f3;
-		float num5 = ReportSource.f4;
-		float num6 = ReportSource.f4;
-		float num7 = ReportSource.f4;
-		float num8 = ReportSource.f4;
-		float num9 = ReportSource.f4;
+		int num4 = ReportSource.UndefinedInt;
+		float num5 = ReportSource.UndefinedFloat;
+		float num6 = ReportSource.UndefinedFloat;
+		float num7 = ReportSource.UndefinedFloat;
+		float num8 = ReportSource.UndefinedFloat;
+		float num9 = ReportSource.UndefinedFloat;
 		for (int j = 0; j < count; j++)
 		{
 			this.source.a(index, j, ref num5, ref num7, ref num6, ref num9, ref num4, ref num8);
 			for (int k = 0; k < this.source.j(index, j); k++)
 			{
 				float clock = 0f;
-				float value = ReportSource.f4;
+				float value = ReportSource.UndefinedFloat;
 				this.source.a(index, j, k, ref clock, ref value);
-				if (this.source.a(clock))
+				if (this.source.IsDefined(clock))
 				{
 					Line.Box box = new Line.Box();
 					box.SetClock((int)clock);
@@ -527,10 +527,10 @@ public class DocumentBuilder
 				cell.a(num4);
 			}
 			cell.SetMode(this.GetModeText(i));
-			int num5 = ReportSource.f3;
+			int num5 = ReportSource.UndefinedInt;
 			if (this.source.a(i, ref num5))
 			{
-				if (this.source.b(num5))
+				if (this.source.IsDefined(num5))
 				{
 					cell.b(num5);
 				}
@@ -576,7 +576,7 @@ public class DocumentBuilder
 
 	private string GetModeText(int index)
 	{
-		int mode = ReportSource.f3;
+		int mode = ReportSource.UndefinedInt;
 		if (!this.source.b(index, ref mode))
 		{
 			return string.Empty;
