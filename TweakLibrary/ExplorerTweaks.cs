@@ -1,6 +1,6 @@
 using Microsoft.Win32;
 
-/// <summary>Key paths of the taskbar and Explorer settings and policies (global namespace, as PageCatalog names them).</summary>
+/// <summary>Key paths of the taskbar and Explorer settings and policies.</summary>
 internal static class ExplorerKeys
 {
     public const string ExplorerPolicies = @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer";

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
     /// <summary>
-    /// Boolean tweak under localization key 1890; Description always returns an empty string here.
+    /// Stops the user from changing the mail accounts in Windows Mail.
     /// </summary>
     public class AccountChanes : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
     /// <summary>
-    /// Boolean tweak under localization key 2071; Description always returns an empty string.
+    /// Turns off HTTP (web) mail accounts in Windows Mail.
     /// </summary>
     public class HttpInWindowsMail : Interfaces.IBooleanTweaker
     {

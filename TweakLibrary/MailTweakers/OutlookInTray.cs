@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
 	/// <summary>
-	/// Boolean tweak with both texts localized: name under key 2090, description under key 2091.
+	/// Makes Outlook go to the notification area when it is minimized.
 	/// </summary>
 	public class OutlookInTray : IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
 	/// <summary>
-	/// Boolean tweak under localization key 2092, with an empty description.
+	/// Turns off the Outlook Today page through its policy.
 	/// </summary>
 	public class OutlookTodayPageEnabled :IBooleanTweaker
 	{

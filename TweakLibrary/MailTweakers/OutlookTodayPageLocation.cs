@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
 	/// <summary>
-	/// Folder tweak rather than a toggle, localized under key 2093, with an empty description.
+	/// The address of the page that Outlook Today shows.
 	/// </summary>
 	public class OutlookTodayPageLocation: IFolderTweaker
 	{

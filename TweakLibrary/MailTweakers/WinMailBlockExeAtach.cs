@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
     /// <summary>
-    /// Boolean tweak under localization key 2179; Description always returns an empty string.
+    /// Makes Windows Mail block the attachments that could hold a virus.
     /// </summary>
     public class WinMailBlockExeAtach : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace MailTweakers
 {
     /// <summary>
-    /// Boolean tweak under localization key 2180; Description always returns an empty string here.
+    /// Starts Windows Mail without its splash screen.
     /// </summary>
     public class WinMailSplashScreen : Interfaces.IBooleanTweaker
     {

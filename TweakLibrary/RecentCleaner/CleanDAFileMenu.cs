@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action that clears a recent list, localized under key 2126, with no description.
+    /// Clears Download Accelerator's list of recent files.
     /// </summary>
     public class CleanDAFileMenu : Interfaces.IProgramsLauncher
     {

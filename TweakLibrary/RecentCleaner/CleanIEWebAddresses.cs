@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action under localization key 2127; Description always returns an empty string,
-    /// nothing else.
+    /// Clears the addresses typed into Internet Explorer's address bar.
     /// </summary>
     public class CleanIEWebAddresses : Interfaces.IProgramsLauncher
     {

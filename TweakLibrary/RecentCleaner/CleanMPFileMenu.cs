@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action that clears a recent list, localized under key 2128, with no description.
+    /// Clears the media player's list of recently played files.
     /// </summary>
     public class CleanMPFileMenu : Interfaces.IProgramsLauncher
     {

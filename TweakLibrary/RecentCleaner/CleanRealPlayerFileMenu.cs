@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action that clears a recent list, localized under key 1898, with no description.
+    /// Clears RealPlayer's lists of recently played clips.
     /// </summary>
     public class CleanRealPlayerFileMenu : Interfaces.IProgramsLauncher
     {

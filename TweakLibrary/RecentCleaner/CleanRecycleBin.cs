@@ -4,7 +4,7 @@ using System.IO;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action under localization key 1993; Description always returns an empty string.
+    /// Empties the Recycle Bin folders at the root of each drive.
     /// </summary>
     public class CleanRecycleBin : Interfaces.IProgramsLauncher
 	{

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action under localization key 2129; Description always returns an empty string.
+    /// Clears the commands that the Run box remembers.
     /// </summary>
     public class CleanRunMenuItems : Interfaces.IProgramsLauncher
     {

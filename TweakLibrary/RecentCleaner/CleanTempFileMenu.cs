@@ -9,9 +9,6 @@ namespace RecentCleaner
     {
         #region IProgramsLauncher Members
 
-        /// <summary>
-        /// Launcher action under localization key 1900; Description always returns an empty string.
-        /// </summary>
         public string Name
         {
             get { return Localizator.SG.Get(1900, "Clean all Temporary Folders"); }

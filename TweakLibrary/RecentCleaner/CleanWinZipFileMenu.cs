@@ -3,15 +3,14 @@ using Microsoft.Win32;
 
 namespace RecentCleaner
 {
+    /// <summary>
+    /// Clears WinZip's list of recently opened archives.
+    /// </summary>
     public class CleanWinZipFileMenu : Interfaces.IProgramsLauncher
     {
 
         #region IProgramsLauncher Members
 
-        /// <summary>
-        /// Launcher action that clears a recent list, localized under key 1901, with no
-        /// description.
-        /// </summary>
         public string Name
         {
             get { return Localizator.SG.Get(1901, "Clean Items from 'WinZip' recent File Menu"); }

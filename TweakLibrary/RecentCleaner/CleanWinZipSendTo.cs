@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action that clears a menu list, localized under key 2130, with no description.
+    /// Clears WinZip's list of recent "Extract To" folders.
     /// </summary>
     public class CleanWinZipSendTo: Interfaces.IProgramsLauncher
     {

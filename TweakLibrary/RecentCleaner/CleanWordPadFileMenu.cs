@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace RecentCleaner
 {
     /// <summary>
-    /// Launcher action that clears a recent list, localized under key 2131, with no description.
+    /// Clears WordPad's list of recently opened files.
     /// </summary>
     public class CleanWordPadFileMenu : Interfaces.IProgramsLauncher
     {

@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak shown under localization key 1891 with English text; it returns no
-    /// description.
+    /// Takes away the user's access to all Windows Update features.
     /// </summary>
     public class AllowAllUpdateFeatures : Interfaces.IBooleanTweaker
     {

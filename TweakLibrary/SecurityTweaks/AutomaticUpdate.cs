@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1894; its Description is always empty, so only Name
-    /// identifies it.
+    /// Turns off automatic updates through the Windows Update policy.
     /// </summary>
     public class AutomaticUpdate : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
    /// <summary>
-   /// Boolean tweak under localization key 1961; Description always returns an empty string.
+   /// Stops the user from running the Registry Editor.
    /// </summary>
    public class DisableRegistryTools : Interfaces.IBooleanTweaker
     {

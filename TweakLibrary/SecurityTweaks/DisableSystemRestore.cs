@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1972; Description always returns an empty string.
+    /// Turns off System Restore through its policy.
     /// </summary>
     public class DisableSystemRestore : Interfaces.IBooleanTweaker
     {

@@ -3,7 +3,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak with both a name (key 1977) and a description (key 1978) localized.
+    /// Keeps Windows from searching Windows Update for drivers when new hardware is installed.
     /// </summary>
     public class DisableUpdateDeviceDriver: Interfaces.IBooleanTweaker
     {

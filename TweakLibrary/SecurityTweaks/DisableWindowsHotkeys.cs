@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1981; Description always returns an empty string.
+    /// Turns off the shortcuts of the Windows key.
     /// </summary>
     public class DisableWindowsHotkeys: Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2001; Description always returns an empty string.
+    /// Turns Windows Firewall on (standard profile).
     /// </summary>
     public class FireWallEnabled : Interfaces.IBooleanTweaker
     {

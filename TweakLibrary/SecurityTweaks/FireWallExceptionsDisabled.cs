@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1985; Description always returns an empty string.
+    /// Makes Windows Firewall allow no exceptions (standard profile).
     /// </summary>
     public class FireWallExceptionsDisabled : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2003; Description always returns an empty string.
+    /// Stops Windows Firewall from telling the user when it blocks a program (standard profile).
     /// </summary>
     public class FireWallNotificationsEnabled : Interfaces.IBooleanTweaker
     {

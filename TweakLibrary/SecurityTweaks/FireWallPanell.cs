@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Launcher entry rather than an on/off tweak, localized under key 2004.
+    /// Opens the Windows Firewall panel of Control Panel.
     /// </summary>
     public class FireWallPanell : Interfaces.IProgramsLauncher
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2072; Description always returns an empty string.
+    /// Makes Internet Explorer ask before it saves a password typed into a form.
     /// </summary>
     public class IEAskToSavePasswords : Interfaces.IBooleanTweaker
     {

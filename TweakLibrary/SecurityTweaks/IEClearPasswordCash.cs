@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Launcher-style action rather than a toggle, localized under key 2073.
+    /// Makes Internet Explorer delete the passwords it has saved.
     /// </summary>
     public class IEClearPasswordCash : Interfaces.IProgramsLauncher
     {

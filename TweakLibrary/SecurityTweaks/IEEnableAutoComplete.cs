@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1994; Description always returns an empty string.
+    /// Turns on AutoComplete suggestions for the addresses typed in Explorer and Internet Explorer.
     /// </summary>
     public class IEEnableAutoComplete : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1996; Description always returns an empty string.
+    /// Turns on Internet Explorer's pop-up blocker.
     /// </summary>
     public class IEEnablePopupBlocker : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2163; Description always returns an empty string.
+    /// Lets Internet Explorer's AutoComplete suggest what was typed into forms before.
     /// </summary>
     public class IESugestFormItems : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2074; Description always returns an empty string.
+    /// Lets Internet Explorer's AutoComplete fill in saved user names and passwords on forms.
     /// </summary>
     public class IESugestFormPassword : Interfaces.IBooleanTweaker
     {

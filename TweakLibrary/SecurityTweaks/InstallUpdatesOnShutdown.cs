@@ -3,7 +3,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2079; Description always returns an empty string.
+    /// Hides the "Install Updates and Shut Down" choice in the Shut Down dialog.
     /// </summary>
     public class InstallUpdatesOnShutdown: Interfaces.IBooleanTweaker
     {

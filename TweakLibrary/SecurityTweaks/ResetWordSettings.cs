@@ -3,7 +3,7 @@ using Microsoft.Win32;
 namespace SecurityTweaks
 {
     /// <summary>
-    /// Launcher action under localization key 2150, with an empty description.
+    /// Resets Word's settings by deleting its Data key.
     /// </summary>
     public class ResetWordSettings : Interfaces.IProgramsLauncher
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1896; Description always returns an empty string.
+    /// Shows Control Panel in the Start menu as a menu of its items.
     /// </summary>
     public class CascadeControlPanel : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1902; Description is always empty.
+    /// Clears the list of recently opened documents when the user logs off.
     /// </summary>
     public class ClearRecentItemsOnExit : Interfaces.IBooleanTweaker
     {

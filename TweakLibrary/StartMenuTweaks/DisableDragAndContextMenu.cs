@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1936; Description always returns an empty string here.
+    /// Stops the user from dragging, dropping and right-clicking items in the Start menu.
     /// </summary>
     public class DisableDragAndContextMenu : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1950; Description always returns an empty string here.
+    /// Turns off personalized menus, which hide the Start menu items not used lately.
     /// </summary>
     public class DisableInteligentMenu: Interfaces.IBooleanTweaker
     {

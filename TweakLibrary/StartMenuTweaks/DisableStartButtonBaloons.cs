@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1968; Description always returns an empty string here.
+    /// Hides the "Click here to begin" balloon on the Start button.
     /// </summary>
     public class DisableStartButtonBaloons : Interfaces.IBooleanTweaker
     {

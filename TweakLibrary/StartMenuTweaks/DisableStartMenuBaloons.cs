@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1969; Description always returns an empty string here.
+    /// Hides the balloon tips of the Start menu items.
     /// </summary>
     public class DisableStartMenuBaloons : Interfaces.IBooleanTweaker
     {

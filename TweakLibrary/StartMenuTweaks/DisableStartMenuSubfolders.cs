@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1970; Description is always empty.
+    /// Removes the user's own folders from the Start menu.
     /// </summary>
     public class DisableStartMenuSubfolders : Interfaces.IBooleanTweaker
     {

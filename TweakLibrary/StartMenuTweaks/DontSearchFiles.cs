@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 1988 with no
-    /// description.
+    /// Keeps the Start menu search out of files.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class DontSearchFiles : Interfaces.IBooleanTweaker

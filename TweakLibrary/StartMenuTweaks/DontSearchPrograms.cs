@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 1989 with no
-    /// description.
+    /// Keeps the Start menu search out of programs.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class DontSearchPrograms: Interfaces.IBooleanTweaker

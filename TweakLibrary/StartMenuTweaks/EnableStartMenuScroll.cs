@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 1998; Description always returns an empty string here.
+    /// Scrolls the Programs menu instead of showing it in columns.
     /// </summary>
     public class EnableStartMenuScroll : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2021; Description always returns an empty string.
+    /// Hides Control Panel in the Start menu.
     /// </summary>
     public class HideControlPanel : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2028; Description always returns an empty string.
+    /// Removes Favorites from the Start menu.
     /// </summary>
     public class HideFavourites: Interfaces.IBooleanTweaker
     {

@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 2030, no
-    /// description.
+    /// Removes Games from the Start menu.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class HideGames : Interfaces.IBooleanTweaker

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2033; Description always returns an empty string.
+    /// Removes Help and Support from the Start menu.
     /// </summary>
     public class HideHelpPanel : Interfaces.IBooleanTweaker
     {

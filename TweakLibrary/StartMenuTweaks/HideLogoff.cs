@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2037; Description always returns an empty string.
+    /// Removes Log Off from the Start menu.
     /// </summary>
     public class HideLogoff : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2039; Description always returns an empty string.
+    /// Removes Music from the Start menu.
     /// </summary>
     public class HideMuzicFolder : Interfaces.IBooleanTweaker
     {

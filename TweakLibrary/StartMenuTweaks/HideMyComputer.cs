@@ -5,7 +5,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2040; Description always returns an empty string.
+    /// Hides Computer in the Start menu.
     /// </summary>
     public class HideMyComputer : Interfaces.IBooleanTweaker
     {

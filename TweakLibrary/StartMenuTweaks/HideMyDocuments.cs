@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2041; Description always returns an empty string.
+    /// Removes Documents from the Start menu.
     /// </summary>
     public class HideMyDocuments : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2043; Description always returns an empty string.
+    /// Removes Network from the Start menu.
     /// </summary>
     public class HideNetworkFolder : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2047; Description always returns an empty string.
+    /// Removes Pictures from the Start menu.
     /// </summary>
     public class HidePictures : Interfaces.IBooleanTweaker
     {

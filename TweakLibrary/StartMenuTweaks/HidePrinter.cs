@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2049; Description always returns an empty string.
+    /// Hides Printers and Faxes in the Start menu.
     /// </summary>
     public class HidePrinter : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2053; Description is always empty.
+    /// Removes Run from the Start menu.
     /// </summary>
     public class HideRun: Interfaces.IBooleanTweaker
     {

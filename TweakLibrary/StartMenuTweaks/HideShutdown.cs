@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2146; Description always returns an empty string.
+    /// Removes Shut Down from the Start menu.
     /// </summary>
     public class HideShutdown : Interfaces.IBooleanTweaker
     {

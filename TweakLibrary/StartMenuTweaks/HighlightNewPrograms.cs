@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2070, with an empty description.
+    /// Highlights newly installed programs in the Start menu.
     /// </summary>
     public class HighlightNewPrograms : Interfaces.IBooleanTweaker
     {

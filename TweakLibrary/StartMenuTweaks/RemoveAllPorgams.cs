@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
    /// <summary>
-   /// Boolean tweak under localization key 2134; Description always returns an empty string.
+   /// Removes All Programs from the Start menu.
    /// </summary>
    public class RemoveAllPorgams : Interfaces.IBooleanTweaker
     {

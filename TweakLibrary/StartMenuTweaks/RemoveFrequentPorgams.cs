@@ -11,10 +11,6 @@ namespace StartMenuTweaks
 	{
 		#region IBooleanTweaker Members
 
-		/// <summary>
-		/// Localized under key 2138; Description below always returns an empty string, so this is
-		/// the only text.
-		/// </summary>
 		public string Name
 		{
             get { return Localizator.SG.Get(2138, "Remove 'Frequent Programs' list"); }

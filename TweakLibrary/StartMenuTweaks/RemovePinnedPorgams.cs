@@ -5,7 +5,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2141; Description always returns an empty string here.
+    /// Removes the list of pinned programs from the Start menu.
     /// </summary>
     public class RemovePinnedPorgams : Interfaces.IBooleanTweaker
     {

@@ -4,8 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; boolean tweak under localization key 2144 with no
-    /// description.
+    /// Removes the "Search Computer" link from the Start menu search.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class RemoveSearchComputer : Interfaces.IBooleanTweaker

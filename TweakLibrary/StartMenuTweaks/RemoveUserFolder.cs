@@ -5,7 +5,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2149; Description always returns an empty string here.
+    /// Removes the user's folder from the Start menu.
     /// </summary>
     public class RemoveUserFolder : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Launcher action under localization key 2152; Description always returns an empty string.
+    /// Drops the saved order of the Start menu, so that it is sorted by name again.
     /// </summary>
     public class ResortStartMenu : Interfaces.IProgramsLauncher
     {

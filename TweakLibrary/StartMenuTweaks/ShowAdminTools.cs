@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Boolean tweak under localization key 2158; Description always returns an empty string.
+    /// Shows Administrative Tools in the Start menu.
     /// </summary>
     public class ShowAdminTools : Interfaces.IBooleanTweaker
     {

@@ -4,7 +4,7 @@ using Microsoft.Win32;
 namespace StartMenuTweaks
 {
     /// <summary>
-    /// Interval selector: 0 to 1000 in steps of 100 gives eleven values, 0, 100, ..., 1000.
+    /// The delay in milliseconds before a Start menu's submenu opens: 0 to 1000 in steps of 100.
     /// </summary>
     public class StartMenuSpeed : Interfaces.IIntervalSelecter
     {

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 1895 with no
-    /// description.
+    /// Opens the Authorization Manager console.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class AutorizationManager: Interfaces.IProgramsLauncher

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1897; Description always returns an empty string.
+    /// Opens the Certificates console of the current user.
     /// </summary>
     public class CertificationManager: Interfaces.IProgramsLauncher
     {

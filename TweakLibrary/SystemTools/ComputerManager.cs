@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1903; Description always returns an empty string.
+    /// Opens the Computer Management console.
     /// </summary>
     public class ComputerManager : Interfaces.IProgramsLauncher
     {

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 1911 with no
-    /// description.
+    /// Opens the Default Programs panel of Control Panel.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class DefaultsApplications: Interfaces.IProgramsLauncher

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1913; Description always returns an empty string.
+    /// Opens the Device Manager console.
     /// </summary>
     public class DeviceManager : Interfaces.IProgramsLauncher
     {

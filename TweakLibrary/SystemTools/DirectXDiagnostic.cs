@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1914; Description always returns an empty string.
+    /// Starts the DirectX Diagnostic Tool.
     /// </summary>
     public class DirectXDiagnostic: Interfaces.IProgramsLauncher
     {

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 1982, no
-    /// description.
+    /// Starts the Disk Defragmenter.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class DiskDefragmenter: Interfaces.IProgramsLauncher

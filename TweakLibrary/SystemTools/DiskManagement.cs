@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1983; Description always returns an empty string.
+    /// Opens the Disk Management console.
     /// </summary>
     public class DiskManagement : Interfaces.IProgramsLauncher
     {

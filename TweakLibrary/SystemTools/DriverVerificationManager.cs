@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1991; Description always returns an empty string here.
+    /// Starts the Driver Verifier Manager.
     /// </summary>
     public class DriverVerificationManager : Interfaces.IProgramsLauncher
     {

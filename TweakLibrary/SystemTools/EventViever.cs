@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
    /// <summary>
-   /// Launcher entry under localization key 1999; Description always returns an empty string.
+   /// Opens the Event Viewer console.
    /// </summary>
    public class EventViever : Interfaces.IProgramsLauncher
     {

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2000 with no
-    /// description.
+    /// Opens the File Server Management console.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class FileServerManagement: Interfaces.IProgramsLauncher

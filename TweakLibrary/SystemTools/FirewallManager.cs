@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2002, no
-    /// description.
+    /// Opens the Windows Firewall with Advanced Security console.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class FirewallManager : Interfaces.IProgramsLauncher

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2005, no
-    /// description.
+    /// Opens the Group Policy Management console.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class GroupPolicy: Interfaces.IProgramsLauncher

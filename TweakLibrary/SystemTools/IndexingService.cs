@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2078, no
-    /// description.
+    /// Opens the Indexing Service console.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class IndexingService : Interfaces.IProgramsLauncher

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2082; Description always returns an empty string.
+    /// Opens the Local Users and Groups console.
     /// </summary>
     public class LocalUsersGroups : Interfaces.IProgramsLauncher
     {

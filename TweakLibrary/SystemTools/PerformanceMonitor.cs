@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2094; Description always returns an empty string.
+    /// Opens the Performance Monitor console.
     /// </summary>
     public class PerformanceMonitor : Interfaces.IProgramsLauncher
     {

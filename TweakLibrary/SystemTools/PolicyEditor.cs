@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2096; Description always returns an empty string.
+    /// Opens the Local Group Policy Editor.
     /// </summary>
     public class PolicyEditor : Interfaces.IProgramsLauncher
     {

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 2097, no
-    /// description.
+    /// Opens the Print Management console.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class PrintManagement : Interfaces.IProgramsLauncher

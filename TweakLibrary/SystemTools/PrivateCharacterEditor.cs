@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2098; Description always returns an empty string.
+    /// Starts the Private Character Editor.
     /// </summary>
     public class PrivateCharacterEditor: Interfaces.IProgramsLauncher
     {

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2132; Description always returns an empty string.
+    /// Starts the Registry Editor.
     /// </summary>
     public class RegistryEditor : Interfaces.IProgramsLauncher
     {

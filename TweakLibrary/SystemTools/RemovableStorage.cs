@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2133; Description always returns an empty string.
+    /// Opens the Removable Storage console.
     /// </summary>
     public class RemovableStorage: Interfaces.IProgramsLauncher
     {

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2155; Description always returns an empty string.
+    /// Opens the Security Center panel of Control Panel.
     /// </summary>
     public class SecurityCenter: Interfaces.IProgramsLauncher
     {

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2156; Description always returns an empty string.
+    /// Opens the Local Security Policy console.
     /// </summary>
     public class SecurityManager: Interfaces.IProgramsLauncher
     {

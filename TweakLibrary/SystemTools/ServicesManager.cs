@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 1099; Description always returns an empty string.
+    /// Opens the Services console.
     /// </summary>
     public class ServicesManager : Interfaces.IProgramsLauncher
     {

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2157; Description always returns an empty string.
+    /// Opens the Shared Folders console.
     /// </summary>
     public class SharedFolders: Interfaces.IProgramsLauncher
     {

@@ -4,8 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Carries the VistaOnly marker attribute; launcher entry under localization key 1055, no
-    /// description.
+    /// Starts System Restore.
     /// </summary>
     [Interfaces.VistaOnlyAttribute()]
     public class SystemRestore : Interfaces.IProgramsLauncher

@@ -4,7 +4,7 @@ using System.Diagnostics;
 namespace SystemTools
 {
     /// <summary>
-    /// Launcher entry under localization key 2171; Description always returns an empty string.
+    /// Starts the Task Manager.
     /// </summary>
     public class TaskManager: Interfaces.IProgramsLauncher
     {
