@@ -7,13 +7,13 @@ using Interfaces;
 using Microsoft.Win32;
 using Xunit;
 
-public class ExistingTweaksTests
+public class TweakLibraryTests
 {
     static readonly Type[] Tweaks = typeof(StartMenuTweaks.HideRun).Assembly.GetTypes()
         .Where(t => t.BaseType == typeof(object) && new[] { "MailTweakers", "SecurityTweaks", "StartMenuTweaks", "RecentCleaner", "SystemTools" }.Contains(t.Namespace))
         .ToArray();
 
-    // Every boolean tweak of the library: the existing ones and those of the policy files beside them.
+    // Every boolean tweak of the library.
     public static IEnumerable<object[]> BooleanTweaks()
     {
         return typeof(StartMenuTweaks.HideRun).Assembly.GetTypes()

@@ -6,7 +6,7 @@ using Interfaces;
 using Microsoft.Win32;
 using Xunit;
 
-public class PoliciesPart2Tests
+public class StringBinaryAndLauncherTests
 {
     [Fact]
     public void StringTweakWritesStringsAndDeletesTheNullSide()

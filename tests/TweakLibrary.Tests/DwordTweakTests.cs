@@ -5,7 +5,7 @@ using Interfaces;
 using Microsoft.Win32;
 using Xunit;
 
-public class PoliciesPart1Tests
+public class DwordTweakTests
 {
     const string ExplorerPolicies = @"Software\Microsoft\Windows\CurrentVersion\Policies\Explorer";
     const string DisallowCpl = ExplorerPolicies + @"\DisallowCpl";
