@@ -92,11 +92,11 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         End Set
     End Property
 
-    Public Sub Cancel() Implements IWorkerThread.a
+    Public Sub Cancel() Implements IWorkerThread.Cancel
         [Stop]()
     End Sub
 
-    Public Function GetWorkerThread() As Thread Implements IWorkerThread.b
+    Public Function GetWorkerThread() As Thread Implements IWorkerThread.GetWorkerThread
         Return _workerThread
     End Function
 
@@ -104,7 +104,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         Try
 
             _workerThread = Thread.CurrentThread
-            ThreadRegistry.b(Me)
+            ThreadRegistry.Register(Me)
 
             Title()
 
@@ -112,13 +112,13 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
 
         Catch ex As CancelledException
 
-            If ex.a() Then
+            If ex.IsCompleted() Then
                 SetStatus(Localizator.SG.Tr(Localizator.SG.Tr("", 2181, New Object() {}), 2181, New Object() {}))
             Else
                 SetStatus(Localizator.SG.Tr("", 2182, New Object() {}))
             End If
         Finally
-            ThreadRegistry.a(Me)
+            ThreadRegistry.Unregister(Me)
             _workerThread = Nothing
             _running = False
             RaiseEvent Closed(Me, EventArgs.Empty)

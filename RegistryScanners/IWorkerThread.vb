@@ -1,9 +1,9 @@
 Imports System.Threading
 
 ''' <summary>
-''' A job that runs on a worker thread: a() cancels it, b() gives its thread.
+''' A job that runs on a worker thread: Cancel() cancels it, GetWorkerThread() gives its thread.
 ''' </summary>
 Public Interface IWorkerThread
-    Sub a()
-    Function b() As Thread
+    Sub Cancel()
+    Function GetWorkerThread() As Thread
 End Interface

@@ -115,7 +115,7 @@ Public MustInherit Class PacedRequester
         If requestCount > Delay Then
             requestCount = 0
             Dim cancelled As New CancelledException
-            cancelled.a(True)
+            cancelled.SetCompleted(True)
             Throw cancelled
         End If
 
