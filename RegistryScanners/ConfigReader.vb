@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 ''' Reads a Boolean option of the program from its key in the current user's registry; False when absent.
 ''' </summary>
 Public Module ConfigReader
-    Public Function a(ByVal name As String) As Boolean
+    Public Function ReadFlag(ByVal name As String) As Boolean
         Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\" & ProductSettings.CompanyName & "\" & ProductSettings.ProductName)
             If key Is Nothing Then Return False
             Return CBool(key.GetValue(name, False))

@@ -181,7 +181,7 @@ Public Class PageEntry
     Private Sub OnGoClick(ByVal sender As Object, ByVal e As EventArgs)
 
         Try
-            Shell2.a(source & "" & target, category)
+            Shell2.OpenRegistryEditor(source & "" & target, category)
         Catch ex As Exception
             MessageDialog.LogException(ex)
         End Try

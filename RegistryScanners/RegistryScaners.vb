@@ -37,9 +37,9 @@ Public Class RegistryPathScanner
 
                         regvalue = CStr(ag.GetValue(ae, ""))
 
-                        If EmptyValueTest.c(regvalue) Then
+                        If EmptyValueTest.IsMissingPath(regvalue) Then
                             Enqueue("", "", ae, regvalue, "")
-                        ElseIf EmptyValueTest.c(String.Concat(IO.Directory.GetParent(System.Environment.GetFolderPath(Environment.SpecialFolder.System)), "", regvalue)) Then
+                        ElseIf EmptyValueTest.IsMissingPath(String.Concat(IO.Directory.GetParent(System.Environment.GetFolderPath(Environment.SpecialFolder.System)), "", regvalue)) Then
                             Enqueue("", "", ae, regvalue, "")
                         End If
 
@@ -274,7 +274,7 @@ Public Class RegistryValueFixer
 
                         af = CStr(ag.GetValue(ae, ""))
 
-                        If Not EmptyValueTest.c(ae) Then
+                        If Not EmptyValueTest.IsMissingPath(ae) Then
 
                             If CDbl(af) = 0 Then
                                 Enqueue("FilesAssociation", "FilesAssociation", ae, CStr(0), Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")

@@ -303,7 +303,7 @@ Public Class RegistryScanner
 
                 Try
                     af = DecodeKeyName(ae)
-                    If EmptyValueTest.c(af) Then
+                    If EmptyValueTest.IsMissingPath(af) Then
                         Me.Enqueue(A_0.Name, A_1, ae, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 19), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 19))
                     End If
                 Catch ex As Exception
@@ -393,10 +393,10 @@ Public Class RegistryScanner
                 End Try
 
                 Try
-                    If EmptyValueTest.c(item) Then
+                    If EmptyValueTest.IsMissingPath(item) Then
                         Me.Enqueue(A_0.Name, A_1, item, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
                         CheckCancelled()
-                    ElseIf af <> "" AndAlso EmptyValueTest.c(af) Then
+                    ElseIf af <> "" AndAlso EmptyValueTest.IsMissingPath(af) Then
                         Me.Enqueue(A_0.Name, A_1, item, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
                         CheckCancelled()
                     End If

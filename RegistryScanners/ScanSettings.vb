@@ -171,15 +171,15 @@ Public NotInheritable Class ScanSettings
 
         Options = New CleanupOptions()
 
-        Options._cleanInternetCookies = ConfigReader.a("")
-        Options._cleanDumpFiles = ConfigReader.a("")
-        Options._cleanTempInternetFiles = ConfigReader.a("")
-        Options._cleanWbemLogs = ConfigReader.a("")
-        Options._cleanRecentFiles = ConfigReader.a("")
-        Options._cleanLocalTemp = ConfigReader.a("")
+        Options._cleanInternetCookies = ConfigReader.ReadFlag("")
+        Options._cleanDumpFiles = ConfigReader.ReadFlag("")
+        Options._cleanTempInternetFiles = ConfigReader.ReadFlag("")
+        Options._cleanWbemLogs = ConfigReader.ReadFlag("")
+        Options._cleanRecentFiles = ConfigReader.ReadFlag("")
+        Options._cleanLocalTemp = ConfigReader.ReadFlag("")
         Options._excludedPaths = New System.Collections.ArrayList
 
-        If ConfigReader.a("") Then
+        If ConfigReader.ReadFlag("") Then
             LoadExcludedPaths()
         End If
 
