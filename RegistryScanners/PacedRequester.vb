@@ -7,8 +7,8 @@ Public MustInherit Class PacedRequester
     Dim requestCount As Integer
     Dim delayValue As Integer
 
-    Protected ag As RegistryKey, ae As String, af As String
-    Protected be As Boolean = True, ay As Boolean = True
+    Protected scanKey As RegistryKey, entryName As String, entryData As String
+    Protected browserKeyEmpty As Boolean = True, keyTreeEmpty As Boolean = True
 
     Public ReadOnly Property Delay As Integer
         Get

@@ -21,26 +21,26 @@ Public Class RegistryPathScanner
 
         Try
 
-            ag = Registry.LocalMachine.OpenSubKey(typ)
+            scanKey = Registry.LocalMachine.OpenSubKey(typ)
 
-            If Not ag Is Nothing Then
+            If Not scanKey Is Nothing Then
 
-                vnams = ag.GetValueNames
+                vnams = scanKey.GetValueNames
 
                 For i = 0 To vnams.Length - 1
 
-                    ae = vnams(i)
-                    SetStatus(typ & "\" & ae)
+                    entryName = vnams(i)
+                    SetStatus(typ & "\" & entryName)
                     CheckCancelled()
 
                     Try
 
-                        regvalue = CStr(ag.GetValue(ae, ""))
+                        regvalue = CStr(scanKey.GetValue(entryName, ""))
 
                         If EmptyValueTest.IsMissingPath(regvalue) Then
-                            Enqueue("", "", ae, regvalue, "")
+                            Enqueue("", "", entryName, regvalue, "")
                         ElseIf EmptyValueTest.IsMissingPath(String.Concat(IO.Directory.GetParent(System.Environment.GetFolderPath(Environment.SpecialFolder.System)), "", regvalue)) Then
-                            Enqueue("", "", ae, regvalue, "")
+                            Enqueue("", "", entryName, regvalue, "")
                         End If
 
                     Catch ex As CancelledException
@@ -77,7 +77,7 @@ Public Class RegistryKeyScanner
             CheckCancelled()
             SetStatus("" & n)
 
-            be = be And IsKeyEmpty(k, n)
+            browserKeyEmpty = browserKeyEmpty And IsKeyEmpty(k, n)
         Catch ex As CancelledException
             Throw
 
@@ -150,30 +150,30 @@ Public Class RegistryKeyScanner
 
         Try
 
-            ag = Registry.LocalMachine.OpenSubKey(typ)
-            If ag Is Nothing Then Exit Sub
+            scanKey = Registry.LocalMachine.OpenSubKey(typ)
+            If scanKey Is Nothing Then Exit Sub
 
-            browsers = ag.GetSubKeyNames
+            browsers = scanKey.GetSubKeyNames
 
             i = 0
 
             While i < browsers.Length
 
-                ae = browsers(i)
+                entryName = browsers(i)
 
-                SetStatus(typ & ae)
+                SetStatus(typ & entryName)
                 CheckCancelled()
 
-                If ae.ToLower() <> "" AndAlso ae.ToLower() <> "" AndAlso ae.ToLower() <> "" AndAlso ae.ToLower() <> "" Then
+                If entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" Then
 
-                    iecheck(Registry.LocalMachine, typ & ae)
-                    iegroup(Registry.LocalMachine, typ & ae)
+                    iecheck(Registry.LocalMachine, typ & entryName)
+                    iegroup(Registry.LocalMachine, typ & entryName)
 
-                    If be Then
-                        Enqueue(typ, typ & ae, "", "", "")
+                    If browserKeyEmpty Then
+                        Enqueue(typ, typ & entryName, "", "", "")
                     End If
 
-                    be = True
+                    browserKeyEmpty = True
 
                 End If
 
@@ -190,31 +190,31 @@ Public Class RegistryKeyScanner
 
         Try
 
-            ag = Registry.CurrentUser.OpenSubKey(typ)
+            scanKey = Registry.CurrentUser.OpenSubKey(typ)
 
-            If ag Is Nothing Then Exit Sub
+            If scanKey Is Nothing Then Exit Sub
 
-            browsers = ag.GetSubKeyNames
+            browsers = scanKey.GetSubKeyNames
 
             i = 0
 
             While i < browsers.Length
 
-                ae = browsers(i)
-                SetStatus(typ & ae)
+                entryName = browsers(i)
+                SetStatus(typ & entryName)
 
                 CheckCancelled()
 
-                If ae.ToLower() <> "" AndAlso ae.ToLower() <> "" AndAlso ae.ToLower() <> "" AndAlso ae.ToLower() <> "" Then
+                If entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" Then
 
-                    iecheck(Registry.CurrentUser, typ & ae)
-                    iegroup(Registry.CurrentUser, typ & ae)
+                    iecheck(Registry.CurrentUser, typ & entryName)
+                    iegroup(Registry.CurrentUser, typ & entryName)
 
-                    If be Then
-                        Enqueue(typ, typ & ae, "", "", "")
+                    If browserKeyEmpty Then
+                        Enqueue(typ, typ & entryName, "", "", "")
                     End If
 
-                    be = True
+                    browserKeyEmpty = True
 
                 End If
 
@@ -256,32 +256,32 @@ Public Class RegistryValueFixer
 
         Try
 
-            ag = Registry.LocalMachine.OpenSubKey(typ, True)
+            scanKey = Registry.LocalMachine.OpenSubKey(typ, True)
 
-            If Not ag Is Nothing Then
+            If Not scanKey Is Nothing Then
 
-                snames = ag.GetValueNames
+                snames = scanKey.GetValueNames
 
                 i = 0
 
                 While i < snames.Length
-                    ae = snames(i)
+                    entryName = snames(i)
 
-                    SetStatus(typ & "\" & ae)
+                    SetStatus(typ & "\" & entryName)
                     CheckCancelled()
 
                     Try
 
-                        af = CStr(ag.GetValue(ae, ""))
+                        entryData = CStr(scanKey.GetValue(entryName, ""))
 
-                        If Not EmptyValueTest.IsMissingPath(ae) Then
+                        If Not EmptyValueTest.IsMissingPath(entryName) Then
 
-                            If CDbl(af) = 0 Then
-                                Enqueue("FilesAssociation", "FilesAssociation", ae, CStr(0), Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")
+                            If CDbl(entryData) = 0 Then
+                                Enqueue("FilesAssociation", "FilesAssociation", entryName, CStr(0), Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")
                             End If
                         Else
 
-                            Enqueue("FilesAssociation", "FilesAssociation", ae, af, Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")
+                            Enqueue("FilesAssociation", "FilesAssociation", entryName, entryData, Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")
                         End If
 
                     Catch ex As CancelledException

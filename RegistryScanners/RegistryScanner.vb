@@ -176,7 +176,7 @@ Public Class RegistryScanner
 
     Private Sub CheckKeyEmpty(A_0 As RegistryKey, A_1 As String)
         Try
-            ay = ay And IsKeyEmpty(A_0, A_1)
+            keyTreeEmpty = keyTreeEmpty And IsKeyEmpty(A_0, A_1)
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
@@ -239,23 +239,23 @@ Public Class RegistryScanner
         CheckCancelled()
 
         Try
-            ag = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A), True)
+            scanKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A), True)
 
-            If Not ag Is Nothing Then
-                nmaes = ag.GetSubKeyNames
+            If Not scanKey Is Nothing Then
+                nmaes = scanKey.GetSubKeyNames
                 For x As Integer = 0 To nmaes.Length - 1
-                    ae = nmaes(x)
+                    entryName = nmaes(x)
 
-                    SetStatus(Module1.DecodeString("09745851e396ba2909a156fe2df348290b6c2830", A) + ae)
+                    SetStatus(Module1.DecodeString("09745851e396ba2909a156fe2df348290b6c2830", A) + entryName)
                     CheckCancelled()
 
-                    CheckKeyEmpty(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A) + ae)
-                    Me.ScanEmptyKeys(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A) + ae)
+                    CheckKeyEmpty(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A) + entryName)
+                    Me.ScanEmptyKeys(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A) + entryName)
 
-                    If ay Then
-                        Me.Enqueue(Module1.DecodeString("", A), Module1.DecodeString("", A) + ae, "", "", Localizator.SG.Tr(Module1.DecodeString("", A), 2226, New Object() {}), Module1.DecodeString("", A))
+                    If keyTreeEmpty Then
+                        Me.Enqueue(Module1.DecodeString("", A), Module1.DecodeString("", A) + entryName, "", "", Localizator.SG.Tr(Module1.DecodeString("", A), 2226, New Object() {}), Module1.DecodeString("", A))
                     End If
-                    ay = True
+                    keyTreeEmpty = True
                 Next
             End If
         Catch ex As CancelledException
@@ -269,16 +269,16 @@ Public Class RegistryScanner
         CheckCancelled()
 
         Try
-            ag = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("01c17fa6e85aa407bd06d68726a7a203d69f0b6f", A), True)
+            scanKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("01c17fa6e85aa407bd06d68726a7a203d69f0b6f", A), True)
 
-            If Not ag Is Nothing Then
-                nmaes = ag.GetSubKeyNames
+            If Not scanKey Is Nothing Then
+                nmaes = scanKey.GetSubKeyNames
                 For x As Integer = 0 To nmaes.Length - 1
-                    ae = nmaes(x)
+                    entryName = nmaes(x)
 
-                    SetStatus(Module1.DecodeString("eeda1c7848d59b6ae1b6e540d5d4ca1944fcdfd7", A) + ae)
+                    SetStatus(Module1.DecodeString("eeda1c7848d59b6ae1b6e540d5d4ca1944fcdfd7", A) + entryName)
                     CheckCancelled()
-                    Me.ScanEmptyValueKeys(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("01c17fa6e85aa407bd06d68726a7a203d69f0b6f", A) + ae)
+                    Me.ScanEmptyValueKeys(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("01c17fa6e85aa407bd06d68726a7a203d69f0b6f", A) + entryName)
                 Next
             End If
         Catch ex As CancelledException
@@ -292,25 +292,25 @@ Public Class RegistryScanner
         Dim nmaes() As String
 
         Try
-            ag = A_0.OpenSubKey(A_1, True)
-            If ag Is Nothing Then Exit Sub
+            scanKey = A_0.OpenSubKey(A_1, True)
+            If scanKey Is Nothing Then Exit Sub
 
-            nmaes = ag.GetValueNames
+            nmaes = scanKey.GetValueNames
             For x As Integer = 0 To nmaes.Length - 1
-                ae = nmaes(x)
-                SetStatus(Module1.DecodeString("", 19) + A_1 + Module1.DecodeString("", 19) + ae)
+                entryName = nmaes(x)
+                SetStatus(Module1.DecodeString("", 19) + A_1 + Module1.DecodeString("", 19) + entryName)
                 CheckCancelled()
 
                 Try
-                    af = DecodeKeyName(ae)
-                    If EmptyValueTest.IsMissingPath(af) Then
-                        Me.Enqueue(A_0.Name, A_1, ae, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 19), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 19))
+                    entryData = DecodeKeyName(entryName)
+                    If EmptyValueTest.IsMissingPath(entryData) Then
+                        Me.Enqueue(A_0.Name, A_1, entryName, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 19), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 19))
                     End If
                 Catch ex As Exception
                     MessageDialog.LogException(ex)
                 End Try
             Next
-            ag.Close()
+            scanKey.Close()
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
@@ -370,34 +370,34 @@ Public Class RegistryScanner
 
         Try
             SetStatus(Module1.DecodeString("", 18) + A_1)
-            ag = A_0.OpenSubKey(A_1, False)
+            scanKey = A_0.OpenSubKey(A_1, False)
 
-            If ag Is Nothing Then Exit Sub
+            If scanKey Is Nothing Then Exit Sub
 
-            nmaes = ag.GetValueNames
+            nmaes = scanKey.GetValueNames
             For i = 0 To nmaes.Length - 1
                 item = nmaes(i)
 
                 Try
-                    If ag.GetValueKind(item) = Microsoft.Win32.RegistryValueKind.String Then
-                        af = CStr(ag.GetValue(item))
-                    ElseIf ag.GetValueKind(item) = Microsoft.Win32.RegistryValueKind.ExpandString Then
-                        af = CStr(ag.GetValue(item))
+                    If scanKey.GetValueKind(item) = Microsoft.Win32.RegistryValueKind.String Then
+                        entryData = CStr(scanKey.GetValue(item))
+                    ElseIf scanKey.GetValueKind(item) = Microsoft.Win32.RegistryValueKind.ExpandString Then
+                        entryData = CStr(scanKey.GetValue(item))
                     Else
-                        af = ""
+                        entryData = ""
                     End If
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
-                    MessageDialog.LogException(ex) : af = ""
+                    MessageDialog.LogException(ex) : entryData = ""
                 End Try
 
                 Try
                     If EmptyValueTest.IsMissingPath(item) Then
-                        Me.Enqueue(A_0.Name, A_1, item, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
+                        Me.Enqueue(A_0.Name, A_1, item, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
                         CheckCancelled()
-                    ElseIf af <> "" AndAlso EmptyValueTest.IsMissingPath(af) Then
-                        Me.Enqueue(A_0.Name, A_1, item, af, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
+                    ElseIf entryData <> "" AndAlso EmptyValueTest.IsMissingPath(entryData) Then
+                        Me.Enqueue(A_0.Name, A_1, item, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
                         CheckCancelled()
                     End If
                 Catch ex As CancelledException
@@ -406,7 +406,7 @@ Public Class RegistryScanner
                     MessageDialog.LogException(ex)
                 End Try
             Next
-            ag.Close()
+            scanKey.Close()
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
