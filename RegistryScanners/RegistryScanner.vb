@@ -4,12 +4,12 @@ Imports System.Text
 Public Class RegistryScanner
     Inherits PacedRequester
 
-    Private Shared Function DecodeKeyName(A_0 As String) As String
+    Private Shared Function DecodeKeyName(name As String) As String
         Dim ret As String = ""
 
         Try
-            For i As Integer = 0 To A_0.Length - 1
-                Dim ch As Char = A_0(i)
+            For i As Integer = 0 To name.Length - 1
+                Dim ch As Char = name(i)
                 If IsAsciiLetter(ch) Then
                     ret += ch
                 Else
@@ -25,9 +25,9 @@ Public Class RegistryScanner
         Return ""
     End Function
 
-    Public Shared Function IsAsciiLetter(A_0 As Char) As Boolean
+    Public Shared Function IsAsciiLetter(ch As Char) As Boolean
         Try
-            If IsSpecialCharacter(A_0) OrElse Changed(A_0) Then Return True
+            If IsSpecialCharacter(ch) OrElse IsPatternCharacter(ch) Then Return True
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
@@ -36,24 +36,24 @@ Public Class RegistryScanner
         Return False
     End Function
 
-    Public Shared Function IsSpecialCharacter(A_0 As Char) As Boolean
-        If System.Text.RegularExpressions.Regex.IsMatch(A_0.ToString(), Module1.DecodeString("hnfzv7gf3a06849c53e1c0f3a220b7cf535844b0b7a", 2)) Then
+    Public Shared Function IsSpecialCharacter(ch As Char) As Boolean
+        If System.Text.RegularExpressions.Regex.IsMatch(ch.ToString(), Module1.DecodeString("hnfzv7gf3a06849c53e1c0f3a220b7cf535844b0b7a", 2)) Then
             Return True
         End If
         Return False
     End Function
-    Public Shared Function Changed(A_0 As Char) As Boolean
-        If System.Text.RegularExpressions.Regex.IsMatch(A_0.ToString(), Module1.DecodeString("y30ivje5e5fd671e8ef26820da4430e70d59ff7add", 11)) Then
+    Public Shared Function IsPatternCharacter(ch As Char) As Boolean
+        If System.Text.RegularExpressions.Regex.IsMatch(ch.ToString(), Module1.DecodeString("y30ivje5e5fd671e8ef26820da4430e70d59ff7add", 11)) Then
             Return True
         End If
         Return False
     End Function
-    Private Shared Function IsExcludedKey(A_0 As String) As Boolean
-        A_0 = A_0.ToLower
+    Private Shared Function IsExcludedKey(keyPath As String) As Boolean
+        keyPath = keyPath.ToLower
 
-        If A_0.Contains(Module1.DecodeString("dbd5d42b4c0c163f779d7bdddece73780426f13c", 3)) Then Return True
+        If keyPath.Contains(Module1.DecodeString("dbd5d42b4c0c163f779d7bdddece73780426f13c", 3)) Then Return True
 
-        Select Case A_0.ToLower
+        Select Case keyPath.ToLower
             Case Module1.DecodeString("75f18f65393f8ffe0ac0358410a5fb8b33e59fee", 3) : Return True
             Case Module1.DecodeString("ea85f4705f0338af773348fed54ff46d6fa514c6", 3) : Return True
             Case Module1.DecodeString("b141dd22d273f104d7acdd7b9e91a5a14d18b9f3", 3) : Return True
@@ -101,14 +101,14 @@ Public Class RegistryScanner
         Return False
     End Function
 
-    Private Shared Function Rot13(A_0 As String) As String
+    Private Shared Function Rot13(text As String) As String
         Dim ret As String = ""
 
         Try
             Dim ch As Integer
 
-            For i As Integer = 0 To A_0.Length - 1
-                Dim c As Char = Convert.ToChar(A_0.Substring(i, 1))
+            For i As Integer = 0 To text.Length - 1
+                Dim c As Char = Convert.ToChar(text.Substring(i, 1))
                 ch = Asc(c)
 
                 If (ch >= 97 And ch <= 109) Then
@@ -132,10 +132,10 @@ Public Class RegistryScanner
     End Function
 
 #Region "Вспомогательные"
-    Private Sub ReportEmptyValueKey(A_0 As RegistryKey, A_1 As String)
+    Private Sub ReportEmptyValueKey(hive As RegistryKey, keyPath As String)
         Try
-            If HasEmptyValue(A_0, A_1) Then
-                Me.Enqueue(Module1.DecodeString("", 3), A_1, "", "", Localizator.SG.Tr(Module1.DecodeString("", 3), 2226, New Object() {}), Module1.DecodeString("", 3))
+            If HasEmptyValue(hive, keyPath) Then
+                Me.Enqueue(Module1.DecodeString("", 3), keyPath, "", "", Localizator.SG.Tr(Module1.DecodeString("", 3), 2226, New Object() {}), Module1.DecodeString("", 3))
             End If
         Catch ex As CancelledException
             Throw
@@ -144,23 +144,23 @@ Public Class RegistryScanner
         End Try
     End Sub
 
-    Private Sub ScanEmptyValueKeys(A_0 As RegistryKey, A_1 As String)
+    Private Sub ScanEmptyValueKeys(hive As RegistryKey, keyPath As String)
         Dim rKey As RegistryKey
         Dim item As String
-        Dim nmaes() As String
+        Dim names() As String
 
         Try
-            If A_0 Is Nothing Then Exit Sub
-            rKey = A_0.OpenSubKey(A_1, False)
+            If hive Is Nothing Then Exit Sub
+            rKey = hive.OpenSubKey(keyPath, False)
             If (rKey Is Nothing) Then Exit Sub
 
-            nmaes = rKey.GetSubKeyNames
+            names = rKey.GetSubKeyNames
             rKey.Close()
-            For x As Integer = 0 To nmaes.Length - 1
-                item = nmaes(x)
+            For x As Integer = 0 To names.Length - 1
+                item = names(x)
                 Try
-                    ReportEmptyValueKey(A_0, A_1 + Module1.DecodeString("7516b9d45ff2bb6280fefe11dc0de30c8e3e91af", 6) + item)
-                    ScanEmptyValueKeys(A_0, A_1 + Module1.DecodeString("68bfa35e6753fa88569d3984e3c8ced1e441508b", 6) + item)
+                    ReportEmptyValueKey(hive, keyPath + Module1.DecodeString("7516b9d45ff2bb6280fefe11dc0de30c8e3e91af", 6) + item)
+                    ScanEmptyValueKeys(hive, keyPath + Module1.DecodeString("68bfa35e6753fa88569d3984e3c8ced1e441508b", 6) + item)
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
@@ -174,9 +174,9 @@ Public Class RegistryScanner
         End Try
     End Sub
 
-    Private Sub CheckKeyEmpty(A_0 As RegistryKey, A_1 As String)
+    Private Sub CheckKeyEmpty(hive As RegistryKey, keyPath As String)
         Try
-            keyTreeEmpty = keyTreeEmpty And IsKeyEmpty(A_0, A_1)
+            keyTreeEmpty = keyTreeEmpty And IsKeyEmpty(hive, keyPath)
         Catch ex As CancelledException
             Throw
         Catch ex As Exception
@@ -184,25 +184,25 @@ Public Class RegistryScanner
         End Try
     End Sub
 
-    Private Sub ScanEmptyKeys(A_0 As RegistryKey, A_1 As String)
+    Private Sub ScanEmptyKeys(hive As RegistryKey, keyPath As String)
         Dim item As String 'Текущий обрабатываемый элемент
-        Dim nmaes() As String 'список под-ключей
+        Dim names() As String 'список под-ключей
 
         Dim subkey As RegistryKey
 
         Try
-            If A_0 Is Nothing Then Exit Sub
-            subkey = A_0.OpenSubKey(A_1, False)
+            If hive Is Nothing Then Exit Sub
+            subkey = hive.OpenSubKey(keyPath, False)
             If subkey Is Nothing Then Exit Sub
-            nmaes = subkey.GetSubKeyNames
+            names = subkey.GetSubKeyNames
             subkey.Close()
 
-            For x As Integer = 0 To nmaes.Length - 1
-                item = nmaes(x)
+            For x As Integer = 0 To names.Length - 1
+                item = names(x)
 
                 Try
-                    CheckKeyEmpty(A_0, A_1 + Module1.DecodeString("d3a2246ab09ef4249bac1a5a320a7ecbe8fa2ff94136a273083530f8ee2ae5ea", 2) + item)
-                    Me.ScanEmptyKeys(A_0, A_1 + Module1.DecodeString("248018e73398ff5036598511424feb7d9ae91f6d", 2) + item)
+                    CheckKeyEmpty(hive, keyPath + Module1.DecodeString("d3a2246ab09ef4249bac1a5a320a7ecbe8fa2ff94136a273083530f8ee2ae5ea", 2) + item)
+                    Me.ScanEmptyKeys(hive, keyPath + Module1.DecodeString("248018e73398ff5036598511424feb7d9ae91f6d", 2) + item)
                 Catch ex As CancelledException
                     Throw
                 Catch ex As Exception
@@ -226,13 +226,13 @@ Public Class RegistryScanner
     End Sub
 
 #Region "Рекурсивный перебор"
-    Public Sub ProcessHive(A_0 As RegistryKey, A_1 As String)
-        ScanValues(A_0, A_1)
-        ScanSubKeys(A_0, A_1)
+    Public Sub ProcessHive(hive As RegistryKey, keyPath As String)
+        ScanValues(hive, keyPath)
+        ScanSubKeys(hive, keyPath)
     End Sub
 
     Public Sub IsEnabled()
-        Dim nmaes() As String
+        Dim names() As String
 
         Dim A As Integer = 19
         SetStatus(Module1.DecodeString("09745851e396ba2909a156fe2df348290b6c2830", A))
@@ -242,9 +242,9 @@ Public Class RegistryScanner
             scanKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("fc30b75a0e11ecef3d8ea891ec4ad9fcc29629ea", A), True)
 
             If Not scanKey Is Nothing Then
-                nmaes = scanKey.GetSubKeyNames
-                For x As Integer = 0 To nmaes.Length - 1
-                    entryName = nmaes(x)
+                names = scanKey.GetSubKeyNames
+                For x As Integer = 0 To names.Length - 1
+                    entryName = names(x)
 
                     SetStatus(Module1.DecodeString("09745851e396ba2909a156fe2df348290b6c2830", A) + entryName)
                     CheckCancelled()
@@ -272,9 +272,9 @@ Public Class RegistryScanner
             scanKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("01c17fa6e85aa407bd06d68726a7a203d69f0b6f", A), True)
 
             If Not scanKey Is Nothing Then
-                nmaes = scanKey.GetSubKeyNames
-                For x As Integer = 0 To nmaes.Length - 1
-                    entryName = nmaes(x)
+                names = scanKey.GetSubKeyNames
+                For x As Integer = 0 To names.Length - 1
+                    entryName = names(x)
 
                     SetStatus(Module1.DecodeString("eeda1c7848d59b6ae1b6e540d5d4ca1944fcdfd7", A) + entryName)
                     CheckCancelled()
@@ -288,23 +288,23 @@ Public Class RegistryScanner
         End Try
     End Sub
 
-    Public Sub ReportRot13Values(A_0 As RegistryKey, A_1 As String)
-        Dim nmaes() As String
+    Public Sub ReportRot13Values(hive As RegistryKey, keyPath As String)
+        Dim names() As String
 
         Try
-            scanKey = A_0.OpenSubKey(A_1, True)
+            scanKey = hive.OpenSubKey(keyPath, True)
             If scanKey Is Nothing Then Exit Sub
 
-            nmaes = scanKey.GetValueNames
-            For x As Integer = 0 To nmaes.Length - 1
-                entryName = nmaes(x)
-                SetStatus(Module1.DecodeString("", 19) + A_1 + Module1.DecodeString("", 19) + entryName)
+            names = scanKey.GetValueNames
+            For x As Integer = 0 To names.Length - 1
+                entryName = names(x)
+                SetStatus(Module1.DecodeString("", 19) + keyPath + Module1.DecodeString("", 19) + entryName)
                 CheckCancelled()
 
                 Try
                     entryData = DecodeKeyName(entryName)
                     If EmptyValueTest.IsMissingPath(entryData) Then
-                        Me.Enqueue(A_0.Name, A_1, entryName, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 19), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 19))
+                        Me.Enqueue(hive.Name, keyPath, entryName, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 19), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 19))
                     End If
                 Catch ex As Exception
                     MessageDialog.LogException(ex)
@@ -318,35 +318,35 @@ Public Class RegistryScanner
         End Try
     End Sub
 
-    Private Sub ScanSubKeys(A_0 As RegistryKey, A_1 As String)
+    Private Sub ScanSubKeys(hive As RegistryKey, keyPath As String)
         Dim subkey As RegistryKey
         Dim item As String 'Текущий обрабатываемый элемент
-        Dim nmaes() As String 'список под-ключей
+        Dim names() As String 'список под-ключей
 
         Try
-            subkey = A_0.OpenSubKey(A_1, True)
+            subkey = hive.OpenSubKey(keyPath, True)
             If subkey Is Nothing Then Exit Sub
 
-            nmaes = subkey.GetSubKeyNames
+            names = subkey.GetSubKeyNames
             subkey.Close()
-            For x As Integer = 0 To nmaes.Length - 1
-                item = nmaes(x)
+            For x As Integer = 0 To names.Length - 1
+                item = names(x)
 
                 Try
-                    If Not IsExcludedKey(A_1 + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item) Then
-                        SetStatus(Module1.DecodeString("", 14) + A_1 + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
+                    If Not IsExcludedKey(keyPath + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item) Then
+                        SetStatus(Module1.DecodeString("", 14) + keyPath + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
                         CheckCancelled()
 
-                        If A_1 = "" Then
-                            Me.ScanValues(A_0, item)
-                            Me.ScanSubKeys(A_0, item)
+                        If keyPath = "" Then
+                            Me.ScanValues(hive, item)
+                            Me.ScanSubKeys(hive, item)
                         Else
-                            If (A_1 + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item).ToLower.EndsWith(Module1.DecodeString("75f18f65393f8ffe0ac0358410a5fb8b33e59fee", 14)) Then
-                                ReportRot13Values(A_0, A_1 + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
+                            If (keyPath + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item).ToLower.EndsWith(Module1.DecodeString("75f18f65393f8ffe0ac0358410a5fb8b33e59fee", 14)) Then
+                                ReportRot13Values(hive, keyPath + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
                             Else
-                                Me.ScanValues(A_0, A_1 + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
+                                Me.ScanValues(hive, keyPath + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
                             End If
-                            Me.ScanSubKeys(A_0, A_1 + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
+                            Me.ScanSubKeys(hive, keyPath + Module1.DecodeString("aaafb5a81e85875789feaf54f8785e7406d0bfd5", 14) + item)
                         End If
                     End If
                 Catch ex As CancelledException
@@ -362,21 +362,21 @@ Public Class RegistryScanner
         End Try
     End Sub
 
-    Private Sub ScanValues(ByVal A_0 As Microsoft.Win32.RegistryKey, ByVal A_1 As String)
+    Private Sub ScanValues(ByVal hive As Microsoft.Win32.RegistryKey, ByVal keyPath As String)
 
         Dim i As Integer
         Dim item As String 'Текущий обрабатываемый элемент
-        Dim nmaes() As String
+        Dim names() As String
 
         Try
-            SetStatus(Module1.DecodeString("", 18) + A_1)
-            scanKey = A_0.OpenSubKey(A_1, False)
+            SetStatus(Module1.DecodeString("", 18) + keyPath)
+            scanKey = hive.OpenSubKey(keyPath, False)
 
             If scanKey Is Nothing Then Exit Sub
 
-            nmaes = scanKey.GetValueNames
-            For i = 0 To nmaes.Length - 1
-                item = nmaes(i)
+            names = scanKey.GetValueNames
+            For i = 0 To names.Length - 1
+                item = names(i)
 
                 Try
                     If scanKey.GetValueKind(item) = Microsoft.Win32.RegistryValueKind.String Then
@@ -394,10 +394,10 @@ Public Class RegistryScanner
 
                 Try
                     If EmptyValueTest.IsMissingPath(item) Then
-                        Me.Enqueue(A_0.Name, A_1, item, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
+                        Me.Enqueue(hive.Name, keyPath, item, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
                         CheckCancelled()
                     ElseIf entryData <> "" AndAlso EmptyValueTest.IsMissingPath(entryData) Then
-                        Me.Enqueue(A_0.Name, A_1, item, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
+                        Me.Enqueue(hive.Name, keyPath, item, entryData, Localizator.SG.Tr(Localizator.SG.Tr(Localizator.SG.Tr(Module1.DecodeString("", 18), 2227, New Object() {}), 2227, New Object() {}), 2227, New Object() {}), Module1.DecodeString("", 18))
                         CheckCancelled()
                     End If
                 Catch ex As CancelledException
