@@ -14,14 +14,14 @@ Public Class RegistryPathScanner
         Dim regvalue As String
         Dim i As Integer
 
-        Const typ As String = "Autoruns"
+        Const keyPath As String = "Autoruns"
 
-        SetStatus(typ)
+        SetStatus(keyPath)
         CheckCancelled()
 
         Try
 
-            scanKey = Registry.LocalMachine.OpenSubKey(typ)
+            scanKey = Registry.LocalMachine.OpenSubKey(keyPath)
 
             If Not scanKey Is Nothing Then
 
@@ -30,7 +30,7 @@ Public Class RegistryPathScanner
                 For i = 0 To vnams.Length - 1
 
                     entryName = vnams(i)
-                    SetStatus(typ & "\" & entryName)
+                    SetStatus(keyPath & "\" & entryName)
                     CheckCancelled()
 
                     Try
@@ -69,15 +69,15 @@ End Class
 Public Class RegistryKeyScanner
     Inherits PacedRequester
 
-    ' Regs(k) check
-    Private Sub iecheck(ByVal k As RegistryKey, ByVal n As String)
+    ' Regs(root) check
+    Private Sub iecheck(ByVal root As RegistryKey, ByVal keyPath As String)
 
         Try
 
             CheckCancelled()
-            SetStatus("" & n)
+            SetStatus("" & keyPath)
 
-            browserKeyEmpty = browserKeyEmpty And IsKeyEmpty(k, n)
+            browserKeyEmpty = browserKeyEmpty And IsKeyEmpty(root, keyPath)
         Catch ex As CancelledException
             Throw
 
@@ -87,32 +87,32 @@ Public Class RegistryKeyScanner
 
     End Sub
 
-    Private Sub iegroup(ByVal k As RegistryKey, ByVal n As String)
+    Private Sub iegroup(ByVal root As RegistryKey, ByVal keyPath As String)
 
-        Dim sb() As String
-        Dim mem As String
-        Dim nnn As RegistryKey
+        Dim subKeyNames() As String
+        Dim subKeyName As String
+        Dim subKey As RegistryKey
         Dim i As Integer
 
         Try
-            If n = "" Then Exit Sub
-            nnn = k.OpenSubKey(n)
+            If keyPath = "" Then Exit Sub
+            subKey = root.OpenSubKey(keyPath)
 
-            If nnn Is Nothing Then Exit Sub
+            If subKey Is Nothing Then Exit Sub
 
-            sb = nnn.GetSubKeyNames
-            nnn.Close()
+            subKeyNames = subKey.GetSubKeyNames
+            subKey.Close()
 
             i = 0
-            While i < sb.Length
-                mem = sb(i)
+            While i < subKeyNames.Length
+                subKeyName = subKeyNames(i)
 
                 Try
                     CheckCancelled()
-                    SetStatus("" & n & "\" & mem)
+                    SetStatus("" & keyPath & "\" & subKeyName)
 
-                    iecheck(k, n & "\" & mem)
-                    iegroup(k, n & "\" & mem)
+                    iecheck(root, keyPath & "\" & subKeyName)
+                    iegroup(root, keyPath & "\" & subKeyName)
 
                 Catch ex As CancelledException
                     Throw
@@ -142,15 +142,15 @@ Public Class RegistryKeyScanner
         Dim browsers() As String
         Dim i As Integer
 
-        Const typ As String = "Software\Microsoft\Internet Explorer\"
+        Const keyPath As String = "Software\Microsoft\Internet Explorer\"
 
-        SetStatus(typ)
+        SetStatus(keyPath)
 
         CheckCancelled()
 
         Try
 
-            scanKey = Registry.LocalMachine.OpenSubKey(typ)
+            scanKey = Registry.LocalMachine.OpenSubKey(keyPath)
             If scanKey Is Nothing Then Exit Sub
 
             browsers = scanKey.GetSubKeyNames
@@ -161,16 +161,16 @@ Public Class RegistryKeyScanner
 
                 entryName = browsers(i)
 
-                SetStatus(typ & entryName)
+                SetStatus(keyPath & entryName)
                 CheckCancelled()
 
                 If entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" Then
 
-                    iecheck(Registry.LocalMachine, typ & entryName)
-                    iegroup(Registry.LocalMachine, typ & entryName)
+                    iecheck(Registry.LocalMachine, keyPath & entryName)
+                    iegroup(Registry.LocalMachine, keyPath & entryName)
 
                     If browserKeyEmpty Then
-                        Enqueue(typ, typ & entryName, "", "", "")
+                        Enqueue(keyPath, keyPath & entryName, "", "", "")
                     End If
 
                     browserKeyEmpty = True
@@ -180,17 +180,17 @@ Public Class RegistryKeyScanner
                 i += 1
             End While
 
-        Catch u As CancelledException
+        Catch ex As CancelledException
             Throw
 
-        Catch ex1 As Exception
-            MessageDialog.LogException(ex1)
+        Catch ex As Exception
+            MessageDialog.LogException(ex)
         End Try
 
 
         Try
 
-            scanKey = Registry.CurrentUser.OpenSubKey(typ)
+            scanKey = Registry.CurrentUser.OpenSubKey(keyPath)
 
             If scanKey Is Nothing Then Exit Sub
 
@@ -201,17 +201,17 @@ Public Class RegistryKeyScanner
             While i < browsers.Length
 
                 entryName = browsers(i)
-                SetStatus(typ & entryName)
+                SetStatus(keyPath & entryName)
 
                 CheckCancelled()
 
                 If entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" AndAlso entryName.ToLower() <> "" Then
 
-                    iecheck(Registry.CurrentUser, typ & entryName)
-                    iegroup(Registry.CurrentUser, typ & entryName)
+                    iecheck(Registry.CurrentUser, keyPath & entryName)
+                    iegroup(Registry.CurrentUser, keyPath & entryName)
 
                     If browserKeyEmpty Then
-                        Enqueue(typ, typ & entryName, "", "", "")
+                        Enqueue(keyPath, keyPath & entryName, "", "", "")
                     End If
 
                     browserKeyEmpty = True
@@ -222,11 +222,11 @@ Public Class RegistryKeyScanner
 
             End While
 
-        Catch u As CancelledException
+        Catch ex As CancelledException
             Throw
 
-        Catch ex2 As Exception
-            MessageDialog.LogException(ex2)
+        Catch ex As Exception
+            MessageDialog.LogException(ex)
         End Try
 
     End Sub
@@ -249,14 +249,14 @@ Public Class RegistryValueFixer
         Dim snames() As String
         Dim i As Integer
 
-        Const typ As String = "FilesAssociation"
+        Const keyPath As String = "FilesAssociation"
 
-        SetStatus(typ)
+        SetStatus(keyPath)
         CheckCancelled()
 
         Try
 
-            scanKey = Registry.LocalMachine.OpenSubKey(typ, True)
+            scanKey = Registry.LocalMachine.OpenSubKey(keyPath, True)
 
             If Not scanKey Is Nothing Then
 
@@ -267,7 +267,7 @@ Public Class RegistryValueFixer
                 While i < snames.Length
                     entryName = snames(i)
 
-                    SetStatus(typ & "\" & entryName)
+                    SetStatus(keyPath & "\" & entryName)
                     CheckCancelled()
 
                     Try
