@@ -12,7 +12,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
     Public Event Progress As EventHandler(Of T0) Implements IEventSource(Of T0).ItemsChanged
     Public Event StatusChanged As EventHandler Implements IEventSource(Of T0).Changed
 
-    Protected MustOverride Sub Title()
+    Protected MustOverride Sub Run()
 
     Protected Sub SetStatus(ByVal text As String)
         Try
@@ -49,13 +49,13 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         RemoveHandler StatusChanged, handler
     End Sub
 
-    Public ReadOnly Property GetStatus() As String Implements IEventSource(Of T0).Title
+    Public ReadOnly Property Status() As String Implements IEventSource(Of T0).Title
         Get
             Return _statusMessage
         End Get
     End Property
 
-    Public Sub Changed(ByVal runAsync As Boolean) Implements IEventSource(Of T0).SetEnabled
+    Public Sub Start(ByVal runAsync As Boolean) Implements IEventSource(Of T0).SetEnabled
 
         _running = True
 
@@ -86,7 +86,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         End Get
     End Property
 
-    Public WriteOnly Property SetEnabled() As Boolean Implements IEventSource(Of T0).IsChanged
+    Public WriteOnly Property Running() As Boolean Implements IEventSource(Of T0).IsChanged
         Set(ByVal value As Boolean)
             _running = value
         End Set
@@ -106,7 +106,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
             _workerThread = Thread.CurrentThread
             ThreadRegistry.Register(Me)
 
-            Title()
+            Run()
 
             SetStatus(Localizator.SG.Tr("", 2181, New Object() {}))
 
@@ -132,7 +132,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         Thread.Sleep(0)
     End Sub
 
-    Public Sub Changed(ByVal e As T0)
+    Public Sub ReportProgress(ByVal e As T0)
         RaiseEvent Progress(Me, e)
     End Sub
 

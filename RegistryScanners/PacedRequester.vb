@@ -122,7 +122,7 @@ Public MustInherit Class PacedRequester
         Dim entry As New PageEntry(sourceText, targetText, categoryText, captionText, labelText, extraText)
         If Not ExclusionList.IsExcluded(sourceText, targetText) Then
             entry.Notified = True
-            Me.Changed(entry)
+            Me.ReportProgress(entry)
         End If
     End Sub
 

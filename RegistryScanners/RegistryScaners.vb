@@ -4,11 +4,11 @@ Imports System.IO
 Public Class RegistryPathScanner
     Inherits PacedRequester
 
-    Protected Overrides Sub Title()
-        IsEnabled()
+    Protected Overrides Sub Run()
+        Scan()
     End Sub
 
-    Public Sub IsEnabled()
+    Public Sub Scan()
 
         Dim vnams() As String
         Dim regvalue As String
@@ -133,11 +133,11 @@ Public Class RegistryKeyScanner
 
     End Sub
 
-    Protected Overrides Sub Title()
-        IsEnabled()
+    Protected Overrides Sub Run()
+        Scan()
     End Sub
 
-    Public Sub IsEnabled()
+    Public Sub Scan()
 
         Dim browsers() As String
         Dim i As Integer
@@ -237,14 +237,14 @@ End Class
 Public Class RegistryValueFixer
     Inherits PacedRequester
 
-    Protected Overrides Sub Title()
+    Protected Overrides Sub Run()
 
-        IsEnabled()
+        Scan()
 
     End Sub
 
     ' REGISTRY
-    Public Sub IsEnabled()
+    Public Sub Scan()
 
         Dim snames() As String
         Dim i As Integer

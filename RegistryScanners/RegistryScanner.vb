@@ -218,9 +218,9 @@ Public Class RegistryScanner
 
 #End Region
 
-    Protected Overrides Sub Title()
+    Protected Overrides Sub Run()
         Dim A As Integer = 10
-        IsEnabled()
+        ScanForEmptyKeys()
         ProcessHive(Microsoft.Win32.Registry.CurrentUser, Module1.DecodeString("d291e095db181e853220f85c97431ed827074b52", A))
         ProcessHive(Microsoft.Win32.Registry.LocalMachine, Module1.DecodeString("613d46349e8a188f03351b8b7de19836ac3b5dcf", A))
     End Sub
@@ -231,7 +231,7 @@ Public Class RegistryScanner
         ScanSubKeys(hive, keyPath)
     End Sub
 
-    Public Sub IsEnabled()
+    Public Sub ScanForEmptyKeys()
         Dim names() As String
 
         Dim A As Integer = 19
