@@ -24,8 +24,8 @@ public class ScanPanel : StyledPanel, IRunable
 		Controls.Add(list);
 		Controls.Add(status);
 		scanner.ItemsChanged += (s, e) => OnUi(() => AddRow(e));
-		scanner.Changed += (s, e) => OnUi(() => status.Text = scanner.Title);
-		scanner.Closed += (s, e) => OnUi(() => status.Text = scanner.Title);
+		scanner.StatusChanged += (s, e) => OnUi(() => status.Text = scanner.Status);
+		scanner.Closed += (s, e) => OnUi(() => status.Text = scanner.Status);
 		list.MouseUp += (s, e) =>
 		{
 			if (e.Button == MouseButtons.Right && list.SelectedItems.Count > 0)
@@ -35,10 +35,10 @@ public class ScanPanel : StyledPanel, IRunable
 
 	public void StartRun()
 	{
-		if (scanner.IsEnabled)
+		if (scanner.IsRunning)
 			return;
 		list.Items.Clear();
-		scanner.SetEnabled(true);
+		scanner.Start(true);
 	}
 
 	private void AddRow(IListItem entry)

@@ -10,7 +10,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
 
     Public Event Closed As EventHandler Implements IEventSource(Of T0).Closed
     Public Event Progress As EventHandler(Of T0) Implements IEventSource(Of T0).ItemsChanged
-    Public Event StatusChanged As EventHandler Implements IEventSource(Of T0).Changed
+    Public Event StatusChanged As EventHandler Implements IEventSource(Of T0).StatusChanged
 
     Protected MustOverride Sub Run()
 
@@ -49,13 +49,13 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         RemoveHandler StatusChanged, handler
     End Sub
 
-    Public ReadOnly Property Status() As String Implements IEventSource(Of T0).Title
+    Public ReadOnly Property Status() As String Implements IEventSource(Of T0).Status
         Get
             Return _statusMessage
         End Get
     End Property
 
-    Public Sub Start(ByVal runAsync As Boolean) Implements IEventSource(Of T0).SetEnabled
+    Public Sub Start(ByVal runAsync As Boolean) Implements IEventSource(Of T0).Start
 
         _running = True
 
@@ -76,17 +76,17 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
 
     End Sub
 
-    Public Sub [Stop]() Implements IEventSource(Of T0).Refresh
+    Public Sub [Stop]() Implements IEventSource(Of T0).Stop
         _running = False
     End Sub
 
-    Public ReadOnly Property IsRunning() As Boolean Implements IEventSource(Of T0).IsEnabled
+    Public ReadOnly Property IsRunning() As Boolean Implements IEventSource(Of T0).IsRunning
         Get
             Return _running
         End Get
     End Property
 
-    Public WriteOnly Property Running() As Boolean Implements IEventSource(Of T0).IsChanged
+    Public WriteOnly Property Running() As Boolean Implements IEventSource(Of T0).Running
         Set(ByVal value As Boolean)
             _running = value
         End Set

@@ -15,14 +15,14 @@ Public Class ListEventArgs(Of T)
 End Class
 
 Public Interface IEventSource(Of TEventArgs As EventArgs)
-    ReadOnly Property Title() As String 'Заголовок
-    ReadOnly Property IsEnabled() As Boolean
-    WriteOnly Property IsChanged() As Boolean
-    Event Changed As EventHandler
+    ReadOnly Property Status() As String
+    ReadOnly Property IsRunning() As Boolean
+    WriteOnly Property Running() As Boolean
+    Event StatusChanged As EventHandler
     Event ItemsChanged As EventHandler(Of TEventArgs)
     Event Closed As EventHandler
-    Sub SetEnabled(ByVal enabled As Boolean)
-    Sub Refresh()
+    Sub Start(ByVal runAsync As Boolean)
+    Sub [Stop]()
 End Interface
 
 Public Interface IListItem

@@ -49,14 +49,14 @@ Public Class ScannerTests
         Dim rows As New List(Of IListItem)
         Dim closed As New ManualResetEvent(False)
         AddHandler job.ItemsChanged, Sub(s, e) rows.Add(e)
-        AddHandler job.Changed, Sub(s, e)
-                                    statuses.Add(job.Title)
-                                    If stopOnStatus Then job.Refresh()
-                                End Sub
+        AddHandler job.StatusChanged, Sub(s, e)
+                                          statuses.Add(job.Status)
+                                          If stopOnStatus Then job.Stop()
+                                      End Sub
         AddHandler job.Closed, Sub(s, e) closed.Set()
-        job.SetEnabled(async)
+        job.Start(async)
         Assert.True(closed.WaitOne(30000))
-        Assert.False(job.IsEnabled)
+        Assert.False(job.IsRunning)
         Return rows
     End Function
 
