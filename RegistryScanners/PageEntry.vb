@@ -10,7 +10,7 @@ Public Class PageEntry
 
     Friend Notified As Boolean
 
-    Public Function IsFocused() As String
+    Public Function GetLabel() As String
         Return label
     End Function
 
@@ -20,7 +20,7 @@ Public Class PageEntry
 
     Dim source As String
 
-    Public Function Collapse() As String
+    Public Function GetSource() As String
         Return source
     End Function
 
@@ -31,7 +31,7 @@ Public Class PageEntry
 
     Dim target As String
 
-    Public Function GetSubItemTexts() As String
+    Public Function GetTarget() As String
         Return target
     End Function
 
@@ -55,7 +55,7 @@ Public Class PageEntry
 
     Dim category As String
 
-    Public Function IsExpanded() As String
+    Public Function GetCategory() As String
         Return category
     End Function
 
@@ -95,7 +95,7 @@ Public Class PageEntry
         End Set
     End Property
 
-    Public Sub Text() Implements IListItem.Collapse
+    Public Sub Exclude() Implements IListItem.Collapse
         ExclusionList.AddExclusion(source, target)
 
         Threading.Thread.Sleep(50)
@@ -115,13 +115,13 @@ Public Class PageEntry
         Return label & "" & target
     End Function
 
-    Public Function IsSelected() As String
+    Public Function GetDescription() As String
         Return source & "" & target & "" & category & "" & caption
     End Function
 
     Public ReadOnly Property Summarize() As String Implements IListItem.ToolTip, IBooleanTweaker.Description
         Get
-            Return IsSelected()
+            Return GetDescription()
         End Get
     End Property
 
@@ -158,10 +158,10 @@ Public Class PageEntry
     End Property
 
     Public Function ToArray() As String() Implements IListItem.GetSubItemTexts
-        Return New String() {IsSelected(), label, Collapse()}
+        Return New String() {GetDescription(), label, GetSource()}
     End Function
 
-    Public Function ToolTip() As ColumnHeader() Implements IListItem.GetColumnHeaders
+    Public Function GetColumnHeaders() As ColumnHeader() Implements IListItem.GetColumnHeaders
         Dim dataHeader As New ColumnHeader
         dataHeader.Text = Localizator.SG.Tr("Value data", 1118)
         dataHeader.Width = 370
