@@ -31,11 +31,11 @@ Public Interface IListItem
     ReadOnly Property Name() As String
     ReadOnly Property ToolTip() As String
     ReadOnly Property ContextMenu() As ContextMenu
-    Function BuildKey(ByVal items As IListItem()) As String
+    Function GetSelectionText(ByVal items As IListItem()) As String
     ReadOnly Property IsSelected() As Boolean
     ReadOnly Property IsFocused() As Boolean
     WriteOnly Property IsChecked() As Boolean
-    Sub Collapse()
+    Sub Exclude()
     Function GetSubItemTexts() As String()
     Function GetColumnHeaders() As ColumnHeader()
 End Interface

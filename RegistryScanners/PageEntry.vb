@@ -95,7 +95,7 @@ Public Class PageEntry
         End Set
     End Property
 
-    Public Sub Exclude() Implements IListItem.Collapse
+    Public Sub Exclude() Implements IListItem.Exclude
         ExclusionList.AddExclusion(source, target)
 
         Threading.Thread.Sleep(50)
@@ -133,7 +133,7 @@ Public Class PageEntry
         End Get
     End Property
 
-    Public Function BuildKey(ByVal items() As IListItem) As String Implements IListItem.BuildKey
+    Public Function GetSelectionText(ByVal items() As IListItem) As String Implements IListItem.GetSelectionText
         Return String.Format(Localizator.SG.Tr("Selected:", 1106) & "", items.Length)
     End Function
 

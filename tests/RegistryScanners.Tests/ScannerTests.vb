@@ -129,7 +129,7 @@ Public Class ScannerTests
                      rows.Select(Function(r) Key(r)).Where(Function(t) t.Contains(tag)).OrderBy(Function(t) t))
         Assert.Contains(IeKey & tag & "full\sub", statuses)
 
-        rows.First(Function(r) Key(r).EndsWith(tag & "other")).Collapse()
+        rows.First(Function(r) Key(r).EndsWith(tag & "other")).Exclude()
         rows = Scan(New RegistryKeyScanner(), async)
         Assert.Equal({IeKey & IeKey & tag & "empty"}, rows.Select(Function(r) Key(r)).Where(Function(t) t.Contains(tag)))
     End Sub
