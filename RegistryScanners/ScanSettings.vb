@@ -28,13 +28,13 @@ Public NotInheritable Class ScanSettings
 
         Private Shared _fileInfo As IO.FileInfo
 
-        Public Shared Function GetDirectoryLastAccess(ByVal lo As String) As String
-            _dirInfo = New IO.DirectoryInfo(lo)
+        Public Shared Function GetDirectoryLastAccess(ByVal location As String) As String
+            _dirInfo = New IO.DirectoryInfo(location)
             Return (_dirInfo.LastAccessTime)
         End Function
 
-        Public Shared Function GetDirectoryLastWrite(ByVal lo As String) As String
-            _dirInfo = New IO.DirectoryInfo(lo)
+        Public Shared Function GetDirectoryLastWrite(ByVal location As String) As String
+            _dirInfo = New IO.DirectoryInfo(location)
             Return (_dirInfo.LastWriteTime)
         End Function
 
@@ -60,67 +60,67 @@ Public NotInheritable Class ScanSettings
             Return total
         End Function 'FolderSize
 
-        Public Shared Function GetDirectorySize(ByVal lo As String) As String
-            _dirInfo = New IO.DirectoryInfo(lo)
+        Public Shared Function GetDirectorySize(ByVal location As String) As String
+            _dirInfo = New IO.DirectoryInfo(location)
             Return FileSystemHelper.CalculateSize(_dirInfo).ToString
         End Function
 
-        Public Shared Function GetFileLastAccess(ByVal lo As String) As String
-            _fileInfo = New IO.FileInfo(lo)
+        Public Shared Function GetFileLastAccess(ByVal location As String) As String
+            _fileInfo = New IO.FileInfo(location)
             Return (_fileInfo.LastAccessTime)
         End Function
 
-        Public Shared Function GetFileLastWrite(ByVal lo As String) As String
-            _fileInfo = New IO.FileInfo(lo)
+        Public Shared Function GetFileLastWrite(ByVal location As String) As String
+            _fileInfo = New IO.FileInfo(location)
             Return (_fileInfo.LastWriteTime)
         End Function
 
-        Public Shared Function GetFileSize(ByVal lo As String) As String
-            _fileInfo = New IO.FileInfo(lo)
+        Public Shared Function GetFileSize(ByVal location As String) As String
+            _fileInfo = New IO.FileInfo(location)
             Return (_fileInfo.Length.ToString)
         End Function
 
-        Public Shared Function IsDirectoryFlagged(ByVal lo As String) As Boolean
-            _dirInfo = New IO.DirectoryInfo(lo)
+        Public Shared Function IsDirectoryFlagged(ByVal location As String) As Boolean
+            _dirInfo = New IO.DirectoryInfo(location)
             If (InStr(_dirInfo.Attributes.ToString, "ReadOnly", CompareMethod.Text) = 0) Then
                 Return False
             End If
             Return True
         End Function
 
-        Public Shared Function IsDirectoryReadOnly(ByVal lo As String) As Boolean
-            _dirInfo = New IO.DirectoryInfo(lo)
+        Public Shared Function IsDirectoryReadOnly(ByVal location As String) As Boolean
+            _dirInfo = New IO.DirectoryInfo(location)
             If (InStr(_dirInfo.Attributes.ToString, "Hidden", CompareMethod.Text) = 0) Then
                 Return False
             End If
             Return True
         End Function
 
-        Public Shared Function IsFileSystemFlagged(ByVal lo As String) As Boolean
-            If (InStr((File.GetAttributes(lo).ToString), "Hidden", CompareMethod.Text) = 0) Then
+        Public Shared Function IsFileSystemFlagged(ByVal location As String) As Boolean
+            If (InStr((File.GetAttributes(location).ToString), "Hidden", CompareMethod.Text) = 0) Then
                 Return False
             End If
             Return True
         End Function
 
-        Public Shared Function IsKnownTempFile(ByVal lo As String) As Boolean
-            Dim rz As String
-            rz = Path.GetFileNameWithoutExtension(lo)
-            If rz = "Cookies" Or rz = "Recent" Or rz = "Temp" Or rz = "Temporary Internet Files" Or rz = "IECompatCache" Then
+        Public Shared Function IsKnownTempFile(ByVal location As String) As Boolean
+            Dim name As String
+            name = Path.GetFileNameWithoutExtension(location)
+            If name = "Cookies" Or name = "Recent" Or name = "Temp" Or name = "Temporary Internet Files" Or name = "IECompatCache" Then
                 Return True
             End If
             Return False
         End Function
 
-        Public Shared Function ShouldSkipDirectory(ByVal lo As String) As Boolean
+        Public Shared Function ShouldSkipDirectory(ByVal location As String) As Boolean
             ' check file or directory
             Select Case True
-                Case Path.GetFileName(lo).ToLower Like "*.*"
+                Case Path.GetFileName(location).ToLower Like "*.*"
                     Return False
 
-                Case Not Path.GetFileName(lo).ToLower Like "*.*"
+                Case Not Path.GetFileName(location).ToLower Like "*.*"
 
-                    _dirInfo = New IO.DirectoryInfo(lo)
+                    _dirInfo = New IO.DirectoryInfo(location)
 
                     If (InStr(_dirInfo.Attributes.ToString, "", CompareMethod.Text) = 0) Then
                         Return False
@@ -131,8 +131,8 @@ Public NotInheritable Class ScanSettings
 
         End Function
 
-        Public Shared Function IsFileFlagged(ByVal lo As String) As Boolean
-            If (InStr((File.GetAttributes(lo).ToString), "hidden", CompareMethod.Text) = 0) Then
+        Public Shared Function IsFileFlagged(ByVal location As String) As Boolean
+            If (InStr((File.GetAttributes(location).ToString), "hidden", CompareMethod.Text) = 0) Then
                 Return False
             End If
             Return True
@@ -200,20 +200,20 @@ Public NotInheritable Class ScanSettings
     End Sub
 
     Private Shared Sub LoadExcludedPaths()
-        Dim lt() As String
+        Dim paths() As String
         Dim excluded As String = ""
 
-        lt = excluded.Split(New String() {""}, System.StringSplitOptions.RemoveEmptyEntries)
-        Options._excludedPaths.AddRange(lt)
+        paths = excluded.Split(New String() {""}, System.StringSplitOptions.RemoveEmptyEntries)
+        Options._excludedPaths.AddRange(paths)
 
     End Sub
 
-    Public Shared Function FormatGigabytes(ByVal A1 As Long) As String
-        Return Format(A1 / 1024 / 1024 / 1024, "")
+    Public Shared Function FormatGigabytes(ByVal bytes As Long) As String
+        Return Format(bytes / 1024 / 1024 / 1024, "")
     End Function
 
-    Public Shared Function FormatMegabytes(ByVal A1 As Long) As String
-        Return Format((A1 / 1024 / 1024), "")
+    Public Shared Function FormatMegabytes(ByVal bytes As Long) As String
+        Return Format((bytes / 1024 / 1024), "")
     End Function
 
 End Class
