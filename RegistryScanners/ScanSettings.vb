@@ -80,7 +80,7 @@ Public NotInheritable Class ScanSettings
             Return (_fileInfo.Length.ToString)
         End Function
 
-        Public Shared Function IsDirectoryFlagged(ByVal location As String) As Boolean
+        Public Shared Function IsDirectoryReadOnly(ByVal location As String) As Boolean
             _dirInfo = New IO.DirectoryInfo(location)
             If (InStr(_dirInfo.Attributes.ToString, "ReadOnly", CompareMethod.Text) = 0) Then
                 Return False
@@ -88,7 +88,7 @@ Public NotInheritable Class ScanSettings
             Return True
         End Function
 
-        Public Shared Function IsDirectoryReadOnly(ByVal location As String) As Boolean
+        Public Shared Function IsDirectoryHidden(ByVal location As String) As Boolean
             _dirInfo = New IO.DirectoryInfo(location)
             If (InStr(_dirInfo.Attributes.ToString, "Hidden", CompareMethod.Text) = 0) Then
                 Return False
