@@ -5,11 +5,11 @@ Imports System.Security.Principal
 
 Public Class RegistryCleaner
 
-    Public Shared Function HasDeletePermission(ByVal pregPath As [RegistryKey], ByVal names As String) As Boolean
+    Public Shared Function HasDeletePermission(ByVal parentKey As [RegistryKey], ByVal subKeyName As String) As Boolean
 
         Dim subKey As RegistryKey
         Try
-            subKey = pregPath.OpenSubKey(names, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.Delete Or RegistryRights.ReadPermissions)
+            subKey = parentKey.OpenSubKey(subKeyName, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.Delete Or RegistryRights.ReadPermissions)
         Catch
             Return False
         End Try
@@ -32,19 +32,19 @@ Public Class RegistryCleaner
         Return False
     End Function
 
-    Public Shared Function RunDeleteCommand(ByVal pregPath As [RegistryKey], ByVal names As String) As Boolean
+    Public Shared Function RunDeleteCommand(ByVal parentKey As [RegistryKey], ByVal subKeyName As String) As Boolean
 
         Try
 
-            Dim dregCommandString As String
+            Dim account As String
 
-            dregCommandString = Environment.UserDomainName + "\" + Environment.UserName
+            account = Environment.UserDomainName + "\" + Environment.UserName
 
-            If InStr(pregPath.ToString + names, """") > 0 Then
+            If InStr(parentKey.ToString + subKeyName, """") > 0 Then
                 Return False
             End If
 
-            Shell("Regini.exe" + " " + """" + pregPath.ToString + "\" + names + """" + " " + ":S:Administrators (OI)(CI) " + """" + dregCommandString + """" + " " + "/Grant " + """" + dregCommandString + ":(OI)(CI)" + "F" + """" + " " + "/C", AppWinStyle.Hide, True, 1000)
+            Shell("Regini.exe" + " " + """" + parentKey.ToString + "\" + subKeyName + """" + " " + ":S:Administrators (OI)(CI) " + """" + account + """" + " " + "/Grant " + """" + account + ":(OI)(CI)" + "F" + """" + " " + "/C", AppWinStyle.Hide, True, 1000)
 
             Return True
 
