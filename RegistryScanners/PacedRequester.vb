@@ -33,10 +33,7 @@ Public MustInherit Class PacedRequester
 
                                 Dim index As Integer = 0
                                 Do While index < names.Length
-                                    Dim name As String
-                                    name = names(index)
-
-                                    If Not (name = "") Then
+                                    If Not (names(index) = "") Then
                                         Return False
                                     End If
 
@@ -81,10 +78,7 @@ Public MustInherit Class PacedRequester
 
                             Dim index As Integer = 0
                             Do While index < names.Length
-                                Dim name As String
-                                name = names(index)
-
-                                If Not (name = "") Then
+                                If Not (names(index) = "") Then
                                     Return False
                                 End If
 

@@ -128,8 +128,7 @@ Public Class PageEntry
     Public ReadOnly Property GetMenu() As ContextMenu Implements IListItem.ContextMenu
         Get
             Dim goItem As New MenuItem(Localizator.SG.Tr("&Go", 1143), New EventHandler(AddressOf OnGoClick))
-            Dim menu As New ContextMenu(New MenuItem() {goItem})
-            Return menu
+            Return New ContextMenu(New MenuItem() {goItem})
         End Get
     End Property
 

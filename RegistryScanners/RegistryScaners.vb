@@ -277,7 +277,7 @@ Public Class RegistryValueFixer
                         If Not EmptyValueTest.IsMissingPath(entryName) Then
 
                             If CDbl(entryData) = 0 Then
-                                Enqueue("FilesAssociation", "FilesAssociation", entryName, CStr(0), Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")
+                                Enqueue("FilesAssociation", "FilesAssociation", entryName, "0", Localizator.SG.Tr(Localizator.SG.Tr("FilesAssociation", 2228), 2228), "FilesAssociation")
                             End If
                         Else
 

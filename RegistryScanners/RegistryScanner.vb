@@ -108,8 +108,7 @@ Public Class RegistryScanner
             Dim ch As Integer
 
             For i As Integer = 0 To text.Length - 1
-                Dim c As Char = Convert.ToChar(text.Substring(i, 1))
-                ch = Asc(c)
+                ch = Asc(text(i))
 
                 If (ch >= 97 And ch <= 109) Then
                     ch += 13
