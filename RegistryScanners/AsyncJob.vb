@@ -1,16 +1,16 @@
 Imports System.Threading
 
-Public MustInherit Class AsyncJob(Of T0 As EventArgs)
-    Implements IEventSource(Of T0), IWorkerThread
+Public MustInherit Class AsyncJob(Of TEventArgs As EventArgs)
+    Implements IEventSource(Of TEventArgs), IWorkerThread
 
     Protected _usePool As Boolean
     Private _running As Boolean
     Private _workerThread As Thread
     Protected _statusMessage As String
 
-    Public Event Closed As EventHandler Implements IEventSource(Of T0).Closed
-    Public Event Progress As EventHandler(Of T0) Implements IEventSource(Of T0).ItemsChanged
-    Public Event StatusChanged As EventHandler Implements IEventSource(Of T0).StatusChanged
+    Public Event Closed As EventHandler Implements IEventSource(Of TEventArgs).Closed
+    Public Event Progress As EventHandler(Of TEventArgs) Implements IEventSource(Of TEventArgs).ItemsChanged
+    Public Event StatusChanged As EventHandler Implements IEventSource(Of TEventArgs).StatusChanged
 
     Protected MustOverride Sub Run()
 
@@ -33,11 +33,11 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         RemoveHandler Closed, handler
     End Sub
 
-    Private Sub AddProgressHandler(ByVal handler As EventHandler(Of T0))
+    Private Sub AddProgressHandler(ByVal handler As EventHandler(Of TEventArgs))
         AddHandler Progress, handler
     End Sub
 
-    Private Sub RemoveProgressHandler(ByVal handler As EventHandler(Of T0))
+    Private Sub RemoveProgressHandler(ByVal handler As EventHandler(Of TEventArgs))
         RemoveHandler Progress, handler
     End Sub
 
@@ -49,13 +49,13 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         RemoveHandler StatusChanged, handler
     End Sub
 
-    Public ReadOnly Property Status() As String Implements IEventSource(Of T0).Status
+    Public ReadOnly Property Status() As String Implements IEventSource(Of TEventArgs).Status
         Get
             Return _statusMessage
         End Get
     End Property
 
-    Public Sub Start(ByVal runAsync As Boolean) Implements IEventSource(Of T0).Start
+    Public Sub Start(ByVal runAsync As Boolean) Implements IEventSource(Of TEventArgs).Start
 
         _running = True
 
@@ -76,17 +76,17 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
 
     End Sub
 
-    Public Sub [Stop]() Implements IEventSource(Of T0).Stop
+    Public Sub [Stop]() Implements IEventSource(Of TEventArgs).Stop
         _running = False
     End Sub
 
-    Public ReadOnly Property IsRunning() As Boolean Implements IEventSource(Of T0).IsRunning
+    Public ReadOnly Property IsRunning() As Boolean Implements IEventSource(Of TEventArgs).IsRunning
         Get
             Return _running
         End Get
     End Property
 
-    Public WriteOnly Property Running() As Boolean Implements IEventSource(Of T0).Running
+    Public WriteOnly Property Running() As Boolean Implements IEventSource(Of TEventArgs).Running
         Set(ByVal value As Boolean)
             _running = value
         End Set
@@ -132,7 +132,7 @@ Public MustInherit Class AsyncJob(Of T0 As EventArgs)
         Thread.Sleep(0)
     End Sub
 
-    Public Sub ReportProgress(ByVal e As T0)
+    Public Sub ReportProgress(ByVal e As TEventArgs)
         RaiseEvent Progress(Me, e)
     End Sub
 
