@@ -1,5 +1,5 @@
 ''' <summary>
-''' A file that holds one text value: a() reads it, b(text) writes it. A file with an empty path is not written.
+''' A file that holds one text value: Read() reads it, Write(text) writes it. A file with an empty path is not written.
 ''' </summary>
 Public Class ValueStore
     Implements IDisposable
@@ -9,12 +9,12 @@ Public Class ValueStore
         Me.path = path
     End Sub
 
-    Public Function a() As String
+    Public Function Read() As String
         If path = "" OrElse Not IO.File.Exists(path) Then Return ""
         Return IO.File.ReadAllText(path)
     End Function
 
-    Public Sub b(ByVal text As String)
+    Public Sub Write(ByVal text As String)
         If path <> "" Then IO.File.WriteAllText(path, text)
     End Sub
 

@@ -56,7 +56,7 @@ Public Class StringMatchTweaker
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Using configFile As New ValueStore(Module1.DecodeString("", 9))
-                If configFile.a() = Module1.DecodeString("", 9) Then
+                If configFile.Read() = Module1.DecodeString("", 9) Then
                     Return True
                 Else
                     Return False
@@ -66,9 +66,9 @@ Public Class StringMatchTweaker
         Set(ByVal value As Boolean)
             Using configFile As New ValueStore(Module1.DecodeString("", 0))
                 If value Then
-                    configFile.b(Module1.DecodeString("", 0))
+                    configFile.Write(Module1.DecodeString("", 0))
                 Else
-                    configFile.b(Module1.DecodeString("", 0))
+                    configFile.Write(Module1.DecodeString("", 0))
                 End If
             End Using
         End Set
