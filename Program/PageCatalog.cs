@@ -108,10 +108,10 @@ internal static class PageCatalog
 				TweakControlFactory.CreateTweaker( new ClassesRootAssociationTweak()),
 				TweakControlFactory.CreateTweaker( new ClassesRootTweaker()),
 				TweakControlFactory.CreateTweaker( new CurrentUserBoolTweaker()),
-				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakFour()),
-				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakOne()),
-				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakThree()),
-				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweakTwo())
+				TweakControlFactory.CreateTweaker( new NoRecentDocsMenuTweak()),
+				TweakControlFactory.CreateTweaker( new ClassicFoldersTweak()),
+				TweakControlFactory.CreateTweaker( new TaskbarNoThumbnailTweak()),
+				TweakControlFactory.CreateTweaker( new RestoreOnLogonTweak())
 			}),
 			new TweakSection("", new Control[]{
 				TweakControlFactory.CreateTweaker( new CurrentUserDwordTweaker()),
@@ -120,7 +120,7 @@ internal static class PageCatalog
 				TweakControlFactory.CreateTweaker( new DualHiveFlagTweak())
 			}),
 			new TweakSection("", new Control[]{
-				TweakControlFactory.CreateTweaker( new DwordUserTweakOne()),
+				TweakControlFactory.CreateTweaker( new ShowInfoTipTweak()),
 				TweakControlFactory.CreateTweaker( new FileExtensionsTweak()),
 				TweakControlFactory.CreateTweaker( new HiddenFilesTweak()),
 				TweakControlFactory.CreateTweaker( new IT_AeroTheme()),

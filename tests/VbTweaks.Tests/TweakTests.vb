@@ -72,9 +72,9 @@ Public Class TweakTests
     Public Sub DwordTweaksWriteTheWindowsValueTheirNameTells()
         Const policies As String = "Software\Microsoft\Windows\CurrentVersion\Policies\Explorer"
         Const advanced As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
-        Create(Of IBooleanTweaker)("CurrentUserDwordTweakFour").Value = True
-        Create(Of IBooleanTweaker)("CurrentUserDwordTweakThree").Value = True
-        Create(Of IBooleanTweaker)("CurrentUserDwordTweakOne").Value = True
+        Create(Of IBooleanTweaker)("NoRecentDocsMenuTweak").Value = True
+        Create(Of IBooleanTweaker)("TaskbarNoThumbnailTweak").Value = True
+        Create(Of IBooleanTweaker)("ClassicFoldersTweak").Value = True
         Assert.Equal(1, Registry.CurrentUser.OpenSubKey(policies).GetValue("NoRecentDocsMenu"))
         Assert.Equal(1, Registry.CurrentUser.OpenSubKey(policies).GetValue("TaskbarNoThumbnail"))
         Assert.Equal(0, Registry.CurrentUser.OpenSubKey(advanced).GetValue("WebView"))

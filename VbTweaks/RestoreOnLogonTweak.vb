@@ -1,5 +1,5 @@
 Imports Microsoft.Win32
-Public Class CurrentUserDwordTweakTwo
+Public Class RestoreOnLogonTweak
     Implements Interfaces.IBooleanTweaker
     Private ReadOnly Property Name As String Implements Interfaces.IBooleanTweaker.Name
         Get

@@ -1,4 +1,4 @@
-Public Class DwordUserTweakOne
+Public Class ShowInfoTipTweak
     Implements Interfaces.IBooleanTweaker
     Private Const kHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
     Private Const kValue As String = "ShowInfoTip"
