@@ -122,14 +122,14 @@ internal static class PageCatalog
 			new TweakSection("", new Control[]{
 				TweakControlFactory.CreateTweaker( new ShowInfoTipTweak()),
 				TweakControlFactory.CreateTweaker( new FileExtensionsTweak()),
-				TweakControlFactory.CreateTweaker( new HiddenFilesTweak()),
+				TweakControlFactory.CreateTweaker( new MenuShowDelayFlagTweak()),
 				TweakControlFactory.CreateTweaker( new IT_AeroTheme()),
 				TweakControlFactory.CreateTweaker( new IT_Alttab()),
 				TweakControlFactory.CreateTweaker( new IT_ServiceStart()),
 				TweakControlFactory.CreateTweaker( new IT_Shutdown()),
 				TweakControlFactory.CreateTweaker( new IT_Thumbnails()),
 				TweakControlFactory.CreateTweaker( new IT_ZipFolder()),
-				TweakControlFactory.CreateTweaker( new IT_unkball())
+				TweakControlFactory.CreateTweaker( new IT_TrayTooltips())
 			}),
 			new TweakSection("", new Control[]{
 				TweakControlFactory.CreateTweaker( new LocalMachineDwordInvertToggle()),
@@ -145,11 +145,11 @@ internal static class PageCatalog
 				TweakControlFactory.CreateTweaker( new RegistryFlagTweak()),
 				TweakControlFactory.CreateTweaker( new RegistryInverseTweak()),
 				TweakControlFactory.CreateTweaker( new RegistryKeyRemovalTweak()),
-				TweakControlFactory.CreateTweaker( new ShellRefreshTweak())
+				TweakControlFactory.CreateTweaker( new ExtendedContextMenuTweak())
 			}),
 			new TweakSection("", new Control[]{
 				TweakControlFactory.CreateTweaker( new ShowSuperHiddenTweak()),
-				TweakControlFactory.CreateTweaker( new SmartScreenTweak()),
+				TweakControlFactory.CreateTweaker( new DriverSigningTweak()),
 				TweakControlFactory.CreateTweaker( new UserDwordTweaker()),
 				TweakControlFactory.CreateTweaker( new StartMenuTweaks.StartMenuSpeed()),
 				TweakControlFactory.CreateTweaker( new CurrentUserIntervalSetting()),

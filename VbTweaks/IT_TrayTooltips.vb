@@ -1,7 +1,7 @@
 Imports Interfaces
 Imports Microsoft.Win32
 
-Public Class IT_unkball
+Public Class IT_TrayTooltips
     Implements IBooleanTweaker
 
 #Region "IBooleanTweaker"

@@ -1,4 +1,4 @@
-Public Class ShellRefreshTweak
+Public Class ExtendedContextMenuTweak
     Implements Interfaces.IBooleanTweaker
     Private Const kExtendedContextMenuHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer"
     Private Const kExtendedContextMenu As String = "ExtendedContextMenu"

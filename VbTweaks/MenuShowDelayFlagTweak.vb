@@ -1,9 +1,7 @@
-Public Class SmartScreenTweak
+Public Class MenuShowDelayFlagTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
-    Private Const kSmartDriverSigningHomeKey As String = "Software\Policies\Microsoft\Windows NT\Driver Signing"
-    Private Const kSmartDriverSigning As String = "BehaviorOnFailedVerify"
-    Private Const _Name As String = "BehaviorOnFailedVerify"
+    Private Const kDesktop As String = "Control Panel\Desktop"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
@@ -13,20 +11,18 @@ Public Class SmartScreenTweak
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return (Localizator.SG.Tr(_Name, 2576))
+            Return (Localizator.SG.Tr("MenuShowDelay", 2267))
         End Get
     End Property
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            Dim helper As Boolean = RegistryFlagHelper.ContainsValueName(True, kSmartDriverSigningHomeKey, kSmartDriverSigning)
-
-            Return (helper)
+            Return (RegistryFlagHelper.ReadFlag(kDesktop, "MenuShowDelay"))
         End Get
         Set(ByVal value As Boolean)
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryFlagHelper.ToggleFlag(True, kSmartDriverSigningHomeKey, kSmartDriverSigning, value)
+            RegistryFlagHelper.WriteFlag(kDesktop, "MenuShowDelay", value)
         End Set
     End Property
 

@@ -1,7 +1,9 @@
-Public Class HiddenFilesTweak
+Public Class DriverSigningTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
-    Private Const kDesktop As String = "Control Panel\Desktop"
+    Private Const kSmartDriverSigningHomeKey As String = "Software\Policies\Microsoft\Windows NT\Driver Signing"
+    Private Const kSmartDriverSigning As String = "BehaviorOnFailedVerify"
+    Private Const _Name As String = "BehaviorOnFailedVerify"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
@@ -11,18 +13,20 @@ Public Class HiddenFilesTweak
 
     Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
-            Return (Localizator.SG.Tr("MenuShowDelay", 2267))
+            Return (Localizator.SG.Tr(_Name, 2576))
         End Get
     End Property
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            Return (RegistryFlagHelper.ReadFlag(kDesktop, "MenuShowDelay"))
+            Dim helper As Boolean = RegistryFlagHelper.ContainsValueName(True, kSmartDriverSigningHomeKey, kSmartDriverSigning)
+
+            Return (helper)
         End Get
         Set(ByVal value As Boolean)
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryFlagHelper.WriteFlag(kDesktop, "MenuShowDelay", value)
+            RegistryFlagHelper.ToggleFlag(True, kSmartDriverSigningHomeKey, kSmartDriverSigning, value)
         End Set
     End Property
 
