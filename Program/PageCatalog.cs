@@ -175,7 +175,7 @@ internal static class PageCatalog
 	{
 		return new GroupListControl("", true, new StyledPanel[]{
 			new TweakSection("", ResourceImages.LoadIcon(""), Platform.IsVista(), new Control[]{
-				TweakControlFactory.CreateTweaker( new CurrentUserBoolTweaker2()),
+				TweakControlFactory.CreateTweaker( new HideLastUserTweak()),
 				TweakControlFactory.CreateTweaker( new MachineFlagTweak()),
 				TweakControlFactory.CreateTweaker( new StringMatchTweaker()),
 				ProductSettings.UiHost,

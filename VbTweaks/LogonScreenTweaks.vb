@@ -1,7 +1,7 @@
 Imports Utils
 
 <Interfaces.VistaOnly()> _
-Public Class CurrentUserBoolTweaker2
+Public Class HideLastUserTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
 
