@@ -1,8 +1,8 @@
 Public Class DriverSigningTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
-    Private Const kSmartDriverSigningHomeKey As String = "Software\Policies\Microsoft\Windows NT\Driver Signing"
-    Private Const kSmartDriverSigning As String = "BehaviorOnFailedVerify"
+    Private Const kDriverSigningHomeKey As String = "Software\Policies\Microsoft\Windows NT\Driver Signing"
+    Private Const kBehaviorOnFailedVerify As String = "BehaviorOnFailedVerify"
     Private Const _Name As String = "BehaviorOnFailedVerify"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
@@ -20,13 +20,13 @@ Public Class DriverSigningTweak
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            Dim helper As Boolean = RegistryFlagHelper.ContainsValueName(True, kSmartDriverSigningHomeKey, kSmartDriverSigning)
+            Dim helper As Boolean = RegistryFlagHelper.ContainsValueName(True, kDriverSigningHomeKey, kBehaviorOnFailedVerify)
 
             Return (helper)
         End Get
         Set(ByVal value As Boolean)
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryFlagHelper.ToggleFlag(True, kSmartDriverSigningHomeKey, kSmartDriverSigning, value)
+            RegistryFlagHelper.ToggleFlag(True, kDriverSigningHomeKey, kBehaviorOnFailedVerify, value)
         End Set
     End Property
 

@@ -2,7 +2,7 @@ Public Class ExtendedContextMenuTweak
     Implements Interfaces.IBooleanTweaker
     Private Const kExtendedContextMenuHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer"
     Private Const kExtendedContextMenu As String = "ExtendedContextMenu"
-    Private Const kFileTweaksUrl As String = "about:blank"
+    Private Const kBlankPageUrl As String = "about:blank"
     Private Const _Name As String = "ExtendedContextMenu"
 
     Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
@@ -27,7 +27,7 @@ Public Class ExtendedContextMenuTweak
                 RegistryHelper.DeleteValue(Microsoft.Win32.Registry.LocalMachine, kExtendedContextMenuHomeKey, kExtendedContextMenu)
             Else
                 RegistryHelper.SetValue(Microsoft.Win32.Registry.CurrentUser, kExtendedContextMenuHomeKey, kExtendedContextMenu, 0, Microsoft.Win32.RegistryValueKind.DWord)
-                RegistryHelper.SetValue(Microsoft.Win32.Registry.LocalMachine, kExtendedContextMenuHomeKey, kExtendedContextMenu, kFileTweaksUrl, Microsoft.Win32.RegistryValueKind.ExpandString)
+                RegistryHelper.SetValue(Microsoft.Win32.Registry.LocalMachine, kExtendedContextMenuHomeKey, kExtendedContextMenu, kBlankPageUrl, Microsoft.Win32.RegistryValueKind.ExpandString)
             End If
         End Set
     End Property

@@ -1,7 +1,7 @@
 Public Class ShowSuperHiddenTweak
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
-    Private Const kIndexingHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
+    Private Const kAdvancedHomeKey As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Advanced"
     Private Const kValue As String = "ShowSuperHidden"
     Private Const _Name As String = "ShowSuperHidden"
 
@@ -20,11 +20,11 @@ Public Class ShowSuperHiddenTweak
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            Return (RegistryFlagHelper.ReadFlag(kIndexingHomeKey, kValue))
+            Return (RegistryFlagHelper.ReadFlag(kAdvancedHomeKey, kValue))
         End Get
         Set(ByVal value As Boolean)
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            RegistryFlagHelper.WriteFlag(kIndexingHomeKey, kValue, value)
+            RegistryFlagHelper.WriteFlag(kAdvancedHomeKey, kValue, value)
         End Set
     End Property
 
