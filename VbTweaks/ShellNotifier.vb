@@ -42,7 +42,7 @@ Public Class ShellNotifier
     End Enum
 
     <DllImport("shell32.dll", EntryPoint:="SHChangeNotify", CharSet:=CharSet.Auto)> _
-    Public Shared Sub SHChangeNotify(ByVal A_0 As UInteger, ByVal A_1 As UInteger, ByVal A_2 As IntPtr, ByVal A_3 As IntPtr)
+    Public Shared Sub SHChangeNotify(ByVal eventId As UInteger, ByVal flags As UInteger, ByVal item1 As IntPtr, ByVal item2 As IntPtr)
 
     End Sub
     Public Shared Sub NotifyAssociationChanged()
