@@ -46,7 +46,7 @@ Public Class ShellNotifier
 
     End Sub
     Public Shared Sub NotifyAssociationChanged()
-        SHChangeNotify(&H8000000UI, 0UI, IntPtr.Zero, IntPtr.Zero)
+        SHChangeNotify(ShellChangeEvent.AssociationChanged, ShellNotifyFlags.IdListFlag, IntPtr.Zero, IntPtr.Zero)
     End Sub
 
 End Class
