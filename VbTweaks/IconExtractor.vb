@@ -6,8 +6,8 @@ Public Module IconExtractor
     Private Declare Function ExtractIcon Lib "shell32.dll" Alias "ExtractIconA" (ByVal hInstance As IntPtr, ByVal file As String, ByVal resourceId As Integer _
             ) As IntPtr
 
-    Private Declare Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconExA" (ByVal file As String, ByVal index As Integer, ByRef iconsExtracted As Integer _
-            , ByRef icons As Integer, ByVal iconsToExtract As Integer) As Integer
+    Private Declare Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconExA" (ByVal file As String, ByVal index As Integer, ByRef largeIcon As Integer _
+            , ByRef smallIcon As Integer, ByVal iconsToExtract As Integer) As Integer
 
     Public Declare Unicode Function GetIconLocation Lib "shell32.dll" Alias "#62" (ByVal hOwner As IntPtr, ByVal sb As System.Text.StringBuilder, ByVal size As Integer, ByRef riid As Integer) As Integer
 
@@ -63,21 +63,21 @@ Public Module IconExtractor
         Dim iconHandle As IntPtr
         Dim tempIcon As Bitmap
         Try
-            Dim iconsExtracted As Integer = 0
-            Dim iconReturned As Integer = 0
-            If ExtractIconEx(location, index, iconsExtracted, iconReturned, 1) > 0 Then
+            Dim largeIcon As Integer = 0
+            Dim smallIcon As Integer = 0
+            If ExtractIconEx(location, index, largeIcon, smallIcon, 1) > 0 Then
 
             Else
                 Return Nothing
             End If
             If returnOriginalSizeIfAvailable Then
-                iconHandle = New IntPtr(iconsExtracted)
+                iconHandle = New IntPtr(largeIcon)
             Else
-                iconHandle = New IntPtr(iconReturned)
+                iconHandle = New IntPtr(smallIcon)
             End If
             tempIcon = Bitmap.FromHicon(iconHandle)
-            If iconsExtracted <> 0 Then DestroyIcon(iconsExtracted)
-            If iconReturned <> 0 Then DestroyIcon(iconReturned)
+            If largeIcon <> 0 Then DestroyIcon(largeIcon)
+            If smallIcon <> 0 Then DestroyIcon(smallIcon)
             Return tempIcon
         Catch ex As Exception
         End Try
