@@ -9,7 +9,7 @@ Public Module IconExtractor
     Private Declare Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconExA" (ByVal file As String, ByVal index As Integer, ByRef largeIcon As Integer _
             , ByRef smallIcon As Integer, ByVal iconsToExtract As Integer) As Integer
 
-    Public Declare Unicode Function GetIconLocation Lib "shell32.dll" Alias "#62" (ByVal hOwner As IntPtr, ByVal sb As System.Text.StringBuilder, ByVal size As Integer, ByRef riid As Integer) As Integer
+    Public Declare Unicode Function PickIconDlg Lib "shell32.dll" Alias "#62" (ByVal hOwner As IntPtr, ByVal iconPath As System.Text.StringBuilder, ByVal size As Integer, ByRef iconIndex As Integer) As Integer
 
     Private Declare Auto Function SHGetFileInfo Lib "shell32" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As ShellFileInfo, ByVal cbFileInfo As Integer, ByVal uFlags As FileInfoFlags) As Integer
 
