@@ -24,15 +24,15 @@ Public Class RegistryFlagTweak
         Return Value
     End Function
 
-    Private Function IsEnabledUbuntu() As Boolean
+    Private Function IsSecondEnabled() As Boolean
         Dim Value As Boolean
-        UbuntuIsEnabled = False
+        SecondIsEnabled = False
 
         Try
             CurrentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Module1.DecodeString("", 1))
 
             If CurrentKey.GetValue(Module1.DecodeString("", 1)) <> 0 And CurrentKey.GetValue(Module1.DecodeString("", 1)) <> 0 Then
-                UbuntuIsEnabled = True
+                SecondIsEnabled = True
                 Exit Function
             ElseIf (CurrentKey.GetValue(Module1.DecodeString("", 1)) = 0 And CurrentKey.GetValue(Module1.DecodeString("", 1), 0) = 3) Or (CurrentKey.GetValue(Module1.DecodeString("", 1)) = 0 And CurrentKey.GetValue(Module1.DecodeString("", 1), 0) = 3) Then
                 Value = True
@@ -47,21 +47,21 @@ Public Class RegistryFlagTweak
     End Function
 
     Private BaseIsEnabled As Boolean
-    Private UbuntuIsEnabled As Boolean
+    Private SecondIsEnabled As Boolean
 
     Private Property IBooleanTweaker_Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             IsEnabled()
-            IsEnabledUbuntu()
+            IsSecondEnabled()
 
-            If BaseIsEnabled AndAlso UbuntuIsEnabled Then
+            If BaseIsEnabled AndAlso SecondIsEnabled Then
                 Return False
-            ElseIf BaseIsEnabled AndAlso IsEnabledUbuntu() Then
+            ElseIf BaseIsEnabled AndAlso IsSecondEnabled() Then
                 Return True
-            ElseIf IsEnabled() AndAlso UbuntuIsEnabled Then
+            ElseIf IsEnabled() AndAlso SecondIsEnabled Then
                 Return True
             ElseIf IsEnabled() Then
-                Return IsEnabledUbuntu()
+                Return IsSecondEnabled()
             Else
                 Return False
             End If
