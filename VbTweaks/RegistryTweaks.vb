@@ -197,7 +197,7 @@ Public Class RegistryChoiceTweak
     End Class
 
     Public Sub New()
-        mArray = New Interfaces.IBooleanTweaker(2) {New RegistryChoice(&H20, Module1.DecodeString("", 19), Module1.DecodeString("", 19)), _
+        mChoices = New Interfaces.IBooleanTweaker(2) {New RegistryChoice(&H20, Module1.DecodeString("", 19), Module1.DecodeString("", 19)), _
                             New RegistryChoice(&H40, Module1.DecodeString("", 19), Module1.DecodeString("", 19)), _
                             New RegistryChoice(&H80, Module1.DecodeString("", 19), Module1.DecodeString("", 19))}
     End Sub
@@ -216,9 +216,9 @@ Public Class RegistryChoiceTweak
 
     Private ReadOnly Property ISelectTweaker_Values() As Interfaces.IBooleanTweaker() Implements Interfaces.ISelectTweaker.Values
         Get
-            Return mArray
+            Return mChoices
         End Get
     End Property
 
-    Private mArray As Interfaces.IBooleanTweaker()
+    Private mChoices As Interfaces.IBooleanTweaker()
 End Class
