@@ -1,18 +1,18 @@
 Imports Localizator
 
 Public Class CurrentUserToggleTweaker : Implements Interfaces.IBooleanTweaker
-    Private ReadOnly Property Name_() As String Implements Interfaces.IBooleanTweaker.Name
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
             Return SG.Tr("Runas Separate Process", 2288)
         End Get
     End Property
 
-    Private ReadOnly Property Description_() As String Implements Interfaces.IBooleanTweaker.Description
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
             Return SG.Tr("Allows each Process of needed programs do independently. Like IE, Mirc, Utorrent etc.", 2289)
         End Get
     End Property
-    Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 0, True)
         End Get
@@ -26,18 +26,18 @@ Public Class CurrentUserToggleTweaker : Implements Interfaces.IBooleanTweaker
     End Property
 End Class
 Public Class LocalMachineValueTweaker : Inherits RegistryAccess : Implements Interfaces.IBooleanTweaker
-    Private ReadOnly Property Name_() As String Implements Interfaces.IBooleanTweaker.Name
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
             Return SG.Tr("", 2409)
         End Get
     End Property
 
-    Private ReadOnly Property Description_() As String Implements Interfaces.IBooleanTweaker.Description
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
             Return SG.Tr("", 2410)
         End Get
     End Property
-    Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Dim res As Integer
             RootKey = Microsoft.Win32.Registry.LocalMachine
@@ -59,18 +59,18 @@ Public Class LocalMachineValueTweaker : Inherits RegistryAccess : Implements Int
     End Property
 End Class
 Public Class LocalMachineToggleTweaker : Implements Interfaces.IBooleanTweaker
-    Private ReadOnly Property Name_() As String Implements Interfaces.IBooleanTweaker.Name
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
             Return SG.Tr("Silent Disk Reaction Autorun", 2331)
         End Get
     End Property
 
-    Private ReadOnly Property Description_() As String Implements Interfaces.IBooleanTweaker.Description
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
             Return SG.Tr("Cut number of System Files read operations system Hot Plug to allow less writings on disks and memory cards. Use 'Safely remove hardware icon' | System tray", 2332)
         End Get
     End Property
-    Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Dim res As Integer = Convert.ToInt32(RegistryHelper.GetValue(Microsoft.Win32.Registry.LocalMachine, "", "", 0))
             If res = 4 Then
@@ -91,18 +91,18 @@ Public Class LocalMachineToggleTweaker : Implements Interfaces.IBooleanTweaker
 End Class
 
 Public Class CurrentUserDwordTweaker : Implements Interfaces.IBooleanTweaker
-    Private ReadOnly Property Name_() As String Implements Interfaces.IBooleanTweaker.Name
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
             Return SG.Tr("", 2355)
         End Get
     End Property
 
-    Private ReadOnly Property Description_() As String Implements Interfaces.IBooleanTweaker.Description
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
             Return Nothing
         End Get
     End Property
-    Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             Return RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, "", "", 0, True)
 

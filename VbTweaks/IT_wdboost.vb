@@ -41,7 +41,7 @@ Public Class IT_wdboost
         End Get
     End Property
 
-    Private ReadOnly Property Step1 As Integer Implements IIntervalSelecter.Step
+    Private ReadOnly Property [Step] As Integer Implements IIntervalSelecter.Step
         Get
             Return 2000
         End Get

@@ -171,18 +171,18 @@ Public Class CurrentUserBoolTweaker
     Inherits RegistryAccess
     Implements Interfaces.IBooleanTweaker
 
-    Private ReadOnly Property Name_() As String Implements Interfaces.IBooleanTweaker.Name
+    Private ReadOnly Property Name() As String Implements Interfaces.IBooleanTweaker.Name
         Get
             Return SG.Tr("Show Hidden Files/Folders", 2416)
         End Get
     End Property
-    Private ReadOnly Property Description_() As String Implements Interfaces.IBooleanTweaker.Description
+    Private ReadOnly Property Description() As String Implements Interfaces.IBooleanTweaker.Description
         Get
             Return SG.Tr("Change the state of Hidden Files/Folders", 2417)
         End Get
     End Property
 
-    Private Property Value_() As Boolean Implements Interfaces.IBooleanTweaker.Value
+    Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
             Return RegistryFlagHelper.ReadFlag("", "")
