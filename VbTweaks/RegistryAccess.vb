@@ -8,11 +8,11 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
 
     Public Class RegistryFlagHelper 'common Class for REGISTRY flags, computes yes no value.
-        Public Shared Function ReadFlag(ByVal subkey As String, ByVal valueename As String) As Boolean
+        Public Shared Function ReadFlag(ByVal subkey As String, ByVal valueName As String) As Boolean
             Try
                 CurrentKey = RootKey.OpenSubKey(subkey)
                 Dim objval As Object
-                objval = CurrentKey.GetValue(valueename)
+                objval = CurrentKey.GetValue(valueName)
                 CurrentKey.Close()
                 If objval Is Nothing Then Return False
                 If objval = 1 Then
@@ -24,7 +24,7 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
             End Try
 
         End Function
-        Public Shared Function ContainsValueName(ByVal useit As Boolean, ByVal subkeyname As String, ByVal valude As String) As Boolean
+        Public Shared Function ContainsValueName(ByVal useit As Boolean, ByVal subkeyname As String, ByVal valueName As String) As Boolean
 
             Dim ValueNames() As String
             Dim i As Integer
@@ -41,10 +41,10 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
                 For i = 0 To ValueNames.Length - 1 Step 1
 
                     LastValueName = ValueNames(i)
-                    If LastValueName.ToLower = valude.ToLower Then
+                    If LastValueName.ToLower = valueName.ToLower Then
 
 
-                        If CurrentKey.GetValue(valude) = 0 Then
+                        If CurrentKey.GetValue(valueName) = 0 Then
                             Return True
                         End If
                     End If
@@ -54,27 +54,27 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
             End Try
             Return False
         End Function
-        Public Shared Sub WriteFlag(ByVal subkeyname As String, ByVal valude As String, ByVal write As Boolean)
+        Public Shared Sub WriteFlag(ByVal subkeyname As String, ByVal valueName As String, ByVal write As Boolean)
             Try
                 CurrentKey = RootKey.CreateSubKey(subkeyname)
                 If write Then
-                    CurrentKey.SetValue(valude, 1, Microsoft.Win32.RegistryValueKind.DWord)
-                Else : CurrentKey.DeleteValue(valude, False)
+                    CurrentKey.SetValue(valueName, 1, Microsoft.Win32.RegistryValueKind.DWord)
+                Else : CurrentKey.DeleteValue(valueName, False)
                 End If
             Catch
             End Try
 
         End Sub
-        Public Shared Sub ToggleFlag(ByVal useit As Boolean, ByVal subkeyname As String, ByVal valude As String, ByVal write As Boolean)
+        Public Shared Sub ToggleFlag(ByVal useit As Boolean, ByVal subkeyname As String, ByVal valueName As String, ByVal write As Boolean)
             If useit Then
             Else : Exit Sub
             End If
             Try
                 CurrentKey = RootKey.CreateSubKey(subkeyname)
                 If write Then
-                    CurrentKey.SetValue(valude, 0, Microsoft.Win32.RegistryValueKind.DWord)
+                    CurrentKey.SetValue(valueName, 0, Microsoft.Win32.RegistryValueKind.DWord)
                 Else
-                    CurrentKey.DeleteValue(valude, False)
+                    CurrentKey.DeleteValue(valueName, False)
                 End If
             Catch
 
@@ -84,11 +84,11 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
     End Class
     Public Class RegistryStringMatcher
-        Public Shared Function MatchesStringValue(ByVal subkey As String, ByVal valueename As String, ByVal str As String) As Boolean
+        Public Shared Function MatchesStringValue(ByVal subkey As String, ByVal valueName As String, ByVal str As String) As Boolean
             Try
                 CurrentKey = RootKey.OpenSubKey(subkey)
                 Dim objval As Object
-                objval = CurrentKey.GetValue(valueename)
+                objval = CurrentKey.GetValue(valueName)
                 If objval Is Nothing Then Return False
                 If CStr(objval).ToLower = str.ToLower Then
                     Return True
@@ -100,13 +100,13 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
         End Function
 
-        Public Shared Sub WriteStringValue(ByVal subkey As String, ByVal valueename As String, ByVal str As String, ByVal write As Boolean)
+        Public Shared Sub WriteStringValue(ByVal subkey As String, ByVal valueName As String, ByVal str As String, ByVal write As Boolean)
             Try
                 CurrentKey = RootKey.CreateSubKey(subkey)
                 If write Then
-                    CurrentKey.SetValue(valueename, str, Microsoft.Win32.RegistryValueKind.String)
+                    CurrentKey.SetValue(valueName, str, Microsoft.Win32.RegistryValueKind.String)
                 Else
-                    CurrentKey.DeleteValue(valueename, False)
+                    CurrentKey.DeleteValue(valueName, False)
                 End If
                 CurrentKey.Close()
             Catch
@@ -116,13 +116,13 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
         End Sub
     End Class
     Public Class RegistryIntHelper
-        Public Shared Function ReadDword(ByVal subkey As String, ByVal valueename As String) As Integer
+        Public Shared Function ReadDword(ByVal subkey As String, ByVal valueName As String) As Integer
             Dim res As Integer = Nothing
 
             Try
                 CurrentKey = RootKey.OpenSubKey(subkey)
 
-                res = CInt(CurrentKey.GetValue(valueename, -1))
+                res = CInt(CurrentKey.GetValue(valueName, -1))
 
             Catch
 
@@ -131,10 +131,10 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
         End Function
 
-        Public Shared Sub WriteDword(ByVal subkey As String, ByVal valueename As String, ByVal int As Integer)
+        Public Shared Sub WriteDword(ByVal subkey As String, ByVal valueName As String, ByVal value As Integer)
             Try
                 CurrentKey = RootKey.CreateSubKey(subkey)
-                CurrentKey.SetValue(valueename, int, Microsoft.Win32.RegistryValueKind.DWord)
+                CurrentKey.SetValue(valueName, value, Microsoft.Win32.RegistryValueKind.DWord)
             Catch
 
             End Try
@@ -143,12 +143,12 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
     End Class
     Public Class RegistryStringValue
-        Public Shared Function ReadString(ByVal subkey As String, ByVal valueename As String) As String
+        Public Shared Function ReadString(ByVal subkey As String, ByVal valueName As String) As String
 
             Try
                 CurrentKey = RootKey.OpenSubKey(subkey)
                 Dim str As String
-                str = CStr(CurrentKey.GetValue(valueename, ""))
+                str = CStr(CurrentKey.GetValue(valueName, ""))
                 Return str
             Catch
 
@@ -156,10 +156,10 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
             Return ""
         End Function
 
-        Public Shared Sub WriteString(ByVal subkey As String, ByVal valueename As String, ByVal str As String)
+        Public Shared Sub WriteString(ByVal subkey As String, ByVal valueName As String, ByVal str As String)
             Try
-                Using rmk As Microsoft.Win32.RegistryKey = RootKey.CreateSubKey(subkey)
-                    rmk.SetValue(valueename, str, Microsoft.Win32.RegistryValueKind.String)
+                Using key As Microsoft.Win32.RegistryKey = RootKey.CreateSubKey(subkey)
+                    key.SetValue(valueName, str, Microsoft.Win32.RegistryValueKind.String)
                 End Using
             Catch
 
