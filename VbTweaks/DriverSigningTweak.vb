@@ -20,9 +20,7 @@ Public Class DriverSigningTweak
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
             RootKey = Microsoft.Win32.Registry.CurrentUser
-            Dim helper As Boolean = RegistryFlagHelper.ContainsValueName(True, kDriverSigningHomeKey, kBehaviorOnFailedVerify)
-
-            Return (helper)
+            Return RegistryFlagHelper.ContainsValueName(True, kDriverSigningHomeKey, kBehaviorOnFailedVerify)
         End Get
         Set(ByVal value As Boolean)
             RootKey = Microsoft.Win32.Registry.CurrentUser

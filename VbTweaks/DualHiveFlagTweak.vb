@@ -16,9 +16,8 @@ Public Class DualHiveFlagTweak
 
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim _result As Boolean = (RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, kCabinetState, "FullPath", 0, True) And _
+            Return (RegistryHelper.GetValue(Microsoft.Win32.Registry.CurrentUser, kCabinetState, "FullPath", 0, True) And _
                                       RegistryHelper.GetValue(Microsoft.Win32.Registry.LocalMachine, kCabinetState, "FullPath", 0, True))
-            Return (_result)
         End Get
         Set(ByVal value As Boolean)
             If (value) Then

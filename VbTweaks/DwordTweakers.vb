@@ -39,11 +39,8 @@ Public Class LocalMachineValueTweaker : Inherits RegistryAccess : Implements Int
     End Property
     Private Property Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim res As Integer
             RootKey = Microsoft.Win32.Registry.LocalMachine
-            res = RegistryIntHelper.ReadDword("", "")
-
-            Return Convert.ToBoolean(res)
+            Return Convert.ToBoolean(RegistryIntHelper.ReadDword("", ""))
         End Get
         Set(ByVal value As Boolean)
             Dim vals As Integer = 0

@@ -32,8 +32,7 @@ Public Module IconExtractor
             If hIcon.ToInt32() = 0 OrElse hIcon.ToInt32() = 1 Then
                 Return Nothing
             End If
-            Dim resIcon As Icon = Icon.FromHandle(hIcon)
-            Return resIcon
+            Return Icon.FromHandle(hIcon)
         Catch ex As Exception
         End Try
         Return Nothing

@@ -147,9 +147,7 @@ Public Class RegistryAccess ' Usage: To make your registry related Tweaks easier
 
             Try
                 CurrentKey = RootKey.OpenSubKey(subkey)
-                Dim str As String
-                str = CStr(CurrentKey.GetValue(valueName, ""))
-                Return str
+                Return CStr(CurrentKey.GetValue(valueName, ""))
             Catch
 
             End Try

@@ -116,17 +116,12 @@ Public Class RegistryInverseTweak
 
     Private Property IBooleanTweaker_Value() As Boolean Implements Interfaces.IBooleanTweaker.Value
         Get
-            Dim Value As Integer
-
             RootKey = Microsoft.Win32.Registry.LocalMachine
-            Value = RegistryIntHelper.ReadDword(Module1.DecodeString("", 16), Module1.DecodeString("", 16))
-            Return Not Convert.ToBoolean(Value)
+            Return Not Convert.ToBoolean(RegistryIntHelper.ReadDword(Module1.DecodeString("", 16), Module1.DecodeString("", 16)))
         End Get
         Set(ByVal value As Boolean)
-            Dim ValueImp As Boolean = Not value
-            Dim i As Integer = Convert.ToInt32(ValueImp)
             RootKey = Microsoft.Win32.Registry.LocalMachine
-            RegistryIntHelper.WriteDword(Module1.DecodeString("", 1), Module1.DecodeString("", 1), i)
+            RegistryIntHelper.WriteDword(Module1.DecodeString("", 1), Module1.DecodeString("", 1), Convert.ToInt32(Not value))
         End Set
     End Property
 
